@@ -1,0 +1,73 @@
+Imports System.IO
+Imports System.Net.Mail
+
+Module ModErrorlog
+    ''' <summary>
+    ''' Being WithEvents, assigning a new client unhooks SendCompleted from the previous one.
+    ''' </summary>
+    Private WithEvents EmailSender As SmtpClient
+    Private m_AttachedErrorFile As String = My.Application.Info.DirectoryPath & "\errorlog.txt"
+    Private m_CopyOfErrorFile As String = My.Application.Info.DirectoryPath & "\SendErrorLog.txt"
+    Private EmailBusy As Boolean = False
+
+    Public Sub ErrorEvent(ByVal ex As Exception)
+        Dim sAppPath As String = My.Application.Info.DirectoryPath
+        Dim sErrorLogPath As String = sAppPath & "\errorlog.txt"
+
+        m_AttachedErrorFile = sErrorLogPath
+        Try
+
+        Catch era As Exception
+            MsgBox("Problem recording error." & vbCrLf & era.Message)
+            Exit Sub
+        End Try
+    End Sub
+
+    Private Sub AppendError(ByVal file As String, ByVal arg As String)
+        My.Computer.FileSystem.WriteAllText(file, arg & vbCrLf, True) 'appends the string to the file
+    End Sub
+    Public Sub MailErrorLog()
+        Const subject As String = "GP error state"
+        Const mailAdmin As String = "Support Admin <support.admin@geoservices.example>"
+        ' A new client is made on each call, so an earlier send still running no longer reaches
+        ' the handler.
+        EmailSender = New SmtpClient("mail.geoservices.example")
+        Dim em As New MailMessage
+        em.From = New MailAddress("GP_Error@geoservices.example")
+        em.To.Add(mailAdmin)
+        em.Subject = "GP_Horz.Net error log"
+        em.Body = "Hello Admin, Attached is the latest errorlog. Email Created @ " & Format(Now, "yyyy-MM-dd  hh:mm:ss") & "From user:" & My.User.Name & " Computer:" & My.Computer.Name
+
+        Try
+            EmailBusy = True
+            ' Attaches the SendErrorLog.txt copy, not errorlog.txt. Without that file the mail
+            ' goes out with no attachment.
+            If My.Computer.FileSystem.FileExists(m_CopyOfErrorFile) Then
+                Dim fa As New System.Net.Mail.Attachment(m_CopyOfErrorFile)
+                fa.TransferEncoding = System.Net.Mime.TransferEncoding.Base64
+                em.Attachments.Add(fa)
+            End If
+
+            ' Returns at once and the result arrives in EmailSender_SendCompleted, with subject as
+            ' UserState. Only errors raised before sending reach the Catch.
+            EmailSender.SendAsync(em, subject)
+        Catch emex As Exception
+            MsgBox(emex.Message)
+        End Try
+
+    End Sub
+    Private Sub EmailSender_SendCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles EmailSender.SendCompleted
+        Dim errmsg As String
+        errmsg = e.UserState.ToString
+        EmailBusy = False
+        ' Cancelled or failed sends return silently; only a successful send updates the status
+        ' label.
+        If e.Cancelled Then Exit Sub
+        If e.Error IsNot Nothing Then
+            Exit Sub
+        End If
+        With Form1
+            .lblStatus.Text = "Error log send"
+        End With
+    End Sub
+End Module

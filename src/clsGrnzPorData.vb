@@ -1,0 +1,6 @@
+#Region "Imports "
+
+
+Imports System.Runtime.Serialization.Formatters.Binary
+
+#End Region
