@@ -15,7 +15,7 @@ Public Class clsPictureBrush
 
             ImageAspect = PictureImage.Height / PictureImage.Width
 
-            newWidth = Track.UnitWidth / ModConverter.DotsPerInchX
+            newWidth = Track.Item("UnitWidth") / ModImageEntry.ScrnDPIx
             newHeight = newWidth * ImageAspect
 
             'Max Size
@@ -23,7 +23,7 @@ Public Class clsPictureBrush
             Dim res As Rectangle
             Dim src As Rectangle
 
-            tmp.Width = Track.UnitWidth
+            tmp.Width = Track.Item("UnitWidth")
             tmp.Height = newHeight
 
             StepY = Length Mod newHeight
@@ -39,7 +39,7 @@ Public Class clsPictureBrush
 
                 res.X = 0
                 res.Y = y
-                res.Width = Track.UnitWidth
+                res.Width = Track.Item("UnitWidth")
                 res.Height = newHeight
 
                 src.X = 0

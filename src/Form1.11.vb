@@ -634,7 +634,7 @@ Partial Public Class Form1
         End If
 
         Curves = AllTracks.AllDataCurves()
-        Units = Header("hdrUnit").Trim()
+        Units = Header.Item("hdrUnit").Trim()
         For Each Data In Curves
             If Not Data Is Nothing Then
                 ' The name match ignores case, and only the first TVD curve is used. Without one,

@@ -30,7 +30,6 @@ Partial Public Class Form1
     Dim MultiSelect As Boolean = False
     Dim pBusy As Boolean = False
 
-    Delegate Sub UndoDelegate()
     Dim NewUndo As New UndoDelegate(AddressOf CallAsynchUndo)
 
     Public Sub New()

@@ -162,7 +162,7 @@ Partial Public Class Form1
             TempStr = MouseOverTrack.GetStatus(ptData, SelectedSymbols)
 
             ' A negative line index means no line is under the pointer, so nothing is appended.
-            If GetLineIndex(e.X) >= 0 Then TempStr = TempStr & MouseOverTrack(GetLineIndex(e.X))
+            If GetLineIndex(e.X) >= 0 Then TempStr = TempStr & MouseOverTrack.DataValues(GetLineIndex(e.X))
             lblTrackStatus.Text = TempStr
         End If
 

@@ -1280,8 +1280,6 @@ Partial Class Form1
         '
         'WitsPortInterface
         '
-        Me.WitsPortInterface.DiscardNull = True
-        Me.WitsPortInterface.ReceivedBytesThreshold = 10
         '
         'lblStatus
         '

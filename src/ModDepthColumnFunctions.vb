@@ -83,7 +83,7 @@ Module ModDepthColumnFunctions
             ' The key is snapped to the step grid, and the 0.001 keeps a value like 2.9999999 from
             ' truncating to 2. With step 0.5 and depth 1.5, 1.5 / 0.5 = 3, so the key is 3 x 0.5 =
             ' 1.5. Depths with no row are skipped.
-            If AllCurves(0).Contains(Fix((coredepth / DepthStepSize) + 0.001) * DepthStepSize) Then
+            If AllCurves(0).ContainsDepth(Fix((coredepth / DepthStepSize) + 0.001) * DepthStepSize) Then
                 'Merge core strings.
                 AddCoreField = CStr(CType(AllCurves(0).Item(Fix((coredepth / DepthStepSize) + 0.001) * DepthStepSize), clsDepthData).Item("Depth_LS"))
                 ' Merging keeps the markers of cores already in the row.
@@ -163,7 +163,7 @@ Module ModDepthColumnFunctions
                 DSTString = DSTString & DSTChar
 
             Next
-            If AllCurves(0).Contains(Fix((coredepth / DepthStepSize) + 0.001) * DepthStepSize) Then
+            If AllCurves(0).ContainsDepth(Fix((coredepth / DepthStepSize) + 0.001) * DepthStepSize) Then
                 ' Replaces any existing Depth_RS value rather than merging.
                 CType(AllCurves(0).Item(Fix((coredepth / DepthStepSize) + 0.001) * DepthStepSize), clsDepthData).Item("Depth_RS") = "D" & DSTString
             End If
@@ -211,7 +211,7 @@ Module ModDepthColumnFunctions
                 sb.Append(SlideChar)
                 SlideString = SlideString & SlideChar
             Next
-            If AllCurves(0).Contains(Fix((coredepth / DepthStepSize) + 0.001) * DepthStepSize) Then
+            If AllCurves(0).ContainsDepth(Fix((coredepth / DepthStepSize) + 0.001) * DepthStepSize) Then
                 ' Replaces Depth_LS, including any core markers, instead of merging as cores do.
                 CType(AllCurves(0).Item(Fix((coredepth / DepthStepSize) + 0.001) * DepthStepSize), clsDepthData).Item("Depth_LS") = "SL" & SlideString
             End If

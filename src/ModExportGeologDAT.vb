@@ -384,7 +384,7 @@ Module ModExportGeologDAT
             ' DoEvents lets UI events run mid-export, and all buffers and depths here are
             ' module-level. A second export must not start until this one returns.
             DoEvents()
-            DBRec = Database(iCounter)
+            DBRec = Database.Item(iCounter)
 
             ParseAccessories(GetAccessoryCode(CStr(DBRec("Uac1")) + " ").Trim(), iCounter)
             ParseAccessories(GetAccessoryCode(CStr(DBRec("Uac2")) + " ").Trim(), iCounter)
@@ -507,10 +507,10 @@ Module ModExportGeologDAT
 
         For iCounter = m_StartDepth To m_EndDepth Step StepSize
             DoEvents()
-            LithoDatabaseRecord = Database(iCounter)
-            GrainSizeRecord = GrainSizeData(iCounter)
-            PercentPorRecord = PercentPorData(iCounter)
-            SNDRRecord = SNDRData(iCounter)
+            LithoDatabaseRecord = Database.Item(iCounter)
+            GrainSizeRecord = GrainSizeData.Item(iCounter)
+            PercentPorRecord = PercentPorData.Item(iCounter)
+            SNDRRecord = SNDRData.Item(iCounter)
 
             ' The lower half ends at iCounter + StepSize. The grain size, porosity and SNDR curves
             ' are indexed at the same depth and must not be Nothing when Database is set.

@@ -3,7 +3,7 @@ Option Explicit On
 
 Imports System.IO
 Imports WeltaLia.clsDataCurve
-Imports WeltaLia.clsExportWITSMLCurveInfo.CurveInfoFields
+Imports WeltaLia.clsExportWITSMLCurveInfo
 
 Module ModExportWITSML131
     Private m_WITSML131File As System.Text.StringBuilder
@@ -229,21 +229,21 @@ Module ModExportWITSML131
         ' indexCurve columnIndex 1. Every later curve takes the next number.
         CurveCount += 1
         With clsCurveInfo
-            .Add(cifMnemonic, Symbol)                           ' should confront with dictionaries
-            .Add(cifUnit, Unit)
-            .Add(cifMnemAlias, NumAlias)
-            .Add(cifNullValue, NullValue)
-            .Add(cifMinIndex, StartIndex)
-            .Add(cifMaxIndex, EndIndex)
-            .Add(cifColumnIndex, CurveCount.ToString.Trim)
-            .Add(cifCurveDescription, Description)
-            .Add(cifSensorOffset, "0")
-            .Add(cifTraceState, "raw")
-            .Add(cifTypeLogData, DataType)
+            .Add(CurveInfoFields.cifMnemonic, Symbol)                           ' should confront with dictionaries
+            .Add(CurveInfoFields.cifUnit, Unit)
+            .Add(CurveInfoFields.cifMnemAlias, NumAlias)
+            .Add(CurveInfoFields.cifNullValue, NullValue)
+            .Add(CurveInfoFields.cifMinIndex, StartIndex)
+            .Add(CurveInfoFields.cifMaxIndex, EndIndex)
+            .Add(CurveInfoFields.cifColumnIndex, CurveCount.ToString.Trim)
+            .Add(CurveInfoFields.cifCurveDescription, Description)
+            .Add(CurveInfoFields.cifSensorOffset, "0")
+            .Add(CurveInfoFields.cifTraceState, "raw")
+            .Add(CurveInfoFields.cifTypeLogData, DataType)
         End With
         With m_WITSML131File
             .AppendLine(Indent & "<logCurveInfo uid=" & quot & "lci-" & CurveCount.ToString & quot & ">")
-            .Append(clsCurveInfo.Item(Indent))
+            .Append(clsCurveInfo.CurveRecord131(Indent))
             .AppendLine(Indent & "</logCurveInfo>")
         End With
     End Sub

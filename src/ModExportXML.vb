@@ -729,10 +729,10 @@ Module ModExportXML
                         ' a gap repeats the record above it. These values also carry over from one
                         ' TVD table into the next. If a curve has no value at the first depth,
                         ' Nothing is passed for it.
-                        If LithoData(SDepth) Then MyLithoData = LithoData(SDepth)
-                        If GrainSizeDataData(SDepth) Then MyGrainSizeData = GrainSizeDataData(SDepth)
-                        If PercentPorData(SDepth) Then MyPercentPorData = PercentPorData(SDepth)
-                        If SNDRData(SDepth) Then MySNDRData = SNDRData(SDepth)
+                        If LithoData(SDepth) Then MyLithoData = LithoData.Item(SDepth)
+                        If GrainSizeDataData(SDepth) Then MyGrainSizeData = GrainSizeDataData.Item(SDepth)
+                        If PercentPorData(SDepth) Then MyPercentPorData = PercentPorData.Item(SDepth)
+                        If SNDRData(SDepth) Then MySNDRData = SNDRData.Item(SDepth)
                         Call OutputLithoRecord(Indent & Indent, SDepth, MyLithoData, _
                                                MyGrainSizeData, MyPercentPorData, MySNDRData, _
                                                txtData, Suffix)

@@ -590,7 +590,7 @@ Module ModImportGPNet_XML
                         Result = ParseValue(CurrentRow(RootName & "_VALUE").ToString())
                         ' Only depths for which the curve's Value returns True are written; other
                         ' rows are dropped silently.
-                        If NumberedCurve.Value(ScaleIndex) Then
+                        If NumberedCurve.ContainsDepth(ScaleIndex) Then
                             NumberedCurve.Item(ScaleIndex) = Result
                         End If
                     End While
@@ -748,7 +748,7 @@ Module ModImportGPNet_XML
 
             ' Each row sets one field of one sample, and only at depths for which the depth
             ' curve's Value returns True.
-            If DepthCurve.Value(Depth) Then
+            If DepthCurve.ContainsDepth(Depth) Then
                 sample = DepthCurve.Item(Depth)
                 'Each attribute
                 Field = CurrentRow("DEPTH_FIELD").ToString().Trim()
@@ -817,7 +817,7 @@ Module ModImportGPNet_XML
             ' The porosity, grain size and sorting curves are optional; each is filled only if
             ' FindDataCurve found one.
             If Not PercentPor Is Nothing Then
-                If PercentPor.Value(Depth) Then
+                If PercentPor.ContainsDepth(Depth) Then
                     PercentPorA = PercentPor.Item(Depth)
 
                     ' CByte accepts 0 to 255. A larger or negative value throws OverflowException
@@ -828,7 +828,7 @@ Module ModImportGPNet_XML
             End If
 
             If Not GrainSize Is Nothing Then
-                If GrainSize.Value(Depth) Then
+                If GrainSize.ContainsDepth(Depth) Then
                     GrainSizeA = GrainSize.Item(Depth)
 
                     GrainSizeA.Item("Ugrnsz") = CByte(ParseField(WellRecord("Ugrnsz").ToString()))
@@ -838,7 +838,7 @@ Module ModImportGPNet_XML
             End If
 
             If Not RNDSRTSNDR Is Nothing Then
-                If RNDSRTSNDR.Value(Depth) Then
+                If RNDSRTSNDR.ContainsDepth(Depth) Then
                     RNDSRTSNDRA = RNDSRTSNDR.Item(Depth)
 
                     RNDSRTSNDRA.Item("Sneider") = WellRecord("Sneider").ToString().Trim()
@@ -848,7 +848,7 @@ Module ModImportGPNet_XML
                 End If
             End If
 
-            If WellCurve.Value(Depth) Then
+            If WellCurve.ContainsDepth(Depth) Then
 
                 LithoA = WellCurve.Item(Depth)
 

@@ -12,9 +12,9 @@ Module ModNumericDataCurveFunctions
             y = -999.25
             'Find y1 where where y1 is the first point with data
             For I = y1 To y1 - StepSizeErr Step -StepSizeErr
-                If Curve.HasValue(I) Then
-                    If CType(Curve(I), Double) > -999 Then
-                        y = CType(Curve(I), Double)
+                If Curve.ContainsDepth(I) Then
+                    If CType(Curve.Item(I), Double) > -999 Then
+                        y = CType(Curve.Item(I), Double)
                         y1 = I
                         Exit For
                     Else
@@ -35,9 +35,9 @@ Module ModNumericDataCurveFunctions
             d = -999.25
             'Find y2 where y2 is the first point with data
             For I = y1 + StepSizeErr To y1 - StepSize Step StepSize
-                If Curve.HasValue(I) Then
-                    If CType(Curve(I), Double) > -999 Then
-                        d = CType(Curve(I), Double)
+                If Curve.ContainsDepth(I) Then
+                    If CType(Curve.Item(I), Double) > -999 Then
+                        d = CType(Curve.Item(I), Double)
                         y2 = I
                         Exit For
                     Else
@@ -63,8 +63,8 @@ Module ModNumericDataCurveFunctions
             For I = y1 To y2 Step 10.0 * StepSizeErr
                 Dim a As Double = Fix(I / StepSize + 0.001) * StepSize
                 ' Only depths already present are overwritten, and no new samples are added.
-                If Curve.HasValue(a) Then
-                    Curve(a) = (a - y1) * m + y
+                If Curve.ContainsDepth(a) Then
+                    Curve.Item(a) = (a - y1) * m + y
 
                 Else
 
@@ -93,9 +93,9 @@ Module ModNumericDataCurveFunctions
             ' Case range.
             y1 = -9999
             For I = DepthValue To DepthValue + 0.9 * StepSize Step 0.1 * StepSize
-                If TVDCurve.HasValue(I) Then
-                    If CType(TVDCurve(I), Double) > y1 Then
-                        y1 = CType(TVDCurve(I), Double)
+                If TVDCurve.ContainsDepth(I) Then
+                    If CType(TVDCurve.Item(I), Double) > y1 Then
+                        y1 = CType(TVDCurve.Item(I), Double)
                     End If
                 End If
             Next

@@ -46,6 +46,85 @@ Module ModRenderDataRoutines
             NumberOfTVDs.Add(CurveName, "1")
         End If
     End Sub
+    ''' <summary>
+    ''' Draws a numeric curve, PlotFreq points to each depth step, across the track by the scale
+    ''' range that holds each depth, linear or logarithmic as "Scaling" says. PlotType 2 draws
+    ''' blocks, any other type point to point. A null value (-999.25) or a depth outside every scale
+    ''' range breaks the curve. Wrap redraws the curve one track width over, PlotAnnotation fills
+    ''' the curve's annotations, and each scale range starts with its high and low values.
+    ''' </summary>
+    Public Sub RenderData(ByVal objgraphics As IGraphicsObject, ByVal FromDepth As Double, ByVal EndDepth As Double, ByVal inc As Double, ByVal y As Double, ByVal dy As Double, ByVal DataToRender As clsDataCurve)
+        Dim Attributes As clsAttributes = DataToRender.CurveAttributes
+        Dim Left As Double = CDbl(DataToRender.Track.Item("Left"))
+        Dim Width As Double = CDbl(DataToRender.Track.Item("Width"))
+        Dim UnitWidth As Double = CDbl(DataToRender.Track.Item("UnitWidth"))
+        Dim RecWt As Double = objgraphics.Width
+        Dim Annotations As New Hashtable
+        Dim Annotation As clsAnnotationItem
+        Dim ThisScale As clsScaleItem
+        Dim Curve As IPlotType
+        Dim PlotFreq As Integer
+        Dim Wrap As Boolean
+        Dim Top, Bottom, CurDepth, CurY, Value As Double
+
+        DataToRender.ClearRegions()
+        DataToRender.LastDepthRendered = -99999
+        If Attributes Is Nothing Or DataToRender.Scales Is Nothing Then Exit Sub
+        If Not CBool(Attributes.Item("PlotThisCurve")) Then Exit Sub
+        PlotFreq = CInt(Attributes.Item("PlotFreq"))
+        If PlotFreq < 1 Then PlotFreq = 1
+        Wrap = CBool(Attributes.Item("Wrap"))
+        If CInt(Attributes.Item("PlotType")) = 2 Then Curve = New clsBlock Else Curve = New clsPointToPoint
+        If CBool(Attributes.Item("Scaling")) Then DataToRender.Scaling = New clsCalcLinear Else DataToRender.Scaling = New clsCalcLog
+        With objgraphics
+            .PenColor = CType(Attributes.Item("Color"), Color)
+            .LineStyle = CType(Attributes.Item("LineStyle"), DashStyle)
+            .LineWidth = CInt(Attributes.Item("LineWidth"))
+            .HatchStyle = GetHatchBrushByIndex(CInt(Attributes.Item("HatchStyle")))
+        End With
+
+        DataToRender.Track.FindDepthLimits(Top, Bottom)
+        CurY = y
+        For CurDepth = FromDepth To Top Step inc / PlotFreq
+            ThisScale = DataToRender.Scales.ScaleAtDepth(CurDepth)
+            Value = -999.25
+            If DataToRender(CurDepth) And ThisScale IsNot Nothing Then Value = CDbl(DataToRender.Item(CurDepth))
+            If Value > -999 Then
+                Curve.AddPoint(DataToRender.Scaling.CalcScale(Left, Width, UnitWidth, ThisScale.ScaleHigh, ThisScale.ScaleLow, Value), CurY)
+                If ThisScale.IsScaleFromDepth(CurDepth) Then
+                    objgraphics.DrawString(CurY, Left, CurY + StringWidth(ThisScale.ScaleHigh.ToString, 7) + 0.1, Left + 0.2, ThisScale.ScaleHigh.ToString, 7)
+                    objgraphics.DrawString(CurY, Left + Width - 0.2, CurY + StringWidth(ThisScale.ScaleLow.ToString, 7) + 0.1, Left + Width, ThisScale.ScaleLow.ToString, 7)
+                End If
+                If CBool(Attributes.Item("PlotAnnotation")) And DataToRender.Annotations IsNot Nothing Then
+                    Annotation = DataToRender.Annotations.RetrieveByDepth(CurDepth)
+                    If Annotation IsNot Nothing AndAlso Not Annotations.ContainsKey(Annotation.Key) Then
+                        Annotation.x1 = y + (Annotation.StartDepth - FromDepth) / inc * dy
+                        Annotation.x2 = y + (Annotation.EndDepth - FromDepth) / inc * dy
+                        Annotation.y1 = DataToRender.Scaling.CalcScale(Left, Width, UnitWidth, ThisScale.ScaleHigh, ThisScale.ScaleLow, Annotation.ValueLow)
+                        Annotation.y2 = DataToRender.Scaling.CalcScale(Left, Width, UnitWidth, ThisScale.ScaleHigh, ThisScale.ScaleLow, Annotation.ValueHigh)
+                        Annotations.Add(Annotation.Key, Annotation)
+                    End If
+                End If
+            Else
+                PlotCurve(objgraphics, Curve, Wrap, Width, Annotations, DataToRender)
+            End If
+            If CurY > RecWt Then Exit For
+            CurY += dy / PlotFreq
+        Next CurDepth
+        PlotCurve(objgraphics, Curve, Wrap, Width, Annotations, DataToRender)
+        DataToRender.LastDepthRendered = CurDepth
+        DataToRender.LastYRendered = CurY
+    End Sub
+    ''' <summary>
+    ''' Draws the points gathered so far, the wrap and the annotations first, since Plot empties
+    ''' the points. The curve's band becomes one of the regions a click selects it by.
+    ''' </summary>
+    Private Sub PlotCurve(ByVal objgraphics As IGraphicsObject, ByVal Curve As IPlotType, ByVal Wrap As Boolean, ByVal Width As Double, ByVal Annotations As Hashtable, ByVal DataToRender As clsDataCurve)
+        If Wrap Then Curve.WrapCurve(objgraphics, Width)
+        Curve.PlotAnnotations(objgraphics, Annotations)
+        Curve.Plot(objgraphics)
+        If Curve.GetCurveRegion IsNot Nothing Then DataToRender.AddRegion(Curve.GetCurveRegion)
+    End Sub
     Public Sub RenderLithoData(ByVal objgraphics As IGraphicsObject, ByVal FromDepth As Double, ByVal EndDepth As Double, ByVal inc As Double, ByVal y As Double, ByVal dy As Double, ByVal DataToRender As clsDataCurve)
         Dim ThisLithoData As clsLithoData = Nothing
         Dim CurY As Double = y
@@ -98,7 +177,7 @@ Module ModRenderDataRoutines
                             ' And binds tighter than Or here. The test reads as (name is "TVD" in
                             ' pass 1) or (name contains "TVD" but is not "TVD" in pass 2).
                             If UppercaseCurveName = "TVD" And iIteration = 1 Or UppercaseCurveName <> "TVD" And UppercaseCurveName.Contains("TVD") And iIteration = 2 Then
-                                ThisCurveData = aKeyvalue.Value.Item(Depth)
+                                ThisCurveData = aKeyvalue.Value.DataPoint(Depth)
                                 If ThisCurveData IsNot Nothing Then
                                     ThisLithoData = CType(DataToRender.Item(Depth), clsLithoData)
                                     If ThisLithoData IsNot Nothing Then ThisLithoData.RenderLitho(objgraphics, ThisCurveData.Y, CurY, RecHt, aKeyvalue.Value.DataName)

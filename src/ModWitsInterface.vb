@@ -116,7 +116,7 @@ Friend Module ModWitsInterface
     For Each Item In Data
       WitsData = CType(Item.Value, ClsWitsData)
       If WitsData.LagDepth > 0 Then
-        If GAS.IsDepthInDisplayRange(FixDepth(WitsData.LagDepth, HoleStepSize)) Then
+        If GAS.ContainsDepth(FixDepth(WitsData.LagDepth, HoleStepSize)) Then
           ValueToBeSet = WitsData.Gas
           ' Gas below -150 is written as the null value -999.25.
           If ValueToBeSet < -150 Then ValueToBeSet = -999.25
@@ -125,7 +125,7 @@ Friend Module ModWitsInterface
       End If
 
       If WitsData.HoleDepth > 0 Then
-        If ROP.IsDepthInDisplayRange(FixDepth(WitsData.HoleDepth, HoleStepSize)) Then
+        If ROP.ContainsDepth(FixDepth(WitsData.HoleDepth, HoleStepSize)) Then
           ValueToBeSet = WitsData.Rop
           ' Negative ROP is written as the null value -999.25.
           If ValueToBeSet < 0 Then ValueToBeSet = -999.25

@@ -152,14 +152,14 @@ Public Class clsAllCurveSections
                 cName = "_" & cName
             End If
             For idx = 0 To cSection.Count - 1
-                cItem = cSection.Item(idx)
+                cItem = cSection.DataPoint(idx)
                 ' Snaps to the step grid one step deeper. For example, step 0.5 and depth 100.2
                 ' gives Fix(201.401) * 0.5 = 100.5, and depth 100.0 also gives 100.5. The 0.001
                 ' keeps a quotient like 200.9999 from truncating down.
                 Depth = Fix((cItem.Depth + Step_Size) / Step_Size + 0.001) * Step_Size
                 ' Items with no lithology record at that depth keep their current ULitho and
                 ' LLitho.
-                If LithoDataCurve.ContainsKey(Depth) Then
+                If LithoDataCurve.ContainsDepth(Depth) Then
                     cLitho = CType(LithoDataCurve.Item(Depth), clsLithoData)
 
                     cItem.ULitho = cLitho.Item("ULitho" & cName)

@@ -135,6 +135,33 @@ Imports System.Drawing.Drawing2D
     End Property
 
     ''' <summary>
+    ''' Draws the arrow as frmArrowProperties previews it: a line with an arrow cap, the pen
+    ''' ArrowThickness hundredths of an inch wide. Depth runs along X from StartY at Inc per
+    ''' StepSize, and the edges across the track from LeftMargin. The rotated rectangle around the
+    ''' line becomes the region that ArrowAtMouse tests.
+    ''' </summary>
+    Public Sub DrawArrow(ByVal g As Graphics, ByVal StartDepth As Double, ByVal LeftMargin As Double, ByVal TrackWidth As Double, ByVal StepSize As Double, ByVal Inc As Double, ByVal StartY As Double)
+        Dim arPen As Pen = New Pen(m_ArrowColor, CSng(m_ArrowThick) / 100.0F)
+        Dim arCap As AdjustableArrowCap = New AdjustableArrowCap(CSng(m_ArrowWidth), CSng(m_ArrowHeight), m_ArrowFill)
+        Dim rPath As New GraphicsPath
+
+        m_StartPoint = New PointF(CSng((m_StartDepth - StartDepth) / StepSize * Inc + StartY), CSng(LeftMargin + m_EdgeStart * TrackWidth))
+        m_EndPoint = New PointF(CSng((m_EndDepth - StartDepth) / StepSize * Inc + StartY), CSng(LeftMargin + m_EdgeEnd * TrackWidth))
+        RotateRectangle(TrackWidth, StepSize, Inc)
+        For index As Integer = 0 To 3
+            m_Rect(index).X += m_StartPoint.X
+            m_Rect(index).Y += m_StartPoint.Y
+        Next
+        rPath.AddPolygon(m_Rect)
+        m_Region = New Region(rPath)
+
+        arPen.CustomEndCap = arCap
+        g.DrawLine(arPen, m_StartPoint, m_EndPoint)
+        arPen.Dispose()
+        arCap.Dispose()
+    End Sub
+
+    ''' <summary>
     ''' Builds a bar from the origin along X with half-width 0.1 * ArrowWidth, then rotates it to
     ''' the arrow angle. For example, edges 0.2 to 0.7 with TrackWidth 100 gives Y = 50. Depths 1000
     ''' to 1010 with step 0.5 and Inc 2 gives X = 40. Length is then sqrt(1600 + 2500), about 64.03,

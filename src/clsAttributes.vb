@@ -20,7 +20,7 @@
         End Get
     End Property
 
-    Public Property Item(ByVal key As Integer) As Object
+    Default Public Property Item(ByVal key As Integer) As Object
         Get
             If m_Properties.ContainsKey(key) Then
                 Return m_Properties(key)
@@ -32,7 +32,7 @@
         End Set
     End Property
 
-    Public Property Item(ByVal key As String) As Object
+    Default Public Property Item(ByVal key As String) As Object
         Get
             If m_Properties.ContainsKey(key) Then
                 Return m_Properties(key)

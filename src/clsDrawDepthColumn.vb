@@ -9,7 +9,7 @@ Imports System.Drawing.Drawing2D
         DrawBorders(Dest, StartY, Dest.Width, Track)
     End Sub
 
-    Public ReadOnly Property GridColumn(ByVal Column As Integer) As Double
+    Public ReadOnly Property GridColumn(ByVal Column As Integer) As Double Implements IDraw.GridColumn
         Get
             ' Always 0; this grid exposes no column positions.
             Return 0

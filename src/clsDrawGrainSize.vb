@@ -11,7 +11,7 @@ Imports System.Drawing.Drawing2D
         DrawGridGrainSize(Dest, StartY, Track)
     End Sub
 
-    Public ReadOnly Property GridColumn(ByVal Column As Integer) As Double
+    Public ReadOnly Property GridColumn(ByVal Column As Integer) As Double Implements IDraw.GridColumn
         Get
             Return 0
         End Get

@@ -102,7 +102,7 @@ Imports System.Drawing.Drawing2D
         DrawLinear(Dest, StartY, height, Track)
     End Sub
 
-    Public ReadOnly Property GridColumn(ByVal Column As Integer) As Double
+    Public ReadOnly Property GridColumn(ByVal Column As Integer) As Double Implements IDraw.GridColumn
         Get
             Return m_col
         End Get

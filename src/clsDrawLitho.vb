@@ -139,7 +139,7 @@ Imports System.Drawing.Drawing2D
 
     End Sub
 
-    Public ReadOnly Property GridColumn(ByVal Column As Integer) As Double
+    Public ReadOnly Property GridColumn(ByVal Column As Integer) As Double Implements IDraw.GridColumn
         Get
             Return cols(Column)
         End Get

@@ -25,7 +25,7 @@ Imports System.Drawing.Drawing2D
         objgraphics.Line(left + w, y, left + w, maxbottom)
     End Sub
 
-    Public ReadOnly Property GridColumn(ByVal Column As Integer) As Double
+    Public ReadOnly Property GridColumn(ByVal Column As Integer) As Double Implements IDraw.GridColumn
         Get
             Return m_Col
         End Get

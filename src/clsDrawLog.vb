@@ -95,7 +95,7 @@ Imports System.Drawing.Drawing2D
         Next
     End Sub
 
-    Public ReadOnly Property GridColumn(ByVal Column As Integer) As Double
+    Public ReadOnly Property GridColumn(ByVal Column As Integer) As Double Implements IDraw.GridColumn
         Get
             Return m_col
         End Get

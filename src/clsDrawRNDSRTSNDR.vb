@@ -9,7 +9,7 @@
         DrawGridRoundingSortingSneider(Dest, StartY, Track)
     End Sub
 
-    Public ReadOnly Property GridColumn(ByVal Column As Integer) As Double
+    Public ReadOnly Property GridColumn(ByVal Column As Integer) As Double Implements IDraw.GridColumn
         Get
             Return 0.0#
         End Get

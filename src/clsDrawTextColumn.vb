@@ -5,7 +5,7 @@
         DrawBorders(Dest, StartY, Dest.Width, Track)
     End Sub
 
-    Public ReadOnly Property GridColumn(ByVal Column As Integer) As Double
+    Public ReadOnly Property GridColumn(ByVal Column As Integer) As Double Implements IDraw.GridColumn
         Get
             Return 0.0#
         End Get

@@ -20,7 +20,7 @@
         End Get
     End Property
 
-    Public Overloads Property Item(ByVal key As Integer) As Object
+    Default Public Overloads Property Item(ByVal key As Integer) As Object
         Get
             If m_GrainSizeData.ContainsKey(key) Then
                 Return m_GrainSizeData(key)
@@ -33,7 +33,7 @@
         End Set
     End Property
 
-    Public Overloads Property Item(ByVal key As String) As Object
+    Default Public Overloads Property Item(ByVal key As String) As Object
         Get
             If m_GrainSizeData.ContainsKey(key) Then
                 Return m_GrainSizeData(key)

@@ -24,7 +24,7 @@ Public Class clsTextItem
     ''' A boxed Integer and a String are different Hashtable keys, so Item(1) and Item("1") are
     ''' separate entries. A missing key reads as Nothing.
     ''' </summary>
-    Public Property Item(ByVal key As Integer) As Object
+    Default Public Property Item(ByVal key As Integer) As Object
         Get
             Return m_TextItem(key)
         End Get
@@ -32,7 +32,7 @@ Public Class clsTextItem
             m_TextItem(key) = Value
         End Set
     End Property
-    Public Property Item(ByVal key As String) As Object
+    Default Public Property Item(ByVal key As String) As Object
         Get
             Return m_TextItem(key)
         End Get

@@ -42,7 +42,7 @@ Imports System.Text
 		GetStatus = m_Status
 	End Function
 	
-	Default Public Property DataValues(ByVal Index As Integer) As String
+	Public Property DataValues(ByVal Index As Integer) As String
 		Get
 			' Entries never set read back as an empty string, not Nothing.
 			If m_DataValues(Index) Is Nothing Then
@@ -279,7 +279,7 @@ Imports System.Text
 	''' An Integer key and a String key never match each other. A missing key reads as Nothing;
 	''' setting adds or replaces.
 	''' </summary>
-	Public Property item(ByVal key As Integer) As Object
+	Default Public Property item(ByVal key As Integer) As Object
 		Get
 			
 			If m_Objects.ContainsKey(key) Then
@@ -295,7 +295,7 @@ Imports System.Text
 		End Set
 	End Property
 	
-	Public Property item(ByVal key As String) As Object
+	Default Public Property item(ByVal key As String) As Object
 		Get
 			
 			If m_Objects.ContainsKey(key) Then
@@ -340,7 +340,7 @@ Imports System.Text
 	
 	Public ReadOnly Property GridColumn(ByVal Column As Integer) As Double
 		Get
-			GridColumn = m_Grid.Item(Column)
+			GridColumn = m_Grid.GridColumn(Column)
 		End Get
 	End Property
 	

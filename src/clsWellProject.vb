@@ -46,7 +46,7 @@ Public Class clsWellProject
     ''' Finds only entries stored under Integer keys. Add takes Strings only, so those come from
     ''' this setter. A missing key reads as Nothing.
     ''' </summary>
-    Public Property Item(ByVal key As Integer) As Object
+    Default Public Property Item(ByVal key As Integer) As Object
         Get
             If m_WellObjects.Contains(key) Then
                 Return m_WellObjects(key)
@@ -59,7 +59,7 @@ Public Class clsWellProject
         End Set
     End Property
 
-    Public Property Item(ByVal key As String) As Object
+    Default Public Property Item(ByVal key As String) As Object
         Get
             If m_WellObjects.Contains(key) Then
                 Return m_WellObjects(key)

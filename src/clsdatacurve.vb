@@ -329,6 +329,15 @@ Imports System.Text
         End Set
     End Property
     ''' <summary>
+    ''' Stores the number in Value only where the curve already has the depth, and says whether it
+    ''' did.
+    ''' </summary>
+    Public Function SetDataMD(ByVal Depth As Double, ByVal Value As String) As Boolean
+        If Not m_Data.ContainsKey(Key(Depth)) Then Return False
+        m_Data.Item(Key(Depth)) = CDbl(Value)
+        Return True
+    End Function
+    ''' <summary>
     ''' Keys are fixed-width strings, so the list's text order matches numeric order for depths from
     ''' 0 up to 99999.99. Rounding to two decimals absorbs floating-point drift: 0.1 + 0.2 gives
     ''' 0.30000000000000004, which becomes "00000.30".

@@ -70,7 +70,7 @@ Public Class frmFillGrainsize
         For i = StartIndex To StopIndex Step StepSize
 
             ' Depths with no record are skipped.
-            If m_Grainsize.Contains(i) Then
+            If m_Grainsize.ContainsDepth(i) Then
                 gs = m_Grainsize.Item(i)
                 gs.Item("Ugrnsz") = m_FillValue
                 gs.Item("Lgrnsz") = m_FillValue

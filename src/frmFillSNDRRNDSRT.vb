@@ -96,14 +96,14 @@ Public Class frmFillSNDRRNDSRT
             ' lngIdx counts steps from the start. With "Every 5 Intervals", steps 0, 5, 10 are
             ' filled and all others in range are cleared.
             If lngIdx Mod intIdxInc = 0 Then
-                If m_SNDRRDNSRT.Contains(dblIdx) Then
+                If m_SNDRRDNSRT.ContainsDepth(dblIdx) Then
                     clsData = DirectCast(m_SNDRRDNSRT.item(dblIdx), clsRNDSRTSNDRData)
                     clsData.Item("Round") = m_RNDFill
                     clsData.Item("Sort") = m_SRTFill
                     clsData.Item("Sneider") = m_SNDRFill
                 End If
             Else
-                If m_SNDRRDNSRT.Contains(dblIdx) Then
+                If m_SNDRRDNSRT.ContainsDepth(dblIdx) Then
                     clsData = DirectCast(m_SNDRRDNSRT.item(dblIdx), clsRNDSRTSNDRData)
                     clsData.Item("Round") = ""
                     clsData.Item("Sort") = ""

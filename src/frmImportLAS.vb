@@ -119,6 +119,22 @@ Public Class frmImportLAS
         DragMethod = ""
     End Sub
 
+    ''' <summary>
+    ''' A press in a list marks the drag direction; MouseMove starts the drag once the mouse
+    ''' leaves DragBounds, the system drag rectangle around the press point.
+    ''' </summary>
+    Private Sub lstGPVariables_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        If e.Button <> MouseButtons.Left Then Exit Sub
+        DragMethod = "1to2"
+        DragBounds = New Rectangle(New Point(e.X - SystemInformation.DragSize.Width \ 2, e.Y - SystemInformation.DragSize.Height \ 2), SystemInformation.DragSize)
+    End Sub
+
+    Private Sub lstLASVariables_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        If e.Button <> MouseButtons.Left Then Exit Sub
+        DragMethod = "2to1"
+        DragBounds = New Rectangle(New Point(e.X - SystemInformation.DragSize.Width \ 2, e.Y - SystemInformation.DragSize.Height \ 2), SystemInformation.DragSize)
+    End Sub
+
 
     Private Sub lstLASVariables_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles lstLASVariables.DragDrop
         Dim sourceArray As ListBox.SelectedObjectCollection

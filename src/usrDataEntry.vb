@@ -102,7 +102,7 @@ Public Class usrDataEntry
                     ' m_Inc 2 puts box 3 at 1000.5. Only depths where SetDataMD returns True are
                     ' written.
                     If Me.m_CurveData.SetDataMD((StartDepth + (TextBoxIndex - 1) * Me.m_StepSize / Me.m_Inc), o.Text) Then
-                        Me.m_CurveData(StartDepth + (TextBoxIndex - 1) * Me.m_StepSize / Me.m_Inc) = CType(o.Text, Double)
+                        Me.m_CurveData.Item(StartDepth + (TextBoxIndex - 1) * Me.m_StepSize / Me.m_Inc) = CType(o.Text, Double)
                     End If
                 End If
             End If
@@ -119,8 +119,8 @@ Public Class usrDataEntry
             If TypeOf o Is TextBox Then
                 TextBoxIndex = o.Tag
                 If TextBoxIndex > 0 Then
-                    If Me.m_CurveData.SetDataMD((StartDepth + (TextBoxIndex - 1) * Me.m_StepSize / Me.m_Inc), o.Text) Then
-                        o.Text = TextBoxText(CType(Me.m_CurveData((StartDepth + (TextBoxIndex - 1) * Me.m_StepSize / Me.m_Inc)), Double))
+                    If Me.m_CurveData.ContainsDepth(StartDepth + (TextBoxIndex - 1) * Me.m_StepSize / Me.m_Inc) Then
+                        o.Text = TextBoxText(CType(Me.m_CurveData.Item((StartDepth + (TextBoxIndex - 1) * Me.m_StepSize / Me.m_Inc)), Double))
                     End If
                 End If
             End If
