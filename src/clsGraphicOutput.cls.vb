@@ -256,7 +256,7 @@ Public Class clsGraphicOutput
         ' x1..x2, y1..y2 rectangle.
         objDrawingFont = New Font("times new roman", CSng(FontSize))
 
-        Me.m_OutputTo.DrawString(txt, objDrawingFont, b, objDrawingRect)
+        FillString(txt, objDrawingFont, b, objDrawingRect, StringFormat.GenericDefault)
         objDrawingFont.Dispose()
         b.Dispose()
 
@@ -459,9 +459,36 @@ Public Class clsGraphicOutput
         objDrawingFormat.LineAlignment = StringAlignment.Near
         objDrawingFormat.Trimming = StringTrimming.Word
 
-        Me.m_OutputTo.DrawString(txt, MyFont, objBrush, objDrawingRect, objDrawingFormat)
+        FillString(txt, MyFont, objBrush, objDrawingRect, objDrawingFormat)
         objBrush.Dispose()
         objDrawingFormat.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' Mono's libgdiplus places DrawString text in pixels whatever the page unit, so the text is
+    ''' filled as a path in page units instead, built a hundred times larger and scaled down.
+    ''' </summary>
+    Private Sub FillString(ByVal txt As String, ByVal MyFont As Font, ByVal objBrush As Brush, ByVal Rect As RectangleF, ByVal Format As StringFormat)
+        Dim TextPath As New GraphicsPath
+        Dim UnitsPerInch As Single
+
+        Select Case Me.m_OutputTo.PageUnit
+            Case GraphicsUnit.Inch
+                UnitsPerInch = 1
+            Case GraphicsUnit.Point
+                UnitsPerInch = 72
+            Case GraphicsUnit.Millimeter
+                UnitsPerInch = 25.4F
+            Case GraphicsUnit.Document
+                UnitsPerInch = 300
+            Case Else
+                UnitsPerInch = Me.m_OutputTo.DpiX
+        End Select
+        UnitsPerInch = UnitsPerInch / Me.m_OutputTo.PageScale
+        TextPath.AddString(txt, MyFont.FontFamily, CInt(MyFont.Style), MyFont.SizeInPoints / 72 * UnitsPerInch * 100, New RectangleF(0, 0, Rect.Width * 100, Rect.Height * 100), Format)
+        TextPath.Transform(New Matrix(0.01F, 0, 0, 0.01F, Rect.X, Rect.Y))
+        Me.m_OutputTo.FillPath(objBrush, TextPath)
+        TextPath.Dispose()
     End Sub
 
     Private Function cnvStringAlignment(ByVal txtAlign As HorizontalAlignment) As StringAlignment

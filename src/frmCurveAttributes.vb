@@ -2,7 +2,7 @@ Imports System.Drawing
 Imports System.Drawing.Drawing2D
 Public Class frmCurveAttributes
     Private Hatches(5) As Bitmap
-    Private Styles(5) As Bitmap
+    Private Styles(4) As Bitmap
     Private AttributesToEdit As clsAttributes
     Dim m_DataCurve As clsDataCurve
 

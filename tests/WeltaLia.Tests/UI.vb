@@ -1,0 +1,119 @@
+Imports System.Reflection
+
+''' <summary>
+''' Drives the program as a user would: the main window is the program's own default Form1,
+''' dialogs that a handler shows modally are answered from a timer while they show, and
+''' message boxes are recorded and answered.
+''' </summary>
+Friend Module UI
+
+    Public ReadOnly Messages As New List(Of String)
+    Public ReadOnly Answers As New Queue(Of DialogResult)
+    Private ReadOnly Pending As New List(Of KeyValuePair(Of Type, Action(Of Form)))
+    Private Watcher As Timer
+
+    ''' <summary>
+    ''' The program's main window, shown so that its Load has run.
+    ''' </summary>
+    Public Function MainForm() As Form1
+        Dim Main As Form1 = WeltaLia.My.MyProject.Forms.Form1
+        If Not Main.Visible Then Main.Show()
+        Application.DoEvents()
+        If Watcher Is Nothing Then
+            Watcher = New Timer With {.Interval = 40}
+            AddHandler Watcher.Tick, AddressOf Watch
+            Watcher.Start()
+        End If
+        Return Main
+    End Function
+
+    ''' <summary>
+    ''' Closes every window and forgets the default instances, so the next test starts anew.
+    ''' </summary>
+    Public Sub Reset()
+        For Each OpenForm As Form In Application.OpenForms.Cast(Of Form).ToList
+            OpenForm.Dispose()
+        Next
+        For Each Member As PropertyInfo In WeltaLia.My.MyProject.Forms.GetType.GetProperties
+            If Member.CanWrite Then Member.SetValue(WeltaLia.My.MyProject.Forms, Nothing, Nothing)
+        Next
+        Messages.Clear()
+        Answers.Clear()
+        Pending.Clear()
+    End Sub
+
+    ''' <summary>
+    ''' Act runs once on the first visible form of type T.
+    ''' </summary>
+    Public Sub OnShown(Of T As Form)(ByVal Act As Action(Of T))
+        Pending.Add(New KeyValuePair(Of Type, Action(Of Form))(GetType(T), Sub(F As Form) Act(CType(F, T))))
+    End Sub
+
+    Private Sub Watch(ByVal sender As Object, ByVal e As EventArgs)
+        For Each OpenForm As Form In Application.OpenForms.Cast(Of Form).ToList
+            If Not OpenForm.Visible Then Continue For
+            If OpenForm.GetType.Name = "MessageBoxForm" Then
+                Messages.Add(CStr(GetField(OpenForm, "msgbox_text")))
+                OpenForm.DialogResult = If(Answers.Count > 0, Answers.Dequeue, DialogResult.OK)
+                Exit Sub
+            End If
+            For Each Item In Pending.ToList
+                If Item.Key.IsInstanceOfType(OpenForm) Then
+                    Pending.Remove(Item)
+                    Item.Value.Invoke(OpenForm)
+                    Exit Sub
+                End If
+            Next
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Clicks a button even where mono's ShowDialog left its form disabled.
+    ''' </summary>
+    Public Sub Click(ByVal Target As Control)
+        CallMember(Target, "OnClick", EventArgs.Empty)
+        Application.DoEvents()
+    End Sub
+
+    Public Function CallMember(ByVal Target As Object, ByVal Name As String, ByVal ParamArray Args() As Object) As Object
+        Dim Found As MethodInfo = Nothing
+        Dim Kind As Type = Target.GetType
+        Do While Found Is Nothing AndAlso Kind IsNot Nothing
+            Found = Kind.GetMethods(BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly).FirstOrDefault(Function(M) M.Name = Name AndAlso M.GetParameters.Length = Args.Length)
+            Kind = Kind.BaseType
+        Loop
+        Return Found.Invoke(Target, Args)
+    End Function
+
+    ''' <summary>
+    ''' Runs a menu item's or button's Click handler as a click does.
+    ''' </summary>
+    Public Sub Choose(ByVal Handler As String)
+        CallMember(MainForm, Handler, MainForm, EventArgs.Empty)
+        Application.DoEvents()
+    End Sub
+
+    Public Function GetField(ByVal Target As Object, ByVal Name As String) As Object
+        Dim Kind As Type = Target.GetType
+        Do While Kind IsNot Nothing
+            Dim Found As FieldInfo = Kind.GetField(Name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly)
+            If Found IsNot Nothing Then Return Found.GetValue(Target)
+            Kind = Kind.BaseType
+        Loop
+        Return Nothing
+    End Function
+
+    Public Function DataPath(ByVal Name As String) As String
+        Return IO.Path.Combine(WeltaLia.My.MyProject.Application.Info.DirectoryPath, Name)
+    End Function
+
+    ''' <summary>
+    ''' A new empty folder for one test's files.
+    ''' </summary>
+    Public Function TempFolder() As String
+        Dim Folder As String = IO.Path.Combine(IO.Path.GetTempPath, "WeltaLiaTests", Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(Folder)
+        Return Folder
+    End Function
+
+End Module
