@@ -250,6 +250,8 @@ Partial Public Class Form1
             Loop
         Catch ex As Exception
             FileStrm.Close()
+            m_SaveLastFileName = False
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly)
             ErrorEvent(ex)
             Exit Sub
         End Try

@@ -35,4 +35,115 @@ Public Class FileTests
         Assert.Equal(3, Tracks.AllTrackItems.Count(Function(T) T IsNot Nothing))
     End Sub
 
+    Private Function Tracks(ByVal Main As Form1) As clsTrackObject
+        Return CType(UI.GetField(Main, "AllTracks"), clsTrackObject)
+    End Function
+
+    Private Sub Answer(ByVal Password As String)
+        UI.OnShown(Of frmPassword)(Sub(D)
+                                       D.txtPassword.Text = Password
+                                       UI.Click(D.btnOK)
+                                   End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Save as writes what File>Save as picks by extension; each file opens again as the same
+    ''' well, and a wrong password leaves the open well as it was.
+    ''' </summary>
+    <Fact>
+    Public Sub SaveAsEachFormatOpensAgain()
+        Dim Folder As String = UI.TempFolder
+        Dim Main As Form1 = NewWell(Folder, "well")
+        Dim MaxDepth, MinDepth As Double
+
+        For Each Name As String In {"copy.hzip", "copy.henc", "copy.HTGP"}
+            If Name.EndsWith("henc") Then Answer("secret")
+            UI.CallMember(Main, "SaveWell", IO.Path.Combine(Folder, Name))
+            Assert.True(IO.File.Exists(IO.Path.Combine(Folder, Name)), Name)
+        Next
+        For Each Name As String In {"copy.hzip", "copy.henc"}
+            Tracks(Main).MakeMyEndDepth(2300)
+            If Name.EndsWith("henc") Then Answer("secret")
+            UI.CallMember(Main, "OpenFile", IO.Path.Combine(Folder, Name))
+            Tracks(Main).FindDepthLimits(MinDepth, MaxDepth)
+            Assert.Equal(2200.0, MaxDepth)
+        Next
+
+        Tracks(Main).MakeMyEndDepth(2300)
+        Answer("wrong")
+        UI.CallMember(Main, "OpenFile", IO.Path.Combine(Folder, "copy.henc"))
+        Tracks(Main).FindDepthLimits(MinDepth, MaxDepth)
+        Assert.Equal(2300.0, MaxDepth)
+        Assert.NotEmpty(UI.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub SaveWritesTheOpenWellToItsFile()
+        Dim Folder As String = UI.TempFolder
+        Dim Main As Form1 = NewWell(Folder, "well")
+        Dim MaxDepth, MinDepth As Double
+
+        Tracks(Main).MakeMyEndDepth(2300)
+        UI.Choose("SaveToolStripMenuItem_Click")
+        UI.Reset()
+        Main = UI.MainForm
+        UI.CallMember(Main, "OpenFile", IO.Path.Combine(Folder, "well.hbin"))
+        Tracks(Main).FindDepthLimits(MinDepth, MaxDepth)
+        Assert.Equal(2300.0, MaxDepth)
+    End Sub
+
+    ''' <summary>
+    ''' A folder backed up (Save as .HBK) comes back through Open .HBK into another folder.
+    ''' </summary>
+    <Fact>
+    Public Sub BackupOfAFolderIsRestored()
+        Dim Folder As String = UI.TempFolder
+        Dim Restored As String = UI.TempFolder
+        Dim Main As Form1 = NewWell(Folder, "well")
+
+        ModBackups.CreateBackup(IO.Path.Combine(Folder, "save.HBK"), Folder)
+        ModBackups.RetrieveBackup(IO.Path.Combine(Folder, "save.HBK"), Restored)
+        Assert.Equal(IO.File.ReadAllBytes(IO.Path.Combine(Folder, "well.hbin")), IO.File.ReadAllBytes(IO.Path.Combine(Restored, "well.hbin")))
+    End Sub
+
+    <Fact>
+    Public Sub ClosingTheWindowSavesTheOpenWell()
+        Dim Folder As String = UI.TempFolder
+        Dim Main As Form1 = NewWell(Folder, "well")
+        Dim MaxDepth, MinDepth As Double
+
+        Tracks(Main).MakeMyEndDepth(2300)
+        Main.Close()
+        UI.Reset()
+        Main = UI.MainForm
+        UI.CallMember(Main, "OpenFile", IO.Path.Combine(Folder, "well.hbin"))
+        Tracks(Main).FindDepthLimits(MinDepth, MaxDepth)
+        Assert.Equal(2300.0, MaxDepth)
+    End Sub
+
+    ''' <summary>
+    ''' Every 3000 ticks of tmrTimerout a saved well is saved again and an unsaved one asks.
+    ''' </summary>
+    <Fact>
+    Public Sub AutosaveSavesAWellAndPromptsForANewOne()
+        Dim Main As Form1 = UI.MainForm
+        Dim Folder As String = UI.TempFolder
+        Dim WellFile As String
+
+        UI.Answers.Enqueue(DialogResult.Cancel)
+        For Tick As Integer = 1 To 3000
+            UI.CallMember(Main, "tmrTimerout_Tick", Main, EventArgs.Empty)
+        Next
+        Assert.Contains("It is time to save your new file", UI.Messages)
+
+        Main = NewWell(Folder, "well")
+        WellFile = IO.Path.Combine(Folder, "well.hbin")
+        IO.File.Delete(WellFile)
+        IO.File.WriteAllText(WellFile, "")
+        For Tick As Integer = 1 To 3000
+            UI.CallMember(Main, "tmrTimerout_Tick", Main, EventArgs.Empty)
+        Next
+        Assert.True(New IO.FileInfo(WellFile).Length > 0)
+    End Sub
+
 End Class

@@ -10,7 +10,7 @@ Friend Module UI
     Public ReadOnly Messages As New List(Of String)
     Public ReadOnly Answers As New Queue(Of DialogResult)
     Private ReadOnly Pending As New List(Of KeyValuePair(Of Type, Action(Of Form)))
-    Private Watcher As Timer
+    <ThreadStatic> Private Watcher As Timer
 
     ''' <summary>
     ''' The program's main window, shown so that its Load has run.
@@ -20,6 +20,7 @@ Friend Module UI
         If Not Main.Visible Then Main.Show()
         Application.DoEvents()
         If Watcher Is Nothing Then
+            CallMember(WeltaLia.My.MyProject.Application, "MyApplication_Startup", Nothing, Nothing)
             Watcher = New Timer With {.Interval = 40}
             AddHandler Watcher.Tick, AddressOf Watch
             Watcher.Start()
