@@ -47,11 +47,12 @@ Module ModRenderDataRoutines
         End If
     End Sub
     ''' <summary>
-    ''' Draws a numeric curve, PlotFreq points to each depth step, across the track by the scale
-    ''' range that holds each depth, linear or logarithmic as "Scaling" says. PlotType 2 draws
-    ''' blocks, any other type point to point. A null value (-999.25) or a depth outside every scale
-    ''' range breaks the curve. Wrap redraws the curve one track width over, PlotAnnotation fills
-    ''' the curve's annotations, and each scale range starts with its high and low values.
+    ''' Draws a numeric curve, PlotFreq points to each depth step, each point the curve's PlotWhich
+    ''' value over its part of the step (ExportNumber), placed across the track by the scale range
+    ''' that holds the depth, linear or logarithmic as "Scaling" says. PlotType 2 draws blocks, any
+    ''' other type point to point; points without a value (-999.25) or a scale are left out. Wrap
+    ''' redraws the curve one track width over, PlotAnnotation fills the curve's annotations, and
+    ''' each scale range starts with its high and low values.
     ''' </summary>
     Public Sub RenderData(ByVal objgraphics As IGraphicsObject, ByVal FromDepth As Double, ByVal EndDepth As Double, ByVal inc As Double, ByVal y As Double, ByVal dy As Double, ByVal DataToRender As clsDataCurve)
         Dim Attributes As clsAttributes = DataToRender.CurveAttributes
@@ -85,10 +86,13 @@ Module ModRenderDataRoutines
 
         DataToRender.Track.FindDepthLimits(Top, Bottom)
         CurY = y
-        For CurDepth = FromDepth To Top Step inc / PlotFreq
+        ' Depths are counted from FromDepth rather than summed, so 0.1 steps do not drift below
+        ' a scale range's start.
+        For Point As Integer = 0 To CInt(Fix((Top - FromDepth) / inc * PlotFreq + 0.001))
+            CurDepth = Math.Round(FromDepth + Point * inc / PlotFreq, 6)
             ThisScale = DataToRender.Scales.ScaleAtDepth(CurDepth)
             Value = -999.25
-            If DataToRender(CurDepth) And ThisScale IsNot Nothing Then Value = CDbl(DataToRender.Item(CurDepth))
+            If ThisScale IsNot Nothing Then Value = DataToRender.ExportNumber(CurDepth, CurDepth + inc / PlotFreq - 0.1 * inc)
             If Value > -999 Then
                 Curve.AddPoint(DataToRender.Scaling.CalcScale(Left, Width, UnitWidth, ThisScale.ScaleHigh, ThisScale.ScaleLow, Value), CurY)
                 If ThisScale.IsScaleFromDepth(CurDepth) Then
@@ -105,25 +109,18 @@ Module ModRenderDataRoutines
                         Annotations.Add(Annotation.Key, Annotation)
                     End If
                 End If
-            Else
-                PlotCurve(objgraphics, Curve, Wrap, Width, Annotations, DataToRender)
             End If
             If CurY > RecWt Then Exit For
             CurY += dy / PlotFreq
-        Next CurDepth
-        PlotCurve(objgraphics, Curve, Wrap, Width, Annotations, DataToRender)
-        DataToRender.LastDepthRendered = CurDepth
-        DataToRender.LastYRendered = CurY
-    End Sub
-    ''' <summary>
-    ''' Draws the points gathered so far, the wrap and the annotations first, since Plot empties
-    ''' the points. The curve's band becomes one of the regions a click selects it by.
-    ''' </summary>
-    Private Sub PlotCurve(ByVal objgraphics As IGraphicsObject, ByVal Curve As IPlotType, ByVal Wrap As Boolean, ByVal Width As Double, ByVal Annotations As Hashtable, ByVal DataToRender As clsDataCurve)
+        Next Point
+        ' The wrap and the annotations go first, since Plot empties the points. The curve's band
+        ' becomes the region a click selects it by.
         If Wrap Then Curve.WrapCurve(objgraphics, Width)
         Curve.PlotAnnotations(objgraphics, Annotations)
         Curve.Plot(objgraphics)
         If Curve.GetCurveRegion IsNot Nothing Then DataToRender.AddRegion(Curve.GetCurveRegion)
+        DataToRender.LastDepthRendered = CurDepth
+        DataToRender.LastYRendered = CurY
     End Sub
     Public Sub RenderLithoData(ByVal objgraphics As IGraphicsObject, ByVal FromDepth As Double, ByVal EndDepth As Double, ByVal inc As Double, ByVal y As Double, ByVal dy As Double, ByVal DataToRender As clsDataCurve)
         Dim ThisLithoData As clsLithoData = Nothing

@@ -148,6 +148,9 @@ Public Class frmMultipleEdits
     End Sub
 
     Private Sub ScrlData_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ScrlData.ValueChanged
+        ' Mono raises ValueChanged already when InitializeComponent sets Minimum, before any tracks
+        ' are given.
+        If m_Tracks Is Nothing Then Exit Sub
         UpdateScreen(ScrlData.Value / 100)
         UpdateLog()
     End Sub

@@ -5,26 +5,11 @@ Public Class FileTests
         UI.Reset()
     End Sub
 
-    ''' <summary>
-    ''' File>New through frmGetTemplate, as Form1 runs it.
-    ''' </summary>
-    Private Function NewWell(ByVal Folder As String, ByVal Name As String) As Form1
-        Dim Main As Form1 = UI.MainForm
-        UI.OnShown(Of frmGetTemplate)(Sub(D)
-                                          D.txtTemplate.Text = UI.DataPath("Templates/Batch.HTGP")
-                                          D.txtStartDepth.Text = "2000"
-                                          D.txtEndDepth.Text = "2200"
-                                          D.txtProjectFile.Text = IO.Path.Combine(Folder, Name)
-                                          UI.Click(D.btnOK)
-                                      End Sub)
-        UI.Choose("NewToolStripMenuItem_Click")
-        Return Main
-    End Function
 
     <Fact>
     Public Sub NewWellTakesTheTemplatesTracksOverTheChosenDepths()
         Dim Folder As String = UI.TempFolder
-        Dim Main As Form1 = NewWell(Folder, "well")
+        Dim Main As Form1 = UI.NewWell(Folder)
         Dim MaxDepth, MinDepth As Double
         Dim Tracks As clsTrackObject = CType(UI.GetField(Main, "AllTracks"), clsTrackObject)
 
@@ -35,9 +20,6 @@ Public Class FileTests
         Assert.Equal(3, Tracks.AllTrackItems.Count(Function(T) T IsNot Nothing))
     End Sub
 
-    Private Function Tracks(ByVal Main As Form1) As clsTrackObject
-        Return CType(UI.GetField(Main, "AllTracks"), clsTrackObject)
-    End Function
 
     Private Sub Answer(ByVal Password As String)
         UI.OnShown(Of frmPassword)(Sub(D)
@@ -53,7 +35,7 @@ Public Class FileTests
     <Fact>
     Public Sub SaveAsEachFormatOpensAgain()
         Dim Folder As String = UI.TempFolder
-        Dim Main As Form1 = NewWell(Folder, "well")
+        Dim Main As Form1 = UI.NewWell(Folder)
         Dim MaxDepth, MinDepth As Double
 
         For Each Name As String In {"copy.hzip", "copy.henc", "copy.HTGP"}
@@ -62,17 +44,17 @@ Public Class FileTests
             Assert.True(IO.File.Exists(IO.Path.Combine(Folder, Name)), Name)
         Next
         For Each Name As String In {"copy.hzip", "copy.henc"}
-            Tracks(Main).MakeMyEndDepth(2300)
+            UI.Tracks.MakeMyEndDepth(2300)
             If Name.EndsWith("henc") Then Answer("secret")
             UI.CallMember(Main, "OpenFile", IO.Path.Combine(Folder, Name))
-            Tracks(Main).FindDepthLimits(MinDepth, MaxDepth)
+            UI.Tracks.FindDepthLimits(MinDepth, MaxDepth)
             Assert.Equal(2200.0, MaxDepth)
         Next
 
-        Tracks(Main).MakeMyEndDepth(2300)
+        UI.Tracks.MakeMyEndDepth(2300)
         Answer("wrong")
         UI.CallMember(Main, "OpenFile", IO.Path.Combine(Folder, "copy.henc"))
-        Tracks(Main).FindDepthLimits(MinDepth, MaxDepth)
+        UI.Tracks.FindDepthLimits(MinDepth, MaxDepth)
         Assert.Equal(2300.0, MaxDepth)
         Assert.NotEmpty(UI.Messages)
     End Sub
@@ -80,15 +62,15 @@ Public Class FileTests
     <Fact>
     Public Sub SaveWritesTheOpenWellToItsFile()
         Dim Folder As String = UI.TempFolder
-        Dim Main As Form1 = NewWell(Folder, "well")
+        Dim Main As Form1 = UI.NewWell(Folder)
         Dim MaxDepth, MinDepth As Double
 
-        Tracks(Main).MakeMyEndDepth(2300)
+        UI.Tracks.MakeMyEndDepth(2300)
         UI.Choose("SaveToolStripMenuItem_Click")
         UI.Reset()
         Main = UI.MainForm
         UI.CallMember(Main, "OpenFile", IO.Path.Combine(Folder, "well.hbin"))
-        Tracks(Main).FindDepthLimits(MinDepth, MaxDepth)
+        UI.Tracks.FindDepthLimits(MinDepth, MaxDepth)
         Assert.Equal(2300.0, MaxDepth)
     End Sub
 
@@ -99,7 +81,7 @@ Public Class FileTests
     Public Sub BackupOfAFolderIsRestored()
         Dim Folder As String = UI.TempFolder
         Dim Restored As String = UI.TempFolder
-        Dim Main As Form1 = NewWell(Folder, "well")
+        Dim Main As Form1 = UI.NewWell(Folder)
 
         ModBackups.CreateBackup(IO.Path.Combine(Folder, "save.HBK"), Folder)
         ModBackups.RetrieveBackup(IO.Path.Combine(Folder, "save.HBK"), Restored)
@@ -109,15 +91,15 @@ Public Class FileTests
     <Fact>
     Public Sub ClosingTheWindowSavesTheOpenWell()
         Dim Folder As String = UI.TempFolder
-        Dim Main As Form1 = NewWell(Folder, "well")
+        Dim Main As Form1 = UI.NewWell(Folder)
         Dim MaxDepth, MinDepth As Double
 
-        Tracks(Main).MakeMyEndDepth(2300)
+        UI.Tracks.MakeMyEndDepth(2300)
         Main.Close()
         UI.Reset()
         Main = UI.MainForm
         UI.CallMember(Main, "OpenFile", IO.Path.Combine(Folder, "well.hbin"))
-        Tracks(Main).FindDepthLimits(MinDepth, MaxDepth)
+        UI.Tracks.FindDepthLimits(MinDepth, MaxDepth)
         Assert.Equal(2300.0, MaxDepth)
     End Sub
 
@@ -136,7 +118,7 @@ Public Class FileTests
         Next
         Assert.Contains("It is time to save your new file", UI.Messages)
 
-        Main = NewWell(Folder, "well")
+        Main = UI.NewWell(Folder)
         WellFile = IO.Path.Combine(Folder, "well.hbin")
         IO.File.Delete(WellFile)
         IO.File.WriteAllText(WellFile, "")

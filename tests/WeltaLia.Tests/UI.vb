@@ -44,6 +44,55 @@ Friend Module UI
     End Sub
 
     ''' <summary>
+    ''' File>New through frmGetTemplate from the shipped Batch template, 2000 to 2200, saved as
+    ''' well.hbin in Folder.
+    ''' </summary>
+    Public Function NewWell(ByVal Folder As String) As Form1
+        Dim Main As Form1 = MainForm()
+        OnShown(Of frmGetTemplate)(Sub(D)
+                                       D.txtTemplate.Text = DataPath("Templates/Batch.HTGP")
+                                       D.txtStartDepth.Text = "2000"
+                                       D.txtEndDepth.Text = "2200"
+                                       D.txtProjectFile.Text = IO.Path.Combine(Folder, "well")
+                                       Click(D.btnOK)
+                                   End Sub)
+        Choose("NewToolStripMenuItem_Click")
+        Return Main
+    End Function
+
+    ''' <summary>
+    ''' The open well's tracks.
+    ''' </summary>
+    Public Function Tracks() As clsTrackObject
+        Return CType(GetField(MainForm, "AllTracks"), clsTrackObject)
+    End Function
+
+    Public Function Curve(ByVal Name As String) As clsDataCurve
+        Return Tracks.AllDataCurves.First(Function(C) C IsNot Nothing AndAlso C.DataName = Name)
+    End Function
+
+    Public Function Track(ByVal Name As String) As clsTrackItem
+        Return Tracks.AllTrackItems.First(Function(T) T IsNot Nothing AndAlso T.Name = Name)
+    End Function
+
+    ''' <summary>
+    ''' The tracks drawn onto a bitmap as the plot draws them, from StartDepth at the left edge.
+    ''' </summary>
+    Public Function Plot(ByVal StartDepth As Double) As Bitmap
+        Dim Picture As New Bitmap(1200, 700)
+        Dim Output As New clsGraphicOutput(Graphics.FromImage(Picture))
+        Output.Clear()
+        Output.Scale = 100
+        Output.DrawingUnits = GraphicsUnit.Inch
+        Tracks.Item("Rndr_startdepth") = StartDepth
+        Tracks.Item("Rndr_stopdepth") = StartDepth + 50
+        Tracks.Item("Rndr_Scale") = 100
+        Tracks.Item("Rndr_Trans_Y") = 0
+        Tracks.Render(Output, 0)
+        Return Picture
+    End Function
+
+    ''' <summary>
     ''' Act runs once on the first visible form of type T.
     ''' </summary>
     Public Sub OnShown(Of T As Form)(ByVal Act As Action(Of T))
