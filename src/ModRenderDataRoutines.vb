@@ -52,7 +52,8 @@ Module ModRenderDataRoutines
     ''' that holds the depth, linear or logarithmic as "Scaling" says. PlotType 2 draws blocks, any
     ''' other type point to point; points without a value (-999.25) or a scale are left out. Wrap
     ''' redraws the curve one track width over, PlotAnnotation fills the curve's annotations, and
-    ''' each scale range starts with its high and low values.
+    ''' each scale range starts with its high and low values. On a lithology track the points also
+    ''' make the section that RenderLithoData fills with the rocks above and below the curve.
     ''' </summary>
     Public Sub RenderData(ByVal objgraphics As IGraphicsObject, ByVal FromDepth As Double, ByVal EndDepth As Double, ByVal inc As Double, ByVal y As Double, ByVal dy As Double, ByVal DataToRender As clsDataCurve)
         Dim Attributes As clsAttributes = DataToRender.CurveAttributes
@@ -63,6 +64,7 @@ Module ModRenderDataRoutines
         Dim Annotations As New Hashtable
         Dim Annotation As clsAnnotationItem
         Dim ThisScale As clsScaleItem
+        Dim Section As clsCurveSection = Nothing
         Dim Curve As IPlotType
         Dim PlotFreq As Integer
         Dim Wrap As Boolean
@@ -84,6 +86,14 @@ Module ModRenderDataRoutines
             .HatchStyle = GetHatchBrushByIndex(CInt(Attributes.Item("HatchStyle")))
         End With
 
+        If TypeOf DataToRender.Track.Grid Is clsDrawLitho Then
+            Section = New clsCurveSection
+            Section.DataName = DataToRender.DataName
+            Section.HotSectionUpper = 0.25
+            Section.HotSectionLower = 0.25
+            AddToTVDnames(DataToRender.DataName)
+        End If
+
         DataToRender.Track.FindDepthLimits(Top, Bottom)
         CurY = y
         ' Depths are counted from FromDepth rather than summed, so 0.1 steps do not drift below
@@ -95,6 +105,7 @@ Module ModRenderDataRoutines
             If ThisScale IsNot Nothing Then Value = DataToRender.ExportNumber(CurDepth, CurDepth + inc / PlotFreq - 0.1 * inc)
             If Value > -999 Then
                 Curve.AddPoint(DataToRender.Scaling.CalcScale(Left, Width, UnitWidth, ThisScale.ScaleHigh, ThisScale.ScaleLow, Value), CurY)
+                If Section IsNot Nothing Then Section.AddDataPoint(CurDepth, CurY, DataToRender.Scaling.CalcScale(Left, Width, UnitWidth, ThisScale.ScaleHigh, ThisScale.ScaleLow, Value), "", "")
                 If ThisScale.IsScaleFromDepth(CurDepth) Then
                     objgraphics.DrawString(CurY, Left, CurY + StringWidth(ThisScale.ScaleHigh.ToString, 7) + 0.1, Left + 0.2, ThisScale.ScaleHigh.ToString, 7)
                     objgraphics.DrawString(CurY, Left + Width - 0.2, CurY + StringWidth(ThisScale.ScaleLow.ToString, 7) + 0.1, Left + Width, ThisScale.ScaleLow.ToString, 7)
@@ -119,6 +130,7 @@ Module ModRenderDataRoutines
         Curve.PlotAnnotations(objgraphics, Annotations)
         Curve.Plot(objgraphics)
         If Curve.GetCurveRegion IsNot Nothing Then DataToRender.AddRegion(Curve.GetCurveRegion)
+        If Section IsNot Nothing Then AddSection(Section)
         DataToRender.LastDepthRendered = CurDepth
         DataToRender.LastYRendered = CurY
     End Sub
