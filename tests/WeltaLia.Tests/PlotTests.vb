@@ -42,4 +42,114 @@ Public Class PlotTests
         Assert.False(HasColor(Picture, 4.0, Left + Width * 0.8, Color.Red))
     End Sub
 
+    ''' <summary>
+    ''' Sandstone chosen from Symbols>Lithology is painted by a click above the TVD line
+    ''' and by a drag below it; the record of each depth keeps the rock of its half, and the plot
+    ''' fills the band with it.
+    ''' </summary>
+    <Fact>
+    Public Sub LithologyIsPaintedByClickAndDragAlongTheCurve()
+        Dim Main As Form1 = UI.NewWell(UI.TempFolder, "Data/Full.HTGP")
+        Dim Line As Double = CDbl(UI.Track("LITHO")("Left")) + 1
+        For Depth As Integer = 2000 To 2030
+            UI.Curve("TVD").Item(Depth) = 1050.0
+        Next
+        UI.Repaint()
+        CType(Main.LithologyToolStripMenuItem.DropDownItems(2), ToolStripMenuItem).PerformClick()
+
+        UI.Mouse("Down", 2003.5, Line - 0.1)
+        UI.Mouse("Up", 2003.5, Line - 0.1)
+        UI.Mouse("Down", 2005.5, Line + 0.1)
+        For Depth As Double = 2005.8 To 2008.5 Step 0.3
+            UI.Mouse("Move", Depth, Line + 0.1)
+        Next
+        UI.Mouse("Up", 2008.5, Line + 0.1)
+
+        Dim Litho As clsDataCurve = UI.Curve("Lithology")
+        Assert.Equal("Sandstone", CStr(Litho.Item(2003)("ULitho")))
+        Assert.Null(Litho.Item(2003)("LLitho"))
+        Assert.Equal("Sandstone", CStr(Litho.Item(2007)("LLitho")))
+        Assert.NotEqual("Sandstone", CStr(Litho.Item(2010)("LLitho")))
+        Assert.True(HasColor(UI.Plot(2000), 2.5 * 0.25, Line - 0.12, Color.Yellow))
+    End Sub
+
+    ''' <summary>
+    ''' The other symbol families, chosen from their Symbols menus, are clicked into their fields:
+    ''' accessories, stringers, fossils, oil stain and porosity along the lithology curve, rounding,
+    ''' sorting and Sneider index in the thirds of their track, and the porosity and grain size
+    ''' tracks by position.
+    ''' </summary>
+    <Fact>
+    Public Sub EachSymbolFamilyIsClickedIntoItsField()
+        Dim Main As Form1 = UI.NewWell(UI.TempFolder, "Data/Full.HTGP")
+        Dim Line As Double = CDbl(UI.Track("LITHO")("Left")) + 1
+        Dim Srt As Double = CDbl(UI.Track("SRT")("Left"))
+        For Depth As Integer = 2000 To 2030
+            UI.Curve("TVD").Item(Depth) = 1050.0
+        Next
+        UI.Repaint()
+
+        Dim Clicks As New List(Of Tuple(Of ToolStripMenuItem, Double, Double)) From {
+            Tuple.Create(Main.AccessoryToolStripMenuItem, 2002.5, Line - 0.1),
+            Tuple.Create(Main.StringerTextureToolStripMenuItem2, 2003.5, Line + 0.1),
+            Tuple.Create(Main.FossilsToolStripMenuItem, 2004.5, Line - 0.1),
+            Tuple.Create(Main.mnuOilstainToolStripMenuItem, 2005.5, Line - 0.1),
+            Tuple.Create(Main.mnuPorosityToolStripMenuItem, 2006.5, Line - 0.1),
+            Tuple.Create(Main.mnuRoundingToolStripMenuItem, 2002.5, Srt + 0.2),
+            Tuple.Create(Main.mnuSortingToolStripMenuItem, 2003.5, Srt + 0.7),
+            Tuple.Create(Main.mnuSneiderRockIndexToolStripMenuItem, 2004.5, Srt + 1.2)}
+        For Each Pick In Clicks
+            CType(Pick.Item1.DropDownItems(0), ToolStripMenuItem).PerformClick()
+            UI.Mouse("Down", Pick.Item2, Pick.Item3)
+            UI.Mouse("Up", Pick.Item2, Pick.Item3)
+        Next
+        UI.Mouse("Down", 2002.5, CDbl(UI.Track("POR")("Left")) + 0.3)
+        UI.Mouse("Down", 2003.5, CDbl(UI.Track("GRAIN")("Left")) + 0.5)
+
+        Dim Litho As clsDataCurve = UI.Curve("Lithology")
+        Assert.Equal("anhy", CStr(Litho.Item(2002)("Uac1")))
+        Assert.Equal("anhys", CStr(Litho.Item(2003)("Lac1")))
+        Assert.Equal("amph", CStr(Litho.Item(2004)("Uac1")))
+        Assert.Equal("dead", CStr(Litho.Item(2005)("OS")))
+        Assert.Equal("ig", CStr(Litho.Item(2006)("POR")))
+        Dim Srts As clsDataCurve = UI.Track("SRT").GetAllDataCurves(0)
+        Assert.Equal("Rounded", CStr(CType(Srts.Item(2002), clsRNDSRTSNDRData)("Round")))
+        Assert.Equal("Well", CStr(CType(Srts.Item(2003), clsRNDSRTSNDRData)("Sort")))
+        Assert.Equal("IA", CStr(CType(Srts.Item(2004), clsRNDSRTSNDRData)("Sneider")))
+        Assert.Equal("8", CStr(CType(UI.Curve("PercentPorosity").Item(2002), clsPercentPorosityData)("UPerPor")))
+        Assert.Equal("8", CStr(CType(UI.Curve("GrainSize").Item(2003), clsGrainSizeData)("Ugrnsz")))
+    End Sub
+
+    ''' <summary>
+    ''' Right-clicking the depth column offers its marks: a core (frmEnterCore) writes recovered
+    ''' and lost blocks into the left side, a DST (frmEnterDepthRange) into the right side.
+    ''' </summary>
+    <Fact>
+    Public Sub CoreAndDSTAreMarkedInTheDepthColumn()
+        Dim Main As Form1 = UI.NewWell(UI.TempFolder, "Data/Full.HTGP")
+        Dim Left As Double = CDbl(UI.Track("Depth")("Left"))
+        UI.Repaint()
+
+        UI.Mouse("Down", 2003.5, Left + 0.2, MouseButtons.Right)
+        UI.OnShown(Of frmEnterCore)(Sub(D)
+                                        D.txtFromDepth.Text = "2003"
+                                        D.txtEndDepth.Text = "2006"
+                                        D.txtRecovered.Text = "2"
+                                        UI.Click(D.btnOK)
+                                    End Sub)
+        Main.LeftSideDepthContextMenu.Items.Cast(Of ToolStripItem).First(Function(I) I.Text = "Core").PerformClick()
+        UI.Mouse("Down", 2010.5, Left + 0.6, MouseButtons.Right)
+        UI.OnShown(Of frmEnterDepthRange)(Sub(D)
+                                              D.txtStartDepth.Text = "2010"
+                                              D.txtStopDepth.Text = "2012"
+                                              UI.Click(D.btnOK)
+                                          End Sub)
+        Main.RightSideDepthContextMenu.Items.Cast(Of ToolStripItem).First(Function(I) I.Text = "DST").PerformClick()
+
+        Dim Depths As clsDataCurve = UI.Track("Depth").GetAllDataCurves(0)
+        Assert.Equal("CO1111111111", CStr(CType(Depths.Item(2003), clsDepthData).Item("Depth_LS")))
+        Assert.Equal("CO2222222223", CStr(CType(Depths.Item(2005), clsDepthData).Item("Depth_LS")))
+        Assert.Equal("D1222222222", CStr(CType(Depths.Item(2010), clsDepthData).Item("Depth_RS")))
+    End Sub
+
 End Class

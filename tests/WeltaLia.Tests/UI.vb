@@ -44,13 +44,13 @@ Friend Module UI
     End Sub
 
     ''' <summary>
-    ''' File>New through frmGetTemplate from the shipped Batch template, 2000 to 2200, saved as
-    ''' well.hbin in Folder.
+    ''' File>New through frmGetTemplate from a template (the shipped Batch one, or Data/Full.HTGP
+    ''' with every kind of track), 2000 to 2200, saved as well.hbin in Folder.
     ''' </summary>
-    Public Function NewWell(ByVal Folder As String) As Form1
+    Public Function NewWell(ByVal Folder As String, Optional ByVal Template As String = "Templates/Batch.HTGP") As Form1
         Dim Main As Form1 = MainForm()
         OnShown(Of frmGetTemplate)(Sub(D)
-                                       D.txtTemplate.Text = DataPath("Templates/Batch.HTGP")
+                                       D.txtTemplate.Text = DataPath(Template)
                                        D.txtStartDepth.Text = "2000"
                                        D.txtEndDepth.Text = "2200"
                                        D.txtProjectFile.Text = IO.Path.Combine(Folder, "well")
@@ -91,6 +91,36 @@ Friend Module UI
         Tracks.Render(Output, 0)
         Return Picture
     End Function
+
+    ''' <summary>
+    ''' A mouse event on the plot at a depth and at a position across the tracks (inches from the
+    ''' top of the plot), through Form1's PictureBox1 handlers: "Down", "Move" or "Up".
+    ''' </summary>
+    Public Sub Mouse(ByVal Kind As String, ByVal Depth As Double, ByVal Across As Double, Optional ByVal Button As MouseButtons = MouseButtons.Left)
+        Dim Main As Form1 = MainForm()
+        Dim Dpi As Double = CDbl(GetField(Main, "DPIy"))
+        Dim Zoom As Double = Val(Main.txtZoom.Text) / 100
+        Dim Unit As Double = CDbl(Tracks.AllTrackItems(0)("UnitHeight"))
+        Dim X As Integer = CInt((Depth / Tracks.StepSize - Main.HScrollBar1.Value) * Dpi * Unit * Zoom)
+        Dim Y As Integer = CInt((Across - Main.VScrollBar1.Value * 0.1) * Dpi * Zoom)
+        If Y < 0 Or Y > Main.PictureBox1.Height Then
+            ' Scrolled as a user scrolls to reach a track below the window.
+            Main.VScrollBar1.Value = CInt(Fix((Across - 0.5) * 10))
+            Repaint()
+            Y = CInt((Across - Main.VScrollBar1.Value * 0.1) * Dpi * Zoom)
+        End If
+        CallMember(Main, "PictureBox1_Mouse" & Kind, Main.PictureBox1, New MouseEventArgs(Button, 1, X, Y, 0))
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>
+    ''' Paints the plot now, as the window does; lithology sections come from this paint.
+    ''' </summary>
+    Public Sub Repaint()
+        MainForm.UpdateScreen()
+        MainForm.PictureBox1.Refresh()
+        Application.DoEvents()
+    End Sub
 
     ''' <summary>
     ''' Act runs once on the first visible form of type T.
