@@ -135,15 +135,18 @@ Imports System.Drawing.Drawing2D
     End Property
 
     ''' <summary>
-    ''' Draws the arrow as frmArrowProperties previews it: a line with an arrow cap, the pen
-    ''' ArrowThickness hundredths of an inch wide. Depth runs along X from StartY at Inc per
-    ''' StepSize, and the edges across the track from LeftMargin. The rotated rectangle around the
-    ''' line becomes the region that ArrowAtMouse tests.
+    ''' Draws the arrow as frmArrowProperties previews it: a shaft ArrowThickness hundredths of an
+    ''' inch wide and a head ArrowWidth shaft widths wide and ArrowHeight long, filled or outlined.
+    ''' The shapes are drawn as polygons, which mono's libgdiplus draws where it drops line caps.
+    ''' Depth runs along X from StartY at Inc per StepSize, and the edges across the track from
+    ''' LeftMargin. The rotated rectangle around the line becomes the region that ArrowAtMouse
+    ''' tests.
     ''' </summary>
     Public Sub DrawArrow(ByVal g As Graphics, ByVal StartDepth As Double, ByVal LeftMargin As Double, ByVal TrackWidth As Double, ByVal StepSize As Double, ByVal Inc As Double, ByVal StartY As Double)
-        Dim arPen As Pen = New Pen(m_ArrowColor, CSng(m_ArrowThick) / 100.0F)
-        Dim arCap As AdjustableArrowCap = New AdjustableArrowCap(CSng(m_ArrowWidth), CSng(m_ArrowHeight), m_ArrowFill)
+        Dim ShaftWidth As Double = m_ArrowThick / 100
         Dim rPath As New GraphicsPath
+        Dim Length, Ux, Uy, HeadX, HeadY As Double
+        Dim Brush As New SolidBrush(m_ArrowColor)
 
         m_StartPoint = New PointF(CSng((m_StartDepth - StartDepth) / StepSize * Inc + StartY), CSng(LeftMargin + m_EdgeStart * TrackWidth))
         m_EndPoint = New PointF(CSng((m_EndDepth - StartDepth) / StepSize * Inc + StartY), CSng(LeftMargin + m_EdgeEnd * TrackWidth))
@@ -155,11 +158,22 @@ Imports System.Drawing.Drawing2D
         rPath.AddPolygon(m_Rect)
         m_Region = New Region(rPath)
 
-        arPen.CustomEndCap = arCap
-        g.DrawLine(arPen, m_StartPoint, m_EndPoint)
-        arPen.Dispose()
-        arCap.Dispose()
+        ' (Ux, Uy) runs along the arrow and (-Uy, Ux) across it; the head starts at (HeadX, HeadY).
+        Length = Math.Sqrt((m_EndPoint.X - m_StartPoint.X) ^ 2 + (m_EndPoint.Y - m_StartPoint.Y) ^ 2)
+        If Length = 0 Then Exit Sub
+        Ux = (m_EndPoint.X - m_StartPoint.X) / Length
+        Uy = (m_EndPoint.Y - m_StartPoint.Y) / Length
+        HeadX = m_EndPoint.X - Ux * m_ArrowHeight * ShaftWidth
+        HeadY = m_EndPoint.Y - Uy * m_ArrowHeight * ShaftWidth
+        g.FillPolygon(Brush, New PointF() {ArrowPoint(m_StartPoint.X, m_StartPoint.Y, -Uy, Ux, ShaftWidth / 2), ArrowPoint(m_StartPoint.X, m_StartPoint.Y, -Uy, Ux, -ShaftWidth / 2), ArrowPoint(HeadX, HeadY, -Uy, Ux, -ShaftWidth / 2), ArrowPoint(HeadX, HeadY, -Uy, Ux, ShaftWidth / 2)})
+        Dim Head() As PointF = {m_EndPoint, ArrowPoint(HeadX, HeadY, -Uy, Ux, m_ArrowWidth * ShaftWidth / 2), ArrowPoint(HeadX, HeadY, -Uy, Ux, -m_ArrowWidth * ShaftWidth / 2)}
+        If m_ArrowFill Then g.FillPolygon(Brush, Head) Else g.DrawPolygon(New Pen(m_ArrowColor, CSng(ShaftWidth)), Head)
+        Brush.Dispose()
     End Sub
+
+    Private Function ArrowPoint(ByVal X As Double, ByVal Y As Double, ByVal Nx As Double, ByVal Ny As Double, ByVal Distance As Double) As PointF
+        Return New PointF(CSng(X + Nx * Distance), CSng(Y + Ny * Distance))
+    End Function
 
     ''' <summary>
     ''' Builds a bar from the origin along X with half-width 0.1 * ArrowWidth, then rotates it to

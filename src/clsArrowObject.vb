@@ -61,7 +61,11 @@
         For Each cItem In m_ArrowItems
             If Not cItem.Rgn Is Nothing Then
                 gr.Clip = cItem.Rgn
-                If gr.IsVisible(CSng(x), CSng(y)) Then
+                ' Mono's libgdiplus loses path regions at inch scale, so the point is tested against the
+                ' region a hundred times larger.
+                Dim Scaled As Region = cItem.Rgn.Clone
+                Scaled.Transform(New Drawing2D.Matrix(100, 0, 0, 100, 0, 0))
+                If Scaled.IsVisible(CSng(x * 100), CSng(y * 100)) Then
                     CurrFound = True
                     Exit For
                 End If

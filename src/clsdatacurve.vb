@@ -758,7 +758,11 @@ Imports System.Text
         For Each tr In m_CurveRegions
             If Not tr Is Nothing Then
                 gr.Clip = tr    'Set the clipping region, then determine if the point is visible.
-                If gr.IsVisible(CSng(x), CSng(y)) Then Return True
+                ' Mono's libgdiplus loses path regions at inch scale, so the point is tested against the
+                ' region a hundred times larger.
+                Dim Scaled As Region = tr.Clone
+                Scaled.Transform(New Drawing2D.Matrix(100, 0, 0, 100, 0, 0))
+                If Scaled.IsVisible(CSng(x * 100), CSng(y * 100)) Then Return True
             End If
         Next
         Return False

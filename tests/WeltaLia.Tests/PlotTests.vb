@@ -152,4 +152,89 @@ Public Class PlotTests
         Assert.Equal("D1222222222", CStr(CType(Depths.Item(2010), clsDepthData).Item("Depth_RS")))
     End Sub
 
+    ''' <summary>
+    ''' A double-click on the text track opens the editor; typed text stored by a double-click on
+    ''' the editor becomes a bold label over the interval frmEnterDepthRange gives, and it is kept
+    ''' in the well file.
+    ''' </summary>
+    <Fact>
+    Public Sub TextLabelIsWrittenOnTheTextTrackAndSaved()
+        Dim Folder As String = UI.TempFolder
+        Dim Main As Form1 = UI.NewWell(Folder, "Data/Full.HTGP")
+        Dim Across As Double = CDbl(UI.Track("Text")("Left")) + 0.5
+        UI.Repaint()
+
+        UI.Choose("BoldToolStripMenuItem_Click")
+        UI.Mouse("Down", 2005.5, Across)
+        UI.Mouse("DoubleClick", 2005.5, Across)
+        Assert.True(Main.txtDescription.Visible)
+        Main.txtDescription.Text = "Sst, lt gy, f gr"
+        UI.OnShown(Of frmEnterDepthRange)(Sub(D)
+                                              D.txtStartDepth.Text = "2005"
+                                              D.txtStopDepth.Text = "2010"
+                                              UI.Click(D.btnOK)
+                                          End Sub)
+        UI.CallMember(Main, "txtDescription_MouseDoubleClick", Main.txtDescription, New MouseEventArgs(MouseButtons.Left, 2, 5, 5, 0))
+        UI.Choose("SaveToolStripMenuItem_Click")
+        UI.Reset()
+        UI.CallMember(UI.MainForm, "OpenFile", IO.Path.Combine(Folder, "well.hbin"))
+
+        Dim Label As clsTextItem = UI.Labels("Text").Single
+        Assert.Equal("Sst, lt gy, f gr", CStr(Label("Text")))
+        Assert.Equal("[2005.0-2010.0]", CStr(Label("Interval")))
+        Assert.True(CType(Label("Font"), Font).Bold)
+    End Sub
+
+    ''' <summary>
+    ''' Edit>Insert Image takes a picture, and the next click on a text track places it at that
+    ''' depth; it shows on the plot and Delete on its menu removes it.
+    ''' </summary>
+    <Fact>
+    Public Sub ImageIsInsertedWhereTheTextTrackIsClicked()
+        Dim Main As Form1 = UI.NewWell(UI.TempFolder, "Data/Full.HTGP")
+        Dim Picture As String = IO.Path.Combine(UI.TempFolder, "core.jpg")
+        Dim Sample As New Bitmap(60, 40)
+        Graphics.FromImage(Sample).Clear(Color.Blue)
+        Sample.Save(Picture, Imaging.ImageFormat.Jpeg)
+        UI.Repaint()
+
+        UI.OnDialog(Of OpenFileDialog)(Sub(D) D.FileName = Picture)
+        UI.Choose("InsertImageToolStripMenuItem_Click")
+        UI.Mouse("Down", 2012, CDbl(UI.Track("Text")("Left")) + 0.5)
+        UI.Repaint()
+
+        Dim Images As clsBitmapObject = CType(UI.Track("Text")("objImage"), clsBitmapObject)
+        Assert.Equal(2012.0, Images.ImageItems(0, 99999).Single.Depth)
+        Dim Shown As PictureBox = Main.PictureBox1.Controls.OfType(Of PictureBox).Single
+        Main.LabelMenu.GetType.GetField("source_control", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(Main.LabelMenu, Shown)
+        UI.Choose("DeleteToolStripMenuItem1_Click")
+        Assert.Null(Images.ImageItems(0, 99999))
+    End Sub
+
+    ''' <summary>
+    ''' In arrow mode (toolbar Arrow) a drag on a curve track draws an arrow; a right-click on it
+    ''' opens frmArrowProperties, whose Delete removes it.
+    ''' </summary>
+    <Fact>
+    Public Sub ArrowIsDrawnByDragAndDeletedFromItsProperties()
+        Dim Main As Form1 = UI.NewWell(UI.TempFolder, "Data/Full.HTGP")
+        Dim Left As Double = CDbl(UI.Track("GASTRACK")("Left"))
+        UI.Repaint()
+
+        UI.CallMember(Main, "EditArrow")
+        UI.Mouse("Down", 2004, Left + 0.4)
+        UI.Mouse("Move", 2008, Left + 1.0)
+        UI.Mouse("Up", 2012, Left + 1.4)
+        UI.Repaint()
+        Dim Arrow As clsArrowItem = UI.Track("GASTRACK").ArrowAtMouse(Main.PictureBox1.CreateGraphics, 2, Left + 0.9)
+        Assert.NotNull(Arrow)
+        Assert.Equal(2004.0, Arrow.StartDepth, 1)
+        Assert.Equal(2012.0, Arrow.EndDepth, 1)
+
+        UI.OnShown(Of frmArrowProperties)(Sub(D) UI.Click(D.btnDelete))
+        UI.Mouse("Down", 2008, Left + 0.9, MouseButtons.Right)
+        UI.Repaint()
+        Assert.Null(UI.Track("GASTRACK").ArrowAtMouse(Main.PictureBox1.CreateGraphics, 2, Left + 0.9))
+    End Sub
+
 End Class

@@ -123,10 +123,26 @@ Friend Module UI
     End Sub
 
     ''' <summary>
+    ''' The open well's text labels of a track.
+    ''' </summary>
+    Public Function Labels(ByVal TrackName As String) As clsTextItem()
+        Dim TextObject As clsTextObject = CType(Track(TrackName)("objText"), clsTextObject)
+        If TextObject Is Nothing Then Return New clsTextItem() {}
+        Return If(TextObject.RenderToLabel(0, 99999), New clsTextItem() {})
+    End Function
+
+    ''' <summary>
     ''' Act runs once on the first visible form of type T.
     ''' </summary>
     Public Sub OnShown(Of T As Form)(ByVal Act As Action(Of T))
         Pending.Add(New KeyValuePair(Of Type, Action(Of Form))(GetType(T), Sub(F As Form) Act(CType(F, T))))
+    End Sub
+
+    ''' <summary>
+    ''' Act sets the answer on the next file, folder or colour dialog, which then closes with OK.
+    ''' </summary>
+    Public Sub OnDialog(Of T As CommonDialog)(ByVal Act As Action(Of T))
+        Pending.Add(New KeyValuePair(Of Type, Action(Of Form))(GetType(CommonDialog), Sub(F As Form) Act(CType(GetField(F, "owner"), T))))
     End Sub
 
     Private Sub Watch(ByVal sender As Object, ByVal e As EventArgs)
@@ -138,6 +154,20 @@ Friend Module UI
                 Exit Sub
             End If
             For Each Item In Pending.ToList
+                If Item.Key Is GetType(CommonDialog) AndAlso OpenForm.GetType.Name = "DialogForm" Then
+                    ' A file, folder or colour dialog: the action answers the dialog itself.
+                    Pending.Remove(Item)
+                    Item.Value.Invoke(OpenForm)
+                    Dim Owner As Object = GetField(OpenForm, "owner")
+                    If TypeOf Owner Is FileDialog Then
+                        ' A file dialog takes its name from the name box when Open or Save is pressed.
+                        CType(GetField(Owner, "fileNameComboBox"), Control).Text = CType(Owner, FileDialog).FileName
+                        Click(CType(GetField(Owner, "openSaveButton"), Control))
+                    Else
+                        OpenForm.DialogResult = DialogResult.OK
+                    End If
+                    Exit Sub
+                End If
                 If Item.Key.IsInstanceOfType(OpenForm) Then
                     Pending.Remove(Item)
                     Item.Value.Invoke(OpenForm)
