@@ -30,7 +30,7 @@ Public Class FileTests
 
     ''' <summary>
     ''' Save as writes what File>Save as picks by extension; each file opens again as the same
-    ''' well, and a wrong password leaves the open well as it was.
+    ''' well, and a wrong password leaves the open well as it was, and so does Cancel.
     ''' </summary>
     <Fact>
     Public Sub SaveAsEachFormatOpensAgain()
@@ -57,6 +57,11 @@ Public Class FileTests
         UI.Tracks.FindDepthLimits(MinDepth, MaxDepth)
         Assert.Equal(2300.0, MaxDepth)
         Assert.NotEmpty(UI.Messages)
+
+        UI.OnShown(Of frmPassword)(Sub(D) UI.Click(D.btnCancel))
+        UI.CallMember(Main, "OpenFile", IO.Path.Combine(Folder, "copy.henc"))
+        UI.Tracks.FindDepthLimits(MinDepth, MaxDepth)
+        Assert.Equal(2300.0, MaxDepth)
     End Sub
 
     <Fact>
@@ -75,17 +80,25 @@ Public Class FileTests
     End Sub
 
     ''' <summary>
-    ''' A folder backed up (Save as .HBK) comes back through Open .HBK into another folder.
+    ''' Save as .HBK backs up the well's folder; Open .HBK restores it into another folder and
+    ''' opens the well chosen there.
     ''' </summary>
     <Fact>
-    Public Sub BackupOfAFolderIsRestored()
+    Public Sub BackupOfAFolderIsRestoredAndOpened()
         Dim Folder As String = UI.TempFolder
         Dim Restored As String = UI.TempFolder
         Dim Main As Form1 = UI.NewWell(Folder)
+        Dim MaxDepth, MinDepth As Double
 
-        ModBackups.CreateBackup(IO.Path.Combine(Folder, "save.HBK"), Folder)
-        ModBackups.RetrieveBackup(IO.Path.Combine(Folder, "save.HBK"), Restored)
+        UI.OnDialog(Of FolderBrowserDialog)(Sub(D) D.SelectedPath = Folder)
+        UI.CallMember(Main, "SaveWell", IO.Path.Combine(Folder, "save.HBK"))
+        UI.Tracks.MakeMyEndDepth(2300)
+        UI.OnDialog(Of FolderBrowserDialog)(Sub(D) D.SelectedPath = Restored)
+        UI.OnDialog(Of OpenFileDialog)(Sub(D) D.FileName = IO.Path.Combine(Restored, "well.hbin"))
+        UI.CallMember(Main, "OpenFile", IO.Path.Combine(Folder, "save.HBK"))
         Assert.Equal(IO.File.ReadAllBytes(IO.Path.Combine(Folder, "well.hbin")), IO.File.ReadAllBytes(IO.Path.Combine(Restored, "well.hbin")))
+        UI.Tracks.FindDepthLimits(MinDepth, MaxDepth)
+        Assert.Equal(2200.0, MaxDepth)
     End Sub
 
     <Fact>
