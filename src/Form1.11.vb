@@ -184,7 +184,7 @@ Partial Public Class Form1
         txtDescription.SelectAll()
     End Sub
 
-    Public Sub CheckHeaderPage(ByRef Header As IControlLookUp, ByRef Page As TabPage)
+    Public Sub CheckHeaderPage(ByRef Header As IControlLookUp, ByVal Page As TabPage)
         Dim BottomDepth, TopDepth As Double
         ' FindDepthLimits fills TopDepth and BottomDepth, which are then passed on with bottom
         ' first.
