@@ -120,6 +120,82 @@ Public Class PlotTests
         Assert.Equal("8", CStr(CType(UI.Curve("GrainSize").Item(2003), clsGrainSizeData)("Ugrnsz")))
     End Sub
 
+
+    ''' <summary>
+    ''' A painted rock survives Save and reopen; one painted after it goes with Undo while the
+    ''' first stays; in delete mode (Edit>Delete) a click clears the rock.
+    ''' </summary>
+    <Fact>
+    Public Sub PaintSurvivesSaveAndIsTakenBackByUndoAndDeleteMode()
+        Dim Folder As String = UI.TempFolder
+        Dim Main As Form1 = UI.NewWell(Folder, "Data/Full.HTGP")
+        Dim Line As Double = CDbl(UI.Track("LITHO")("Left")) + 1
+        For Depth As Integer = 2000 To 2030
+            UI.Curve("TVD").Item(Depth) = 1050.0
+        Next
+        UI.Repaint()
+        CType(Main.LithologyToolStripMenuItem.DropDownItems(2), ToolStripMenuItem).PerformClick()
+        UI.Mouse("Down", 2003.5, Line - 0.1)
+        UI.Mouse("Up", 2003.5, Line - 0.1)
+        UI.Choose("SaveToolStripMenuItem_Click")
+        UI.Reset()
+
+        Main = UI.MainForm
+        UI.CallMember(Main, "OpenFile", IO.Path.Combine(Folder, "well.hbin"))
+        UI.Repaint()
+        Assert.Equal("Sandstone", CStr(UI.Curve("Lithology").Item(2003)("ULitho")))
+        CType(Main.LithologyToolStripMenuItem.DropDownItems(2), ToolStripMenuItem).PerformClick()
+        UI.Mouse("Down", 2005.5, Line - 0.1)
+        UI.Mouse("Up", 2005.5, Line - 0.1)
+        Assert.Equal("Sandstone", CStr(UI.Curve("Lithology").Item(2005)("ULitho")))
+        UI.Choose("UndoToolStripMenuItem_Click")
+        Assert.Null(UI.Curve("Lithology").Item(2005)("ULitho"))
+        Assert.Equal("Sandstone", CStr(UI.Curve("Lithology").Item(2003)("ULitho")))
+
+        UI.Choose("DeleteToolStripMenuItem_Click")
+        UI.Mouse("Down", 2003.5, Line - 0.1)
+        UI.Mouse("Up", 2003.5, Line - 0.1)
+        Assert.NotEqual("Sandstone", CStr(UI.Curve("Lithology").Item(2003)("ULitho")))
+    End Sub
+
+    ''' <summary>
+    ''' With the ruler enabled (its right-click menu), dragging the end of a track on the side ruler
+    ''' resizes it, and the tracks below move down.
+    ''' </summary>
+    <Fact>
+    Public Sub RulerDragResizesTheTrack()
+        Dim Main As Form1 = UI.NewWell(UI.TempFolder, "Data/Full.HTGP")
+        Dim Dpi As Double = CDbl(UI.GetField(Main, "DPIy"))
+        Dim Drag = Sub(Kind As String, Button As MouseButtons, Inch As Double) UI.CallMember(Main.pctRuler2, "OnMouse" & Kind, New MouseEventArgs(Button, 1, 10, CInt(Inch * Dpi), 0))
+        UI.Repaint()
+
+        UI.Choose("DisableRuler_Click")
+        Drag("Move", MouseButtons.None, 2.9)
+        Drag("Down", MouseButtons.Left, 2.9)
+        Drag("Move", MouseButtons.Left, 3.5)
+        Drag("Up", MouseButtons.Left, 3.5)
+        Assert.Equal(2.5, CDbl(UI.Track("LITHO")("Width")), 1)
+        Assert.Equal(3.5, CDbl(UI.Track("Text")("Left")), 1)
+    End Sub
+
+    ''' <summary>
+    ''' The zoom box with Update scales the plot; Go To Depth scrolls to the depth typed in its
+    ''' box.
+    ''' </summary>
+    <Fact>
+    Public Sub ZoomAndGoToDepthMoveTheView()
+        Dim Main As Form1 = UI.NewWell(UI.TempFolder)
+        Main.txtZoom.Text = "50"
+        UI.Click(Main.btnUpdate)
+        UI.Repaint()
+        Assert.Equal(50.0, CDbl(UI.Tracks.Item("Rndr_Scale")))
+
+        UI.Inputs.Enqueue("2100")
+        UI.Click(Main.btnGoToDepth)
+        UI.Repaint()
+        Assert.Equal(2100.0, Main.HScrollBar1.Value * UI.Tracks.StepSize, 1)
+        Assert.Equal((Main.HScrollBar1.Value - 11) * UI.Tracks.StepSize, CDbl(UI.Tracks.Item("Rndr_startdepth")), 3)
+    End Sub
     ''' <summary>
     ''' Right-clicking the depth column offers its marks: a core (frmEnterCore) writes recovered
     ''' and lost blocks into the left side, a DST (frmEnterDepthRange) into the right side.

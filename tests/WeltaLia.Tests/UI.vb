@@ -9,6 +9,7 @@ Friend Module UI
 
     Public ReadOnly Messages As New List(Of String)
     Public ReadOnly Answers As New Queue(Of DialogResult)
+    Public ReadOnly Inputs As New Queue(Of String)
     Private ReadOnly Pending As New List(Of KeyValuePair(Of Type, Action(Of Form)))
     <ThreadStatic> Private Watcher As Timer
 
@@ -40,6 +41,7 @@ Friend Module UI
         Next
         Messages.Clear()
         Answers.Clear()
+        Inputs.Clear()
         Pending.Clear()
     End Sub
 
@@ -151,6 +153,12 @@ Friend Module UI
             If OpenForm.GetType.Name = "MessageBoxForm" Then
                 Messages.Add(CStr(GetField(OpenForm, "msgbox_text")))
                 OpenForm.DialogResult = If(Answers.Count > 0, Answers.Dequeue, DialogResult.OK)
+                Exit Sub
+            End If
+            If OpenForm.GetType Is GetType(Form) AndAlso Inputs.Count > 0 Then
+                ' InputBox: its box takes the answer and OK closes it.
+                OpenForm.Controls.OfType(Of TextBox).Single.Text = Inputs.Dequeue
+                Click(OpenForm.Controls.OfType(Of Button).First(Function(B) B.Text = "OK"))
                 Exit Sub
             End If
             For Each Item In Pending.ToList
