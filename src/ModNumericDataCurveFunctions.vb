@@ -7,11 +7,11 @@ Module ModNumericDataCurveFunctions
 
         Curve.FindDepthLimits(TopDepth, BottomDepth)
         y1 = BottomDepth
-        While (y1 >= TopDepth - 0.001 Or y2 >= TopDepth - 0.001 Or I >= TopDepth - 0.001)
+        While (y1 <= TopDepth + 0.001)
             ' -999.25 is the no-data value. Only values above -999 count as data.
             y = -999.25
             'Find y1 where where y1 is the first point with data
-            For I = y1 To y1 - StepSizeErr Step -StepSizeErr
+            For I = y1 To TopDepth Step StepSizeErr
                 If Curve.ContainsDepth(I) Then
                     If CType(Curve.Item(I), Double) > -999 Then
                         y = CType(Curve.Item(I), Double)
@@ -34,7 +34,7 @@ Module ModNumericDataCurveFunctions
 
             d = -999.25
             'Find y2 where y2 is the first point with data
-            For I = y1 + StepSizeErr To y1 - StepSize Step StepSize
+            For I = y1 + StepSizeErr To TopDepth Step StepSizeErr
                 If Curve.ContainsDepth(I) Then
                     If CType(Curve.Item(I), Double) > -999 Then
                         d = CType(Curve.Item(I), Double)

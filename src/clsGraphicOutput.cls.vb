@@ -557,12 +557,12 @@ Public Class clsGraphicOutput
         objBrush = New SolidBrush(objFillColor)
 
         ' Mono's libgdiplus loses combined regions at inch scale, so the region is filled in device
-        ' pixels: the corners (0,0), (1,0) and (0,1) mapped to the device give the matrix.
-        Dim Corners() As PointF = {New PointF(0, 0), New PointF(1, 0), New PointF(0, 1)}
+        ' pixels: the world transform followed by the inch-to-pixel scale.
         Dim DeviceRegion As Region = rgn.Clone
         Dim State As Drawing2D.GraphicsState = Me.m_OutputTo.Save
-        Me.m_OutputTo.TransformPoints(CoordinateSpace.Device, CoordinateSpace.World, Corners)
-        DeviceRegion.Transform(New Matrix(Corners(1).X - Corners(0).X, Corners(1).Y - Corners(0).Y, Corners(2).X - Corners(0).X, Corners(2).Y - Corners(0).Y, Corners(0).X, Corners(0).Y))
+        Dim ToDevice As Matrix = Me.m_OutputTo.Transform
+        If Me.m_OutputTo.PageUnit = GraphicsUnit.Inch Then ToDevice.Scale(Me.m_OutputTo.DpiX * Me.m_OutputTo.PageScale, Me.m_OutputTo.DpiY * Me.m_OutputTo.PageScale, MatrixOrder.Append)
+        DeviceRegion.Transform(ToDevice)
         Me.m_OutputTo.ResetTransform()
         Me.m_OutputTo.PageUnit = GraphicsUnit.Pixel
         Me.m_OutputTo.FillRegion(objBrush, DeviceRegion)

@@ -87,7 +87,7 @@ Public Class frmFillPercentPorosity
         End If
 
         For Depth = StartDepth To EndDepth Step m_StepSize
-            If (m_PercentPorosity.Item(Depth)) Then
+            If m_PercentPorosity.ContainsDepth(Depth) Then
                 PercentPorosityData = m_PercentPorosity.Item(Depth)
                 PercentPorosityData.Item("UPerPor") = m_FillValue
                 PercentPorosityData.Item("LPerPor") = m_FillValue

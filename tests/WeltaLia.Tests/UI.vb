@@ -155,6 +155,13 @@ Friend Module UI
                 OpenForm.DialogResult = If(Answers.Count > 0, Answers.Dequeue, DialogResult.OK)
                 Exit Sub
             End If
+            If OpenForm.GetType.Name = "ThreadExceptionDialog" Then
+                ' An exception the program left unhandled: noted, and the program goes on.
+                Messages.Add(String.Join(" ", OpenForm.Controls.OfType(Of TextBox).Select(Function(T) T.Text)))
+                Console.WriteLine(Messages.Last)
+                OpenForm.DialogResult = DialogResult.Ignore
+                Exit Sub
+            End If
             If OpenForm.GetType Is GetType(Form) AndAlso Inputs.Count > 0 Then
                 ' InputBox: its box takes the answer and OK closes it.
                 OpenForm.Controls.OfType(Of TextBox).Single.Text = Inputs.Dequeue
@@ -177,8 +184,9 @@ Friend Module UI
                     Exit Sub
                 End If
                 If Item.Key.IsInstanceOfType(OpenForm) Then
+                    ' Posted, so a message box the action raises is answered by the next tick.
                     Pending.Remove(Item)
-                    Item.Value.Invoke(OpenForm)
+                    OpenForm.BeginInvoke(Item.Value, OpenForm)
                     Exit Sub
                 End If
             Next

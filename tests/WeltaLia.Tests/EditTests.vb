@@ -1,0 +1,224 @@
+Public Class EditTests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        UI.Reset()
+    End Sub
+
+    Private Function Shown(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T).Single
+    End Function
+
+    Private Function Value(ByVal Name As String, ByVal Depth As Double) As Double
+        Return CDbl(UI.Curve(Name).Item(Depth))
+    End Function
+
+    Private Sub Check(ByVal List As CheckedListBox, ByVal Name As String)
+        List.SetItemChecked(List.Items.Cast(Of clsDataCurve).ToList.FindIndex(Function(C) C.DataName = Name), True)
+    End Sub
+
+    ''' <summary>
+    ''' Edit>Delete range erases the checked curve between the depths; a start depth that is no
+    ''' number gets the form's message.
+    ''' </summary>
+    <Fact>
+    Public Sub DeleteRangeErasesTheCheckedCurve()
+        UI.NewWell(UI.TempFolder)
+        For Depth As Double = 2000 To 2020 Step 0.1
+            UI.Curve("GAS").Item(Depth) = 30.0
+        Next
+        UI.Choose("DeleteRangeToolStripMenuItem_Click")
+        Dim Form As frmDeleteRange = Shown(Of frmDeleteRange)()
+        Check(Form.chkDataToRangeDelete, "GAS")
+        Form.txtStartDepth.Text = "x"
+        UI.Click(Form.btnErase)
+        Assert.Equal("Invalid starting depth", UI.Messages.Single)
+        Form.txtStartDepth.Text = "2005"
+        Form.txtEndDepth.Text = "2010"
+        UI.Click(Form.btnErase)
+        UI.Click(Form.btnOK)
+        Assert.Equal(30.0, Value("GAS", 2004.9))
+        Assert.NotEqual(30.0, Value("GAS", 2007))
+        Assert.Equal(30.0, Value("GAS", 2010.1))
+    End Sub
+
+    ''' <summary>
+    ''' Edit>Move curve up/down shifts the checked curve by the amount; Edit>Interpolate a curve
+    ''' fills the nulls between two values on a line.
+    ''' </summary>
+    <Fact>
+    Public Sub MoveAndInterpolateACurve()
+        UI.NewWell(UI.TempFolder)
+        UI.Curve("GAS").Item(2005.0) = 10.0
+        UI.Curve("ROP").Item(2010.0) = 10.0
+        UI.Curve("ROP").Item(2012.0) = 30.0
+
+        UI.Choose("MoveCurveUpDownToolStripMenuItem_Click")
+        Dim Move As frmMoveData = Shown(Of frmMoveData)()
+        Check(Move.chkDataToMove, "GAS")
+        Move.txtFromDepth.Text = "2000"
+        Move.txtEndDepth.Text = "2010"
+        Move.txtAmountToMove.Text = "2"
+        UI.Click(Move.btnMoveSelected)
+        UI.Click(Move.btnOK)
+        Assert.Equal(10.0, Value("GAS", 2007.0))
+        Assert.NotEqual(10.0, Value("GAS", 2005.0))
+
+        UI.Choose("InterpolateACurveToolStripMenuItem_Click")
+        Dim Interpolate As frmInterpolateData = Shown(Of frmInterpolateData)()
+        Check(Interpolate.chkInterpolateData, "ROP")
+        UI.Click(Interpolate.btnInterpolate)
+        UI.Click(Interpolate.btnExit)
+        Assert.Equal(20.0, Value("ROP", 2011.0), 3)
+    End Sub
+
+    ''' <summary>
+    ''' The Fill Range dialogs write their choice into every step from the start depth up to the
+    ''' stop depth: lithology along TVD, percent porosity, grain size and rounding/sorting/Sneider.
+    ''' </summary>
+    <Fact>
+    Public Sub FillRangeDialogsFillTheirCurves()
+        UI.NewWell(UI.TempFolder, "Data/Full.HTGP")
+        UI.OnShown(Of frmFillLitho)(Sub(D)
+                                        D.cmbLithology.SelectedItem = "Sandstone"
+                                        D.cmbSelectedCurve.SelectedItem = "TVD"
+                                        D.txtStartDepth.Text = "2002"
+                                        D.txtStopDepth.Text = "2006"
+                                        UI.Click(D.btnFill)
+                                        UI.Click(D.btnExit)
+                                    End Sub)
+        UI.Choose("FillRangeLithologyToolStripMenuItem_Click")
+        UI.OnShown(Of frmFillPercentPorosity)(Sub(D)
+                                                  D.chk12.Checked = True
+                                                  D.txtStartDepth.Text = "2002"
+                                                  D.txtEndDepth.Text = "2006"
+                                                  UI.Click(D.btnFill)
+                                                  UI.Click(D.btnExit)
+                                              End Sub)
+        UI.Choose("FillRangePercentPorosityToolStripMenuItem_Click")
+        UI.OnShown(Of frmFillGrainsize)(Sub(D)
+                                            D.chkFine.Checked = True
+                                            D.txtStartDepth.Text = "2002"
+                                            D.txtStopDepth.Text = "2006"
+                                            UI.Click(D.btnFill)
+                                            UI.Click(D.btnExit)
+                                        End Sub)
+        UI.Choose("FillRangeGrainsizeToolStripMenuItem_Click")
+        UI.OnShown(Of frmFillSNDRRNDSRT)(Sub(D)
+                                             D.cmbRounding.SelectedIndex = 1
+                                             D.cmbSorting.SelectedIndex = 2
+                                             D.txtStartDepth.Text = "2002"
+                                             D.txtEndDepth.Text = "2006"
+                                             UI.Click(D.btnFill)
+                                             UI.Click(D.btnExit)
+                                         End Sub)
+        UI.Choose("FillRangeSNDRRNDSRTToolStripMenuItem_Click")
+
+        Assert.Equal(4, UI.Messages.Where(Function(M) M = "Done").Count)
+        For Each Depth As Double In {2002.0, 2005.0}
+            Assert.Equal("Sandstone", CStr(UI.Curve("Lithology").Item(Depth)("ULitho")))
+            Assert.NotEqual("", CStr(CType(UI.Curve("PercentPorosity").Item(Depth), clsPercentPorosityData)("UPerPor")))
+            Assert.NotEqual("", CStr(CType(UI.Curve("GrainSize").Item(Depth), clsGrainSizeData)("Ugrnsz")))
+            Dim Srt As clsRNDSRTSNDRData = CType(UI.Track("SRT").GetAllDataCurves(0).Item(Depth), clsRNDSRTSNDRData)
+            Assert.Equal("1", CStr(Srt("Round")))
+            Assert.Equal("2", CStr(Srt("Sort")))
+        Next
+        Assert.Null(UI.Curve("Lithology").Item(2006.0)("ULitho"))
+    End Sub
+
+    ''' <summary>
+    ''' Edit>Annotations adds a band to a curve that then shows in its colour on the plot, and
+    ''' deletes it again; a start depth that is no number gets the form's message.
+    ''' </summary>
+    <Fact>
+    Public Sub AnnotationIsAddedShownAndDeleted()
+        UI.NewWell(UI.TempFolder)
+        Dim Gas As clsDataCurve = UI.Curve("GAS")
+        Dim Left As Double = CDbl(Gas.Track("Left"))
+        Dim Width As Double = CDbl(Gas.Track("Width"))
+        For Depth As Double = 2000 To 2020 Step 0.1
+            Gas.Item(Depth) = 50.0
+        Next
+        Gas.CurveAttributes("PlotAnnotation") = True
+        UI.OnShown(Of frmEditAnnotations)(Sub(Form)
+                                              Form.cmbCurveToAnnotate.SelectedItem = Gas
+                                              Form.txtStartDepth.Text = "x"
+                                              UI.Click(Form.btnAddAnnotation)
+                                              Form.txtStartDepth.Text = "2004"
+                                              Form.txtEndDepth.Text = "2008"
+                                              Form.cmbAnnotationType.SelectedIndex = 2
+                                              Form.txtLowValue.Text = "0"
+                                              Form.txtHighValue.Text = "100"
+                                              Form.btnColor.BackColor = Color.Blue
+                                              UI.Click(Form.btnAddAnnotation)
+                                              UI.Click(Form.btnExit)
+                                          End Sub)
+        UI.Choose("MnuAnnotations_Click")
+        Assert.Equal("Needs a numeric start depth", UI.Messages.Single)
+        Dim Picture As Bitmap = UI.Plot(2000)
+        Dim Shade As Color = Picture.GetPixel(CInt(1.45 * 96), CInt((Left + Width * 0.33) * 96))
+        Assert.True(Shade.B > Shade.R + 40, Shade.ToString)
+
+        UI.OnShown(Of frmEditAnnotations)(Sub(Form)
+                                              Form.cmbCurveToAnnotate.SelectedItem = Gas
+                                              Form.lstAllAnnotations.SelectedIndex = 0
+                                              UI.Click(Form.btnDeleteAnnotation)
+                                              UI.Click(Form.btnExit)
+                                          End Sub)
+        UI.Choose("MnuAnnotations_Click")
+        Assert.Equal(0, Gas.Annotations.AllItems.Count)
+    End Sub
+
+    ''' <summary>
+    ''' Edit>Zone adds a zone to the lithology track; an MD start past its end gets the form's
+    ''' message.
+    ''' </summary>
+    <Fact>
+    Public Sub ZoneIsAddedToTheLithologyTrack()
+        UI.NewWell(UI.TempFolder, "Data/Full.HTGP")
+        UI.OnShown(Of frmZoneEntry)(Sub(D)
+                                        D.txtMDStart.Text = "2010"
+                                        D.txtMDEnd.Text = "2005"
+                                        D.txtTVDStartTop.Text = "1000"
+                                        D.txtTVDStartBottom.Text = "1010"
+                                        D.txtTVDEndTop.Text = "1020"
+                                        D.txtTVDEndBottom.Text = "1030"
+                                        UI.Click(D.btnAdd)
+                                        D.txtMDStart.Text = "2005"
+                                        D.txtMDEnd.Text = "2010"
+                                        UI.Click(D.btnAdd)
+                                        UI.Click(D.btnOK)
+                                    End Sub)
+        UI.Choose("ZonesToolStripMenuItem_Click")
+        Assert.Equal("MD start must be less than MD End.", UI.Messages.Single)
+        Dim Zones As clsZoneObject = CType(UI.Track("LITHO")("objZone"), clsZoneObject)
+        Assert.Equal(2005.0, Zones.RetrieveZoneItemByDepth(2007).ZoneMDStart)
+    End Sub
+
+    ''' <summary>
+    ''' Edit>Extend depth at bottom and Insert depth at top give every curve the new depths; an
+    ''' end depth above the bottom gets the program's message.
+    ''' </summary>
+    <Fact>
+    Public Sub DepthIsExtendedAtBottomAndInsertedAtTop()
+        Dim Answer = Sub(Depth As String) UI.OnShown(Of FrmNewDepth)(Sub(D)
+                                                                         D.txtNewDepth.Text = Depth
+                                                                         UI.Click(D.btnOK)
+                                                                     End Sub)
+        Dim MaxDepth, MinDepth As Double
+        UI.NewWell(UI.TempFolder)
+        Answer("2100")
+        UI.Choose("ExtendDepthToolStripMenuItem_Click")
+        Assert.Equal("Invalid end depth", UI.Messages.Single)
+        Answer("2300")
+        UI.Choose("ExtendDepthToolStripMenuItem_Click")
+        Answer("1900")
+        UI.Choose("InsertDepthAtTopToolStripMenuItem_Click")
+        UI.Tracks.FindDepthLimits(MinDepth, MaxDepth)
+        Assert.Equal(1900.0, MinDepth)
+        Assert.Equal(2300.0, MaxDepth)
+        Assert.True(UI.Curve("ROP")(1900.5))
+        Assert.True(UI.Curve("Lithology")(2299))
+    End Sub
+
+End Class
