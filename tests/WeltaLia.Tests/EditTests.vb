@@ -221,4 +221,76 @@ Public Class EditTests
         Assert.True(UI.Curve("Lithology")(2299))
     End Sub
 
+    ''' <summary>
+    ''' Edit>Dictionary lists the shipped GP.dic, refuses a blank shorthand with its message and
+    ''' writes an added entry back to GP.dic on Save.
+    ''' </summary>
+    <Fact>
+    Public Sub DictionaryEntryIsAddedToGPdic()
+        Dim Dic As String = UI.DataPath("GP.dic")
+        Dim Shipped As String = IO.File.ReadAllText(Dic)
+        Try
+            UI.MainForm()
+            UI.Choose("MnuDictionary_Click")
+            Dim Form As frmDictionary = Shown(Of frmDictionary)()
+            Assert.Contains("Sst,sandstone", Form.ListBox1.Items.Cast(Of String))
+            Form.txtLongHand.Text = "very fine"
+            UI.Click(Form.btnAdd)
+            Assert.Equal("Shorthand text cannot be blank", UI.Messages.Single)
+            Form.txtAdd.Text = "vf"
+            UI.Click(Form.btnAdd)
+            UI.Click(Form.btnExit)
+            Assert.Contains("vf,very fine", IO.File.ReadAllLines(Dic))
+        Finally
+            IO.File.WriteAllText(Dic, Shipped)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Edit>Formation Lookup Wizard finds a shipped frms.txt formation by its abbreviation and
+    ''' suggests the closest one for a misspelt name.
+    ''' </summary>
+    <Fact>
+    Public Sub FormationWizardFindsAFormation()
+        Dim Results As New List(Of String)
+        UI.MainForm()
+        UI.OnShown(Of frmFormationWizard)(Sub(D)
+                                              D.txtFormation.Text = "CRT"
+                                              UI.Click(D.btnFind)
+                                              Results.Add(D.lblResult.Text)
+                                              D.txtFormation.Text = "Manville Grp"
+                                              UI.Click(D.btnFind)
+                                              Results.Add(D.lblResult.Text)
+                                              UI.Click(D.btnClose)
+                                          End Sub)
+        UI.Choose("FormationLookupWizardToolStripMenuItem_Click")
+        Assert.Equal("Solution=Cretaceous Chalk", Results(0))
+        Assert.Contains("Mannville Group", Results(1))
+    End Sub
+
+    ''' <summary>
+    ''' Calculators>TVD bore planner reads the TVD curve at two measured depths and gives the
+    ''' hole angle between them; MD2 above MD1 gets its message.
+    ''' </summary>
+    <Fact>
+    Public Sub TVDPlannerGivesTheAngleBetweenTwoDepths()
+        UI.NewWell(UI.TempFolder)
+        UI.Curve("TVD").Item(2010.0) = 1000.0
+        UI.Curve("TVD").Item(2020.0) = 1005.0
+        UI.Choose("TVDBorePlannerToolStripMenuItem_Click")
+        Dim Form As frmTVDPlanner = Shown(Of frmTVDPlanner)()
+        Form.txtMD1.Text = "2010"
+        UI.Click(Form.btnSearch)
+        Form.txtMD2.Text = "2000"
+        Form.txtTVD2.Text = "990"
+        UI.Click(Form.btnCalculate)
+        Assert.Equal("MD2 must be greater than or equal to MD1", UI.Messages.Single)
+        Form.txtMD2.Text = "2020"
+        UI.Click(Form.btnSearch2)
+        UI.Click(Form.btnCalculate)
+        Assert.Equal("1000.00", Form.txtTVD1.Text)
+        Assert.Equal("1005.00", Form.txtTVD2.Text)
+        Assert.Equal("116.57", Form.lblAngle.Text)
+    End Sub
+
 End Class
