@@ -293,4 +293,41 @@ Public Class EditTests
         Assert.Equal("116.57", Form.lblAngle.Text)
     End Sub
 
+    ''' <summary>
+    ''' Edit>Layout: Add Track (frmTrackProperties) and Add Data Curve (frmCurveAttributes) make a
+    ''' new track with its curve; Delete removes curves and Undo brings the last one back.
+    ''' </summary>
+    <Fact>
+    Public Sub LayoutAddsATrackWithACurveAndDeletes()
+        UI.NewWell(UI.TempFolder)
+        Dim Node = Function(Tree As TreeView, Name As String) Tree.Nodes.Cast(Of TreeNode).SelectMany(Function(T) T.Nodes.Cast(Of TreeNode)).First(Function(N) N.Text = Name)
+        UI.OnShown(Of frmTreeView)(Sub(D)
+                                       UI.OnShown(Of frmTrackProperties)(Sub(P)
+                                                                             P.txtTrackname.Text = "CHROMA"
+                                                                             P.cmbTrackType.SelectedIndex = 0
+                                                                             P.txtTrackWidth.Text = "2"
+                                                                             UI.Click(P.btnOK)
+                                                                         End Sub)
+                                       UI.Click(D.btnAddTrack)
+                                       D.TreeView1.SelectedNode = D.TreeView1.Nodes.Cast(Of TreeNode).Last
+                                       UI.OnShown(Of frmCurveAttributes)(Sub(C)
+                                                                             C.txtCurvename.Text = "C1"
+                                                                             UI.Click(C.btnOK)
+                                                                         End Sub)
+                                       UI.Click(D.btnAddDataCurve)
+                                       For Each Name As String In {"GAS2", "GAMMA"}
+                                           D.TreeView1.SelectedNode = Node(D.TreeView1, Name)
+                                           D.DeleteToolStripMenuItem.PerformClick()
+                                       Next
+                                       D.UndoToolStripMenuItem.PerformClick()
+                                       UI.Click(D.btnOK)
+                                   End Sub)
+        UI.Choose("LayoutToolStripMenuItem_Click")
+
+        Assert.Equal(2.0, CDbl(UI.Track("CHROMA")("Width")))
+        Assert.Same(UI.Track("CHROMA"), UI.Curve("C1").Track)
+        Assert.False(UI.Tracks.AllDataCurves.Any(Function(C) C IsNot Nothing AndAlso C.DataName = "GAS2"))
+        Assert.NotNull(UI.Curve("GAMMA"))
+    End Sub
+
 End Class

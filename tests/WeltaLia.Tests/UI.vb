@@ -11,6 +11,7 @@ Friend Module UI
     Public ReadOnly Answers As New Queue(Of DialogResult)
     Public ReadOnly Inputs As New Queue(Of String)
     Private ReadOnly Pending As New List(Of KeyValuePair(Of Type, Action(Of Form)))
+    Private ReadOnly Shown As New List(Of Form)
     <ThreadStatic> Private Watcher As Timer
 
     ''' <summary>
@@ -43,6 +44,7 @@ Friend Module UI
         Answers.Clear()
         Inputs.Clear()
         Pending.Clear()
+        Shown.Clear()
     End Sub
 
     ''' <summary>
@@ -134,7 +136,7 @@ Friend Module UI
     End Function
 
     ''' <summary>
-    ''' Act runs once on the first visible form of type T.
+    ''' Act runs once on the first form of type T shown as a dialog.
     ''' </summary>
     Public Sub OnShown(Of T As Form)(ByVal Act As Action(Of T))
         Pending.Add(New KeyValuePair(Of Type, Action(Of Form))(GetType(T), Sub(F As Form) Act(CType(F, T))))
@@ -183,7 +185,10 @@ Friend Module UI
                     End If
                     Exit Sub
                 End If
-                If Item.Key.IsInstanceOfType(OpenForm) Then
+                If Item.Key.IsInstanceOfType(OpenForm) AndAlso OpenForm.Modal Then
+                    ' Answered from the next tick on, once its dialog loop runs.
+                    If Not Shown.Contains(OpenForm) Then Shown.Add(OpenForm) : Exit Sub
+                    Shown.Remove(OpenForm)
                     ' Posted, so a message box the action raises is answered by the next tick.
                     Pending.Remove(Item)
                     OpenForm.BeginInvoke(Item.Value, OpenForm)
