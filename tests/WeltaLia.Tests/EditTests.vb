@@ -330,4 +330,65 @@ Public Class EditTests
         Assert.NotNull(UI.Curve("GAMMA"))
     End Sub
 
+    ''' <summary>
+    ''' A right-click on a curve opens its menu: Properties (frmCurveAttributes) renames its label,
+    ''' Edit (frmDataEntry) types a value at the depth and Scales (frmScales) sets its range.
+    ''' </summary>
+    <Fact>
+    Public Sub CurveMenuEditsPropertiesScalesAndValues()
+        Dim Main As Form1 = UI.NewWell(UI.TempFolder)
+        Dim Gas As clsDataCurve = UI.Curve("GAS")
+        For Depth As Double = 2000 To 2020 Step 0.1
+            Gas.Item(Depth) = 50.0
+        Next
+        UI.Repaint()
+        Dim RightClick = Sub(Depth As Double) UI.Mouse("Down", Depth, CDbl(Gas.Track("Left")) + CDbl(Gas.Track("Width")) * 0.5, MouseButtons.Right)
+
+        RightClick(2005.0)
+        UI.OnShown(Of frmCurveAttributes)(Sub(D)
+                                              D.txtLabel.Text = "Total gas"
+                                              UI.Click(D.btnOK)
+                                          End Sub)
+        Main.PropertiesToolStripMenuItem.PerformClick()
+        RightClick(2005.0)
+        UI.OnShown(Of frmDataEntry)(Sub(D)
+                                        D.UsrDataEntry1.Controls("txtValue1").Text = "77"
+                                        UI.Click(D.btnOK)
+                                    End Sub)
+        Main.EditCurveToolStripMenuItem1.PerformClick()
+        RightClick(2010.0)
+        UI.OnShown(Of frmScales)(Sub(D)
+                                     D.grdScales.Rows(0).Cells(3).Value = 200
+                                     UI.Click(D.btnOK)
+                                 End Sub)
+        Main.ScalesToolStripMenuItem.PerformClick()
+
+        Assert.Equal("Total gas", CStr(Gas.CurveAttributes("Label")))
+        Assert.Equal(200.0, Gas.Scales.ScaleAtDepth(2010).ScaleHigh)
+        Assert.Equal(77.0, CDbl(Gas.Item(2005.0)))
+    End Sub
+
+    ''' <summary>
+    ''' Edit>Edit Data: a checked curve gets a column of boxes; Go To Depth (an empty list gets its
+    ''' message) moves them, and values typed there land in the curve on OK.
+    ''' </summary>
+    <Fact>
+    Public Sub EditDataWritesTypedValuesIntoTheCurve()
+        UI.NewWell(UI.TempFolder)
+        UI.Choose("EditData_Click")
+        Dim Form As frmMultipleEdits = Shown(Of frmMultipleEdits)()
+        UI.Click(Form.btnGotoDepth)
+        Assert.Equal("Select some curves to edit", UI.Messages.Single)
+        Form.chkItemsToEdit.SetItemChecked(Form.chkItemsToEdit.Items.Cast(Of Object).ToList.FindIndex(Function(C) CType(C, clsDataCurve).DataName = "ROP"), True)
+        UI.CallMember(Form, "chkItemsToEdit_MouseUp", Form.chkItemsToEdit, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+        UI.Inputs.Enqueue("2010")
+        UI.Click(Form.btnGotoDepth)
+        Dim Column As usrDataEntry = Form.Controls.OfType(Of usrDataEntry).Last
+        Column.Controls("txtValue1").Text = "12"
+        Column.Controls("txtValue3").Text = "14"
+        UI.Click(Form.btnOK)
+        Assert.Equal(12.0, Value("ROP", 2010.0))
+        Assert.Equal(14.0, Value("ROP", 2012.0))
+    End Sub
+
 End Class

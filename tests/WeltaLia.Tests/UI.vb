@@ -11,7 +11,6 @@ Friend Module UI
     Public ReadOnly Answers As New Queue(Of DialogResult)
     Public ReadOnly Inputs As New Queue(Of String)
     Private ReadOnly Pending As New List(Of KeyValuePair(Of Type, Action(Of Form)))
-    Private ReadOnly Shown As New List(Of Form)
     <ThreadStatic> Private Watcher As Timer
 
     ''' <summary>
@@ -44,7 +43,6 @@ Friend Module UI
         Answers.Clear()
         Inputs.Clear()
         Pending.Clear()
-        Shown.Clear()
     End Sub
 
     ''' <summary>
@@ -185,10 +183,8 @@ Friend Module UI
                     End If
                     Exit Sub
                 End If
-                If Item.Key.IsInstanceOfType(OpenForm) AndAlso OpenForm.Modal Then
-                    ' Answered from the next tick on, once its dialog loop runs.
-                    If Not Shown.Contains(OpenForm) Then Shown.Add(OpenForm) : Exit Sub
-                    Shown.Remove(OpenForm)
+                If Item.Key.IsInstanceOfType(OpenForm) AndAlso OpenForm.Modal AndAlso OpenForm.Enabled Then
+                    ' A dialog that was shown before is enabled by the program when it is idle.
                     ' Posted, so a message box the action raises is answered by the next tick.
                     Pending.Remove(Item)
                     OpenForm.BeginInvoke(Item.Value, OpenForm)
