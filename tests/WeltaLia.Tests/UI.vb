@@ -148,6 +148,9 @@ Friend Module UI
     End Sub
 
     Private Sub Watch(ByVal sender As Object, ByVal e As EventArgs)
+        ' Mono raises no Idle in a dialog loop that a posted action started, so the program's
+        ' idle step that enables the dialog on top is taken here as well.
+        CallMember(WeltaLia.My.MyProject.Application, "EnableFormsAfterDialogs", Nothing, EventArgs.Empty)
         For Each OpenForm As Form In Application.OpenForms.Cast(Of Form).ToList
             If Not OpenForm.Visible Then Continue For
             If OpenForm.GetType.Name = "MessageBoxForm" Then
