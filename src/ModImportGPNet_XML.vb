@@ -681,12 +681,12 @@ Module ModImportGPNet_XML
                             Case "PlotType"
                                 Text = UCase$(Value)
 
-                                ' Only "FALSE" reserves a blank. Any other text, including empty,
-                                ' selects WiggleOrFill.
+                                ' "FALSE", or the code 2 that the GPNETXML export writes, reserves a
+                                ' blank. Any other text, including empty, selects WiggleOrFill.
                                 Select Case Text
                                     Case "TRUE"
                                         NumberedCurve.CurveAttributes(Field) = PlotType.WiggleOrFill
-                                    Case "FALSE"
+                                    Case "FALSE", "2"
                                         NumberedCurve.CurveAttributes(Field) = PlotType.ReserveBlank
                                     Case Else
                                         NumberedCurve.CurveAttributes(Field) = PlotType.WiggleOrFill

@@ -166,10 +166,9 @@ Module ModXMLBatchImport
             End If
         Next
 
-        ' Output sits beside the input with an upper-cased path, e.g. "C:\Logs\well1.xml" becomes
-        ' "C:\LOGS\WELL1.HBIN"; Windows paths ignore case, so the folder is the same. Replace acts
-        ' on every ".XML" in the path, not only on the extension.
-        Dim BinFile = UCase(XMLFile).Replace(".XML", ".HBIN")
+        ' Output sits beside the input with an upper-cased name, e.g. "C:\Logs\well1.xml" becomes
+        ' "C:\Logs\WELL1.HBIN"; the folder keeps its case, which paths here do not ignore.
+        Dim BinFile = IO.Path.Combine(IO.Path.GetDirectoryName(XMLFile), UCase(IO.Path.GetFileName(XMLFile)).Replace(".XML", ".HBIN"))
         SaveData(BinFile)
 
     End Sub

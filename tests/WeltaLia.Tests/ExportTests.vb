@@ -6,36 +6,15 @@ Public Class ExportTests
     End Sub
 
     ''' <summary>
-    ''' A Batch well with GAS from 2000 to 2010, sandstone at 2003 and the well's name in its
-    ''' header.
+    ''' File>Export through its three pages: Next with no format ticked keeps the first page; the
+    ''' formats, GAS at 1 m, into Target with the prefix "out".
     ''' </summary>
-    Private Function SampleWell(ByVal Folder As String) As Form1
-        Dim Main As Form1 = UI.NewWell(Folder)
-        Dim Header As IControlLookUp = CType(UI.GetField(Main, "Header"), IControlLookUp)
-        Header.Add("txtWellName", "Test 1")
-        Header.Add("txtUWI", "100/01-02-003-04W5/00")
-        For Depth As Double = 2000 To 2010 Step 0.1
-            UI.Curve("GAS").Item(Math.Round(Depth, 1)) = 50.0
-        Next
-        UI.Curve("Lithology").Item(2003.0)("ULitho") = "Sandstone"
-        UI.Curve("Lithology").Item(2003.0)("LLitho") = "Sandstone"
-        Return Main
-    End Function
-
-    ''' <summary>
-    ''' File>Export runs the three wizard pages; Next with no format ticked keeps the first page,
-    ''' and each ticked format is written to the chosen folder and to ExportData beside the well.
-    ''' </summary>
-    <Fact>
-    Public Sub ExportWritesEachFormatToBothFolders()
-        Dim Folder As String = UI.TempFolder
-        Dim Target As String = UI.TempFolder
-        SampleWell(Folder)
+    Public Shared Sub Export(ByVal Target As String, ByVal ParamArray Formats() As String)
         UI.OnShown(Of frmExportWizardPage1)(Sub(D)
                                                 UI.Click(D.btnNext)
                                                 Assert.True(D.Visible)
-                                                For Index As Integer = 0 To D.chkDatabases.Items.Count - 1
-                                                    D.chkDatabases.SetItemChecked(Index, True)
+                                                For Each Format As String In Formats
+                                                    D.chkDatabases.SetItemChecked(D.chkDatabases.Items.IndexOf(Format), True)
                                                 Next
                                                 UI.Click(D.btnNext)
                                             End Sub)
@@ -50,6 +29,34 @@ Public Class ExportTests
                                                 UI.Click(D.btnOK)
                                             End Sub)
         UI.Choose("ExportToolStripMenuItem_Click")
+    End Sub
+
+    ''' <summary>
+    ''' A Batch well with GAS from 2000 to 2010, sandstone at 2003 and the well's name in its
+    ''' header.
+    ''' </summary>
+    Public Shared Function SampleWell(ByVal Folder As String) As Form1
+        Dim Main As Form1 = UI.NewWell(Folder)
+        Dim Header As IControlLookUp = CType(UI.GetField(Main, "Header"), IControlLookUp)
+        Header.Add("txtWellName", "Test 1")
+        Header.Add("txtUWI", "100/01-02-003-04W5/00")
+        For Depth As Double = 2000 To 2010 Step 0.1
+            UI.Curve("GAS").Item(Math.Round(Depth, 1)) = 50.0
+        Next
+        UI.Curve("Lithology").Item(2003.0)("ULitho") = "Sandstone"
+        UI.Curve("Lithology").Item(2003.0)("LLitho") = "Sandstone"
+        Return Main
+    End Function
+
+    ''' <summary>
+    ''' Each ticked format is written to the chosen folder and to ExportData beside the well.
+    ''' </summary>
+    <Fact>
+    Public Sub ExportWritesEachFormatToBothFolders()
+        Dim Folder As String = UI.TempFolder
+        Dim Target As String = UI.TempFolder
+        SampleWell(Folder)
+        Export(Target, "Synopsis", "LAS 2.0", "LAS 3.0", "XML", "GEOLOG ASCII", "GEOLOG DAT", "WITSML 1.2", "WITSML 1.3", "GPNETXML")
 
         Assert.Equal("Done", UI.Messages.Last)
         For Each Name As String In {"out.LAS", "out.LAS3", "out.XML", "out_Well.gasc", "out_Well.dat", "out_log120.xml", "out_MudLog120.xml", "out_log131.xml", "out_MudLog131.xml", "out.GXML"}

@@ -72,6 +72,127 @@ Public Class ImportTests
     End Sub
 
     ''' <summary>
+    ''' File>Import>Survey Data without a well file: after Yes to going on, each survey line in
+    ''' the well's depths becomes a survey label on the chosen track, its first four columns in
+    ''' the text.
+    ''' </summary>
+    <Fact>
+    Public Sub SurveyLinesBecomeLabelsOnTheChosenTrack()
+        Dim Folder As String = UI.TempFolder
+        UI.NewWell(Folder)
+        Dim Survey As String = IO.Path.Combine(Folder, "survey.txt")
+        IO.File.WriteAllText(Survey, "MD Inc Azi TVD" & vbCrLf & "2010.7 1.5 45 2010.6" & vbCrLf & "9000 2 46 8999" & vbCrLf)
+        UI.Choose("ImportSurveys_Click")
+        Dim Form As frmImportSurvey = Application.OpenForms.OfType(Of frmImportSurvey).Single
+        UI.OnDialog(Of OpenFileDialog)(Sub(F) F.FileName = Survey)
+        UI.Click(Form.btnSurveyFile)
+        Assert.StartsWith("MD Inc Azi TVD", Form.txtSurveyFilePreview.Text)
+        Form.lstDestinationTrack.SelectedItem = UI.Track("LINEARTRACK")
+        Form.MDCol.Value = 1 : Form.IncCol.Value = 2 : Form.AZICol.Value = 3 : Form.TVDCol.Value = 4
+        UI.Answers.Enqueue(DialogResult.Yes)
+        UI.Click(Form.btnImport)
+        Assert.Equal("Well file is unavailable, do you want to continue?", UI.Messages.Single)
+        Dim Label As clsTextItem = UI.Labels("LINEARTRACK").Single
+        Assert.Equal(2010.0, CDbl(Label.Item("Depth")))
+        Assert.True(CBool(Label.Item("Survey")))
+        Assert.Equal("2010.70MD 1.50Inc" & vbCrLf & "45.00AZI 2010.60TVD ", Label.Item("Text"))
+        UI.Click(Form.btnCancel)
+    End Sub
+
+    ''' <summary>
+    ''' A GPNETXML export imports back into a new well from the same template: the header, the
+    ''' lithology, the curve matched in the cross-reference dialog, and its plot frequency and
+    ''' plot type codes (10 and 2 as the curve attributes store them).
+    ''' </summary>
+    <Fact>
+    Public Sub GpnetXmlExportImportsBack()
+        Dim Target As String = UI.TempFolder
+        ExportTests.SampleWell(UI.TempFolder)
+        UI.Curve("GAS").CurveAttributes("PlotType") = PlotType.ReserveBlank
+        ExportTests.Export(Target, "GPNETXML")
+        UI.NewWell(UI.TempFolder)
+        UI.Curve("GAS").CurveAttributes("PlotFreq") = PlotFrequency.All
+        UI.OnDialog(Of OpenFileDialog)(Sub(F) F.FileName = IO.Path.Combine(Target, "out.GXML"))
+        UI.OnShown(Of frmEnterDepthRange)(Sub(D)
+                                              D.txtStartDepth.Text = "2000"
+                                              D.txtStopDepth.Text = "2100"
+                                              UI.Click(D.btnOK)
+                                          End Sub)
+        UI.Answers.Enqueue(DialogResult.No)
+        UI.Answers.Enqueue(DialogResult.Yes)
+        UI.OnShown(Of frmXMLCrossReferences)(Sub(D)
+                                                 D.lstDataMatch.SelectedItem = D.lstDataMatch.Items.Cast(Of ClsDataCrossReference).Single(Function(X) X.m_TableRootName = "GAS")
+                                                 D.cmbMatchWith.Text = "GAS"
+                                                 UI.Click(D.btnMoveTo)
+                                                 UI.Click(D.btnOK)
+                                             End Sub)
+        UI.OnShown(Of frmXMLCrossReferences)(Sub(D) UI.Click(D.btnCancel))
+        UI.Choose("GPNETXMLToolStripMenuItem_Click")
+        Assert.Equal({"Done", "Do you want to clear text and scales?", "Do you want to import the header?"}, UI.Messages)
+        Assert.Equal("Test 1", CType(UI.GetField(UI.MainForm, "Header"), IControlLookUp).Item("txtWellName"))
+        Assert.Equal(50.0, CDbl(UI.Curve("GAS").Item(2005.0)))
+        Assert.Equal(-999.25, CDbl(UI.Curve("GAS").Item(2011.0)))
+        Assert.Equal("Sandstone", UI.Curve("Lithology").Item(2003.0)("ULitho"))
+        Assert.Equal(PlotFrequency.tencm, CType(UI.Curve("GAS").CurveAttributes("PlotFreq"), PlotFrequency))
+        Assert.Equal(PlotType.ReserveBlank, CType(UI.Curve("GAS").CurveAttributes("PlotType"), PlotType))
+    End Sub
+
+    ''' <summary>
+    ''' File>Import>GP_XML: the header comes in as it is, the lithology codes become names, the
+    ''' curve and the text go where the cross-reference dialogs send them, with PlotFreq code 3 as
+    ''' 10 and PlotType FALSE as 2.
+    ''' </summary>
+    <Fact>
+    Public Sub GpXmlImportFillsHeaderLithologyCurveAndText()
+        UI.NewWell(UI.TempFolder)
+        UI.OnDialog(Of OpenFileDialog)(Sub(F) F.FileName = UI.DataPath("Data/GP.xml"))
+        UI.OnShown(Of frmXMLCrossReferences)(Sub(D)
+                                                 D.lstDataMatch.SelectedIndex = 0
+                                                 D.cmbMatchWith.Text = "GAS"
+                                                 UI.Click(D.btnMoveTo)
+                                                 UI.Click(D.btnOK)
+                                             End Sub)
+        UI.OnShown(Of frmXMLCrossReferences)(Sub(D)
+                                                 D.lstDataMatch.SelectedIndex = 0
+                                                 D.cmbMatchWith.Text = "LITHOTRACK"
+                                                 UI.Click(D.btnMoveTo)
+                                                 UI.Click(D.btnOK)
+                                             End Sub)
+        UI.Choose("GPXMLImport_Click")
+        Assert.Equal("Batch 1", CType(UI.GetField(UI.MainForm, "Header"), IControlLookUp).Item("txtWellName"))
+        Assert.Equal("Sandstone", UI.Curve("Lithology").Item(2003.0)("ULitho"))
+        Assert.Equal("Siltstone", UI.Curve("Lithology").Item(2003.0)("LLitho"))
+        Assert.Equal(35.0, CDbl(UI.Curve("GAS").Item(2002.0)))
+        Assert.Equal(10, CInt(UI.Curve("GAS").CurveAttributes("PlotFreq")))
+        Assert.Equal(2, CInt(UI.Curve("GAS").CurveAttributes("PlotType")))
+        Assert.Equal("Ss fine grained", UI.Labels("LITHOTRACK").Single.Item("Text"))
+    End Sub
+
+    ''' <summary>
+    ''' File>XML Batch Import: each GP_XML under TestXMLs beside the program becomes a well file
+    ''' made from Templates/Batch.HTGP over the header's depths, which opens with the file's data.
+    ''' </summary>
+    <Fact>
+    Public Sub XmlBatchImportMakesAWellFileForEachXml()
+        Dim Folder As String = UI.DataPath("TestXMLs")
+        If IO.Directory.Exists(Folder) Then IO.Directory.Delete(Folder, True)
+        IO.Directory.CreateDirectory(Folder)
+        IO.File.Copy(UI.DataPath("Data/GP.xml"), IO.Path.Combine(Folder, "gp.xml"))
+        Dim Main As Form1 = UI.MainForm
+        UI.Choose("XMLBatchImportToolStripMenuItem_Click")
+        Dim Made As String = IO.Directory.GetFiles(Folder, "*.HBIN").Single
+        UI.CallMember(Main, "OpenFile", Made)
+        Assert.Equal("Batch 1", CType(UI.GetField(Main, "Header"), IControlLookUp).Item("txtWellName"))
+        Dim Max, Min As Double
+        UI.Curve("GAS").FindDepthLimits(Max, Min)
+        Assert.Equal({2000.0, 2100.0}, {Min, Max})
+        Assert.Equal(25.0, CDbl(UI.Curve("GAS").Item(2001.0)))
+        Assert.Equal("Siltstone", UI.Curve("Lithology").Item(2003.0)("LLitho"))
+        Assert.Equal("Ss fine grained", UI.Labels("LITHOTRACK").Single.Item("Text"))
+        IO.Directory.Delete(Folder, True)
+    End Sub
+
+    ''' <summary>
     ''' File>Import>Ascii: the depth column and GAS's column are set in the list, data starts at
     ''' line 2, and depths outside the well are skipped.
     ''' </summary>

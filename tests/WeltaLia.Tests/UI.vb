@@ -12,6 +12,7 @@ Friend Module UI
     Public ReadOnly Inputs As New Queue(Of String)
     Private ReadOnly Pending As New List(Of KeyValuePair(Of Type, Action(Of Form)))
     <ThreadStatic> Private Watcher As Timer
+    Private ReadOnly Acting As New List(Of Form)
 
     ''' <summary>
     ''' The program's main window, shown so that its Load has run.
@@ -43,6 +44,7 @@ Friend Module UI
         Answers.Clear()
         Inputs.Clear()
         Pending.Clear()
+        Acting.Clear()
     End Sub
 
     ''' <summary>
@@ -186,11 +188,19 @@ Friend Module UI
                     End If
                     Exit Sub
                 End If
-                If Item.Key.IsInstanceOfType(OpenForm) AndAlso OpenForm.Modal AndAlso OpenForm.Enabled Then
+                If Item.Key.IsInstanceOfType(OpenForm) AndAlso OpenForm.Modal AndAlso OpenForm.Enabled AndAlso Not Acting.Contains(OpenForm) Then
                     ' A dialog that was shown before is enabled by the program when it is idle.
-                    ' Posted, so a message box the action raises is answered by the next tick.
+                    ' Posted, so a message box the action raises is answered by the next tick;
+                    ' the next action on the same form waits until this one has closed it.
                     Pending.Remove(Item)
-                    OpenForm.BeginInvoke(Item.Value, OpenForm)
+                    Acting.Add(OpenForm)
+                    OpenForm.BeginInvoke(New Action(Sub()
+                                                        Try
+                                                            Item.Value.Invoke(OpenForm)
+                                                        Finally
+                                                            Acting.Remove(OpenForm)
+                                                        End Try
+                                                    End Sub))
                     Exit Sub
                 End If
             Next
