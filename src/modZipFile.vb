@@ -196,7 +196,7 @@ Module modZipFile
     Private Function IsInsideFolder(ByVal BaseFolder As String, ByVal Candidate As String) As Boolean
         '   True when Candidate resolves to a location within BaseFolder
         Try
-            Dim m_base As String = Path.GetFullPath(BaseFolder).TrimEnd("\"c) & "\"
+            Dim m_base As String = Path.GetFullPath(BaseFolder.TrimEnd("\"c) & "\")
             Dim m_full As String = Path.GetFullPath(Candidate)
             Return m_full.StartsWith(m_base, StringComparison.OrdinalIgnoreCase)
         Catch ex As Exception

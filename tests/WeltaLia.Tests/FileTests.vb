@@ -101,6 +101,30 @@ Public Class FileTests
         Assert.Equal(2200.0, MaxDepth)
     End Sub
 
+    ''' <summary>
+    ''' File>Backup zips the chosen folder into &lt;name&gt;_HBackup.zip in the chosen destination;
+    ''' File>Restore unzips it into that folder's name beside the program.
+    ''' </summary>
+    <Fact>
+    Public Sub BackupZipsAFolderAndRestoreUnzipsItBesideTheProgram()
+        Dim Folder As String = UI.TempFolder
+        Dim Target As String = UI.TempFolder
+        UI.NewWell(Folder)
+        Dim Name As String = IO.Path.GetFileName(Folder)
+        UI.OnDialog(Of FolderBrowserDialog)(Sub(D) D.SelectedPath = Folder)
+        UI.OnDialog(Of FolderBrowserDialog)(Sub(D) D.SelectedPath = Target)
+        UI.Choose("BackupToolStripMenuItem_Click")
+        Dim Zip As String = IO.Path.Combine(Target, Name & "_HBackup.zip")
+        Assert.True(IO.File.Exists(Zip))
+        Dim Saved As Byte() = IO.File.ReadAllBytes(IO.Path.Combine(Folder, "well.hbin"))
+        UI.OnDialog(Of OpenFileDialog)(Sub(D) D.FileName = Zip)
+        UI.Choose("RestoreToolStripMenuItem_Click")
+        Dim Restored As String = UI.DataPath(Name)
+        Assert.Equal(Saved, IO.File.ReadAllBytes(IO.Path.Combine(Restored, "well.hbin")))
+        IO.Directory.Delete(Restored, True)
+        Assert.Equal("Done", UI.Messages.Last)
+    End Sub
+
     <Fact>
     Public Sub ClosingTheWindowSavesTheOpenWell()
         Dim Folder As String = UI.TempFolder
