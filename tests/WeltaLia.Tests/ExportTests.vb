@@ -49,6 +49,39 @@ Public Class ExportTests
     End Function
 
     ''' <summary>
+    ''' File>Expand sample descriptions: the chosen track's labels, in depth order with GP.dic's
+    ''' shorthands expanded, are saved to the chosen file and to SampleDesc beside the well.
+    ''' </summary>
+    <Fact>
+    Public Sub ExpandSampleDescriptionsWritesTheLabelsExpanded()
+        Dim Folder As String = UI.TempFolder
+        UI.NewWell(Folder)
+        Dim Labels As New clsTextObject
+        For Each Sample In {New With {.Depth = 2010.0, .Text = "Sh grey"}, New With {.Depth = 2004.0, .Text = "Sst, fine"}}
+            Dim Label As New clsTextItem
+            Label.Item("Depth") = Sample.Depth
+            Label.Item("Text") = Sample.Text
+            Label.Item("Font") = New Font("Arial", 10)
+            Labels.Add(Label)
+        Next
+        UI.Track("LITHOTRACK").Item("objText") = Labels
+        UI.OnShown(Of frmSelectTrack)(Sub(D)
+                                          D.lstAllTracks.SelectedItem = UI.Track("LITHOTRACK")
+                                          UI.Click(D.btnNext)
+                                      End Sub)
+        UI.OnShown(Of frmExportWizardPage3)(Sub(D)
+                                                Assert.Equal("well", D.txtFilePrefix.Text)
+                                                D.txtFilePath.Text = Folder & "/"
+                                                UI.Click(D.btnOK)
+                                            End Sub)
+        UI.OnShown(Of frmDictionaryEntry)(Sub(D) UI.Click(D.btnSave))
+        UI.Choose("ExpandSampleDescriptionsToolStripMenuItem_Click")
+        Dim Expected As String = "2004.00" & vbTab & "sandstone, fine" & Environment.NewLine & "2010.00" & vbTab & "shale grey" & Environment.NewLine
+        Assert.Equal(Expected, IO.File.ReadAllText(IO.Path.Combine(Folder, "well.txt")))
+        Assert.Equal(Expected, IO.File.ReadAllText(IO.Path.Combine(Folder, "SampleDesc", "well.txt")))
+    End Sub
+
+    ''' <summary>
     ''' Each ticked format is written to the chosen folder and to ExportData beside the well.
     ''' </summary>
     <Fact>
