@@ -285,6 +285,8 @@ Partial Public Class Form1
             PaperHeight = PrintableArea.Height
             PrintableArea = MyPrinterSettings.DefaultPageSettings.PrintableArea
             PaperWidth = PrintableArea.Width
+            ' mono leaves the printable area empty; the paper's size stands in for it.
+            If PrintableArea.IsEmpty Then PaperWidth = MyPrinterSettings.DefaultPageSettings.PaperSize.Width : PaperHeight = MyPrinterSettings.DefaultPageSettings.PaperSize.Height
             MyPrinterSettings.DefaultPageSettings.PaperSize = New PaperSize("Custom", CInt(PaperWidth), CInt(PaperHeight))
             lblStatus.Text = "Printing"
             GPPrintDocument.PrinterSettings = MyPrinterSettings

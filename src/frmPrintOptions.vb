@@ -204,7 +204,7 @@ Public Class frmPrintOptions
     End Sub
 
     Private Sub InitClientLogos()
-        Dim filePath As String = ApplicationDirectory & "\Clientlogos\"
+        Dim filePath As String = ApplicationDirectory & "\ClientLogos\"
 
         CmbClientLogos.Items.Clear()
         ' "None" is always the first item. Only file names are listed, without their folder.
