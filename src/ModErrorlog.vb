@@ -16,7 +16,7 @@ Module ModErrorlog
 
         m_AttachedErrorFile = sErrorLogPath
         Try
-
+            AppendError(sErrorLogPath, Format(Now, "yyyy-MM-dd HH:mm:ss") & " " & ex.ToString)
         Catch era As Exception
             MsgBox("Problem recording error." & vbCrLf & era.Message)
             Exit Sub
@@ -31,7 +31,7 @@ Module ModErrorlog
         Const mailAdmin As String = "Support Admin <support.admin@geoservices.example>"
         ' A new client is made on each call, so an earlier send still running no longer reaches
         ' the handler.
-        EmailSender = New SmtpClient("mail.geoservices.example")
+        EmailSender = New SmtpClient(My.Settings.SmtpHost, My.Settings.SmtpPort)
         Dim em As New MailMessage
         em.From = New MailAddress("GP_Error@geoservices.example")
         em.To.Add(mailAdmin)
@@ -40,8 +40,9 @@ Module ModErrorlog
 
         Try
             EmailBusy = True
-            ' Attaches the SendErrorLog.txt copy, not errorlog.txt. Without that file the mail
-            ' goes out with no attachment.
+            ' Attaches SendErrorLog.txt, a copy of errorlog.txt, so the log stays free for new
+            ' errors while the mail is sent. Without a log the mail goes out with no attachment.
+            If My.Computer.FileSystem.FileExists(m_AttachedErrorFile) Then My.Computer.FileSystem.CopyFile(m_AttachedErrorFile, m_CopyOfErrorFile, True)
             If My.Computer.FileSystem.FileExists(m_CopyOfErrorFile) Then
                 Dim fa As New System.Net.Mail.Attachment(m_CopyOfErrorFile)
                 fa.TransferEncoding = System.Net.Mime.TransferEncoding.Base64

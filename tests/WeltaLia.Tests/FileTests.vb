@@ -125,6 +125,73 @@ Public Class FileTests
         Assert.Equal("Done", UI.Messages.Last)
     End Sub
 
+    ''' <summary>
+    ''' An error met in a job (GPNET_XML import of a broken file) lands in errorlog.txt beside the
+    ''' program; File>E-Mail Errorlog sends a copy of it, as SendErrorLog.txt, to the server named
+    ''' in the settings, here a listener on loopback.
+    ''' </summary>
+    <Fact>
+    Public Sub ErrorLogIsWrittenAndMailed()
+        Dim Log As String = UI.DataPath("errorlog.txt")
+        If IO.File.Exists(Log) Then IO.File.Delete(Log)
+        Dim Folder As String = UI.TempFolder
+        Dim Main As Form1 = UI.NewWell(Folder)
+        Dim Broken As String = IO.Path.Combine(Folder, "broken.gxml")
+        IO.File.WriteAllText(Broken, "<GPNETXML><GPNET_Header>")
+        UI.OnDialog(Of OpenFileDialog)(Sub(F) F.FileName = Broken)
+        UI.OnShown(Of frmEnterDepthRange)(Sub(D)
+                                              D.txtStartDepth.Text = "2000"
+                                              D.txtStopDepth.Text = "2100"
+                                              UI.Click(D.btnOK)
+                                          End Sub)
+        UI.Choose("GPNETXMLToolStripMenuItem_Click")
+        Assert.Contains("System.Xml.XmlException", IO.File.ReadAllText(Log))
+
+        Dim Listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        Listener.Start()
+        Dim Received As New Text.StringBuilder
+        Dim Server As Task = Task.Run(Sub()
+                                          Using Client As Net.Sockets.TcpClient = Listener.AcceptTcpClient(), Stream As Net.Sockets.NetworkStream = Client.GetStream()
+                                              Dim Reader As New IO.StreamReader(Stream)
+                                              Dim Writer As New IO.StreamWriter(Stream) With {.AutoFlush = True, .NewLine = vbCrLf}
+                                              Writer.WriteLine("220 loopback")
+                                              Dim Line As String = Reader.ReadLine()
+                                              Do While Line IsNot Nothing
+                                                  Received.AppendLine(Line)
+                                                  If Line.StartsWith("DATA") Then
+                                                      Writer.WriteLine("354 go on")
+                                                      Do
+                                                          Line = Reader.ReadLine()
+                                                          Received.AppendLine(Line)
+                                                      Loop Until Line = "."
+                                                      Writer.WriteLine("250 queued")
+                                                  ElseIf Line.StartsWith("QUIT") Then
+                                                      Writer.WriteLine("221 bye")
+                                                      Exit Do
+                                                  Else
+                                                      Writer.WriteLine("250 ok")
+                                                  End If
+                                                  Line = Reader.ReadLine()
+                                              Loop
+                                          End Using
+                                      End Sub)
+        WeltaLia.My.Settings.Item("SmtpHost") = "127.0.0.1"
+        WeltaLia.My.Settings.Item("SmtpPort") = CType(Listener.LocalEndpoint, Net.IPEndPoint).Port
+        Try
+            UI.Choose("EMailErrorlogToolStripMenuItem_Click")
+            Dim Until As Date = Now.AddSeconds(20)
+            Do While Main.lblStatus.Text <> "Error log send" AndAlso Now < Until
+                Application.DoEvents()
+            Loop
+        Finally
+            WeltaLia.My.Settings.Reload()
+            Listener.Stop()
+        End Try
+        Assert.Equal("Error log send", Main.lblStatus.Text)
+        Assert.Contains("SendErrorLog.txt", Received.ToString)
+        Assert.Equal(IO.File.ReadAllText(Log), IO.File.ReadAllText(UI.DataPath("SendErrorLog.txt")))
+    End Sub
+
     <Fact>
     Public Sub ClosingTheWindowSavesTheOpenWell()
         Dim Folder As String = UI.TempFolder
