@@ -291,6 +291,8 @@ Partial Public Class Form1
             lblStatus.Text = "Printing"
             GPPrintDocument.PrinterSettings = MyPrinterSettings
             GPPrintPreviewDialog.Document = GPPrintDocument
+            ' mono's preview keeps a controller that prints, once the document has one.
+            GPPrintDocument.PrintController = New PreviewPrintController
             GPPrintPreviewDialog.ShowDialog()
 
         End If

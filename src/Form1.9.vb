@@ -105,6 +105,7 @@ Partial Public Class Form1
 
         If Not MyPrinterSettings Is Nothing Then
             GPPrintDocument.PrinterSettings = MyPrinterSettings
+            GPPrintDocument.PrintController = New StandardPrintController
             GPPrintDocument.Print()
             lblStatus.Text = "Printing"
         Else

@@ -1,0 +1,67 @@
+Imports System.Drawing.Printing
+
+''' <summary>
+''' Printing needs a printer under mono: .ci/run sets up CUPS with a PDF printer.
+''' </summary>
+Public Class PrintTests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        UI.Reset()
+    End Sub
+
+    ''' <summary>
+    ''' The printer dialog, then the print options with header, log and the client logo.
+    ''' </summary>
+    Private Sub ChooseOptions(ByVal Act As Action(Of frmPrintOptions))
+        UI.OnDialog(Of PrintDialog)(Sub(D) Return)
+        UI.OnShown(Of frmPrintOptions)(Sub(D)
+                                           D.chkHeader.Checked = True
+                                           D.chkLog.Checked = True
+                                           D.txtEndDepth.Text = "2050"
+                                           D.CmbClientLogos.SelectedItem = "Blank.png"
+                                           Act(D)
+                                           UI.Click(D.btnPrint)
+                                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' File>Print Preview: the preview holds the header's pages and then the log's, drawn
+    ''' through GPPrintDocument with a preview controller.
+    ''' </summary>
+    <Fact>
+    Public Sub PreviewHoldsTheHeaderAndTheLog()
+        ExportTests.SampleWell(UI.TempFolder)
+        UI.Choose("SaveToolStripMenuItem_Click")
+        Dim Pages() As PreviewPageInfo = Nothing
+        ChooseOptions(Sub(D) Return)
+        UI.OnShown(Of PrintPreviewDialog)(Sub(D)
+                                              Dim Controller As New PreviewPrintController
+                                              D.Document.PrintController = Controller
+                                              D.Document.Print()
+                                              Pages = Controller.GetPreviewPageInfo
+                                              D.Close()
+                                          End Sub)
+        UI.Choose("PrintPreviewToolStripMenuItem_Click")
+        Assert.InRange(Pages.Length, 3, 10)
+        Dim First As Bitmap = CType(Pages(0).Image, Bitmap)
+        Dim Last As Bitmap = CType(Pages.Last.Image, Bitmap)
+        Assert.True(First.Height > First.Width, "the header is upright")
+        Assert.True(Ink(First) > 1000, "the header is drawn")
+        Assert.True(Ink(CType(Pages(Pages.Length - 2).Image, Bitmap)) > 1000, "the log is drawn")
+    End Sub
+
+    ''' <summary>
+    ''' Pixels that are not white, counted on a grid.
+    ''' </summary>
+    Private Function Ink(ByVal Page As Bitmap) As Integer
+        Dim Count As Integer
+        For x As Integer = 0 To Page.Width - 1 Step 2
+            For y As Integer = 0 To Page.Height - 1 Step 2
+                If Page.GetPixel(x, y).GetBrightness < 0.9 Then Count += 1
+            Next
+        Next
+        Return Count
+    End Function
+
+End Class
