@@ -353,8 +353,11 @@ Partial Public Class Form1
                 End If
                 PrintTracks.Paint(sender, e, GraphicObject)
                 If m_OnePageSummary And Not CreateTIFFBitmap Then
-                    e.Graphics.DrawImage(NewBitmap, New PointF(0, 0))
-                    NewBitmap.Dispose()
+                    ' A preview draws the summary straight onto its page and has no bitmap.
+                    If NewBitmap IsNot Nothing Then
+                        e.Graphics.DrawImage(NewBitmap, New PointF(0, 0))
+                        NewBitmap.Dispose()
+                    End If
                     e.HasMorePages = False
                 ElseIf Not e.HasMorePages And PrintAllCores Then
                     Call PrintCore(PrintTracks, CurrentCore, e)

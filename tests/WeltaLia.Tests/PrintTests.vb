@@ -52,6 +52,45 @@ Public Class PrintTests
     End Sub
 
     ''' <summary>
+    ''' File>Printer Setup keeps the settings chosen in the printer dialog for the prints.
+    ''' </summary>
+    <Fact>
+    Public Sub PrinterSetupKeepsTheChosenSettings()
+        Dim Main As Form1 = UI.NewWell(UI.TempFolder)
+        UI.OnDialog(Of PrintDialog)(Sub(D) D.PrinterSettings.Copies = 3)
+        UI.Choose("PrinterSetupToolStripMenuItem_Click")
+        Dim Kept As PrinterSettings = CType(UI.GetField(Main, "MyPrinterSettings"), PrinterSettings)
+        Assert.Equal(3, CInt(Kept.Copies))
+        Assert.Equal("PDF", Kept.PrinterName)
+    End Sub
+
+    ''' <summary>
+    ''' The One page option re-homes the well's curves into the chosen wellpath template and
+    ''' previews the summary on one page.
+    ''' </summary>
+    <Fact>
+    Public Sub OnePagePreviewsTheSummary()
+        ExportTests.SampleWell(UI.TempFolder)
+        UI.Choose("SaveToolStripMenuItem_Click")
+        Dim Pages() As PreviewPageInfo = Nothing
+        ChooseOptions(Sub(D)
+                          D.chkHeader.Checked = False
+                          D.RadOnePage.Checked = True
+                          UI.OnDialog(Of OpenFileDialog)(Sub(F) F.FileName = UI.DataPath("Templates/wellpath.htgp"))
+                      End Sub)
+        UI.OnShown(Of PrintPreviewDialog)(Sub(D)
+                                              Dim Controller As New PreviewPrintController
+                                              D.Document.PrintController = Controller
+                                              D.Document.Print()
+                                              Pages = Controller.GetPreviewPageInfo
+                                              D.Close()
+                                          End Sub)
+        UI.Choose("PrintPreviewToolStripMenuItem_Click")
+        Assert.Single(Pages)
+        Assert.True(Ink(CType(Pages(0).Image, Bitmap)) > 1000)
+    End Sub
+
+    ''' <summary>
     ''' Pixels that are not white, counted on a grid.
     ''' </summary>
     Private Function Ink(ByVal Page As Bitmap) As Integer
