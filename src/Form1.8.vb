@@ -312,9 +312,17 @@ Partial Public Class Form1
         Static PrintFileCounter As Integer = 0
 
         Dim GraphicObject As IGraphicsObject
-        GraphicObject = New clsGraphicOutput(e.Graphics)
+        Dim PrinterPage As Bitmap = Nothing
+        If e.Graphics.VisibleClipBounds.IsEmpty Then
+            ' mono's printer graphics has no size: the page is drawn as a preview page, then printed.
+            PrinterPage = New Bitmap(e.PageSettings.PaperSize.Width, e.PageSettings.PaperSize.Height)
+            GraphicObject = New clsGraphicOutput(System.Drawing.Graphics.FromImage(PrinterPage))
+            CType(GraphicObject, clsGraphicOutput).Clear(Color.White)
+        Else
+            GraphicObject = New clsGraphicOutput(e.Graphics)
+        End If
         GraphicObject.Landscape = e.PageSettings.Landscape
-        GraphicObject.IsPreview = GPPrintDocument.PrintController.IsPreview
+        GraphicObject.IsPreview = GPPrintDocument.PrintController.IsPreview Or PrinterPage IsNot Nothing
         If (CreateTIFFBitmap Or m_OnePageSummary) And Not GraphicObject.IsPreview Then
             NewBitmap = GetBitmap(GraphicObject)
             GraphicObject = New clsGraphicOutput(System.Drawing.Graphics.FromImage(NewBitmap))
@@ -370,6 +378,7 @@ Partial Public Class Form1
                 ErrorEvent(ex)
             End Try
         End If
+        If PrinterPage IsNot Nothing Then e.Graphics.DrawImage(PrinterPage, 0, 0)
         If CreateTIFFBitmap And Not GraphicObject.IsPreview Then
             If Not m_LastSavedFileName = "" Then
                 PrintFileCounter += 1

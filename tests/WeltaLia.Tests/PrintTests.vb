@@ -52,6 +52,29 @@ Public Class PrintTests
     End Sub
 
     ''' <summary>
+    ''' File>Print sends the header's and the log's pages to the printer, here CUPS-PDF, which
+    ''' writes them into ~/PDF.
+    ''' </summary>
+    <Fact>
+    Public Sub PrintSendsThePagesToThePrinter()
+        Dim Spool As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+        Dim Before As Date = Now
+        ExportTests.SampleWell(UI.TempFolder)
+        UI.Choose("SaveToolStripMenuItem_Click")
+        ChooseOptions(Sub(D) Return)
+        UI.Choose("PrintToolStripMenuItem_Click")
+        Dim Printed As IO.FileInfo = Nothing
+        Do While Printed Is Nothing AndAlso Now < Before.AddSeconds(60)
+            Threading.Thread.Sleep(500)
+            If IO.Directory.Exists(Spool) Then Printed = New IO.DirectoryInfo(Spool).GetFiles("*.pdf").FirstOrDefault(Function(F) F.LastWriteTime >= Before.AddSeconds(-1) AndAlso F.Length > 0)
+        Loop
+        Assert.NotNull(Printed)
+        Threading.Thread.Sleep(1000)
+        Dim Pages As Integer = Text.RegularExpressions.Regex.Matches(IO.File.ReadAllText(Printed.FullName, Text.Encoding.ASCII), "/Type\s*/Page[^s]").Count
+        Assert.InRange(Pages, 3, 10)
+    End Sub
+
+    ''' <summary>
     ''' File>Printer Setup keeps the settings chosen in the printer dialog for the prints.
     ''' </summary>
     <Fact>
