@@ -313,15 +313,19 @@ Partial Public Class Form1
 
         Dim GraphicObject As IGraphicsObject
         Dim PrinterPage As Bitmap = Nothing
-        If e.Graphics.VisibleClipBounds.IsEmpty Then
-            ' mono's printer graphics has no size: the page is drawn as a preview page, then printed.
+        Dim Bounds As RectangleF = e.Graphics.VisibleClipBounds
+        If Bounds.IsEmpty Or (e.PageSettings.Landscape And Bounds.Width < Bounds.Height) Then
+            ' mono's printer graphics has no size, and mono keeps landscape pages upright: the page
+            ' is drawn as a preview page in its own orientation, then put on the paper.
             PrinterPage = New Bitmap(e.PageSettings.PaperSize.Width, e.PageSettings.PaperSize.Height)
+            If e.PageSettings.Landscape Then PrinterPage = New Bitmap(e.PageSettings.PaperSize.Height, e.PageSettings.PaperSize.Width)
             GraphicObject = New clsGraphicOutput(System.Drawing.Graphics.FromImage(PrinterPage))
             CType(GraphicObject, clsGraphicOutput).Clear(Color.White)
+            GraphicObject.Landscape = False
         Else
             GraphicObject = New clsGraphicOutput(e.Graphics)
+            GraphicObject.Landscape = e.PageSettings.Landscape
         End If
-        GraphicObject.Landscape = e.PageSettings.Landscape
         GraphicObject.IsPreview = GPPrintDocument.PrintController.IsPreview Or PrinterPage IsNot Nothing
         If (CreateTIFFBitmap Or m_OnePageSummary) And Not GraphicObject.IsPreview Then
             NewBitmap = GetBitmap(GraphicObject)
@@ -378,7 +382,10 @@ Partial Public Class Form1
                 ErrorEvent(ex)
             End Try
         End If
-        If PrinterPage IsNot Nothing Then e.Graphics.DrawImage(PrinterPage, 0, 0)
+        If PrinterPage IsNot Nothing Then
+            If e.PageSettings.Landscape Then PrinterPage.RotateFlip(RotateFlipType.Rotate90FlipNone)
+            e.Graphics.DrawImage(PrinterPage, New Rectangle(0, 0, e.PageSettings.PaperSize.Width, e.PageSettings.PaperSize.Height))
+        End If
         If CreateTIFFBitmap And Not GraphicObject.IsPreview Then
             If Not m_LastSavedFileName = "" Then
                 PrintFileCounter += 1

@@ -26,6 +26,9 @@ Public Class clsGraphicOutput
     Private m_YOffset As Double
     Private m_IsPreview As Boolean
     Private m_Landscape As Boolean
+    ' The page as the Graphics first shows it. mono's visible bounds follow each track's clip, so a
+    ' preview page is measured from these.
+    Private m_PageBounds As RectangleF
 #End Region
 
 #Region " Constructor "
@@ -38,6 +41,7 @@ Public Class clsGraphicOutput
         Me.m_OutputTo = objGraphics
         Me.m_DPIx = m_OutputTo.DpiX
         m_DPIy = m_OutputTo.DpiY
+        m_PageBounds = m_OutputTo.VisibleClipBounds
 
         m_OutputTo.CompositingQuality = CompositingQuality.HighSpeed
         m_OutputTo.SmoothingMode = SmoothingMode.HighSpeed
@@ -343,12 +347,13 @@ Public Class clsGraphicOutput
                 PageHeight = Me.m_OutputTo.VisibleClipBounds.Height
             Else
                 If Me.m_IsPreview = True Then
-                    PageHeight = Me.m_OutputTo.VisibleClipBounds.Width
+                    PageHeight = Me.m_PageBounds.Width
                 Else
                     PageHeight = Me.m_OutputTo.VisibleClipBounds.Height
                 End If
             End If
 
+            If Me.m_IsPreview = True And m_Landscape = False Then PageHeight = Me.m_PageBounds.Height
             If Me.m_IsPreview = True Then PageHeight = PageHeight / 100
             If Me.m_YOffset > 0 And Me.m_IsPreview = False Then
                 PageHeight += Me.m_YOffset
@@ -577,11 +582,11 @@ Public Class clsGraphicOutput
             ' In portrait the StartY offset is never added. In landscape without preview the clip
             ' width is kept and the offset is added.
             If m_Landscape = False Then
-                If Me.m_IsPreview = True Then PageWidth = PageWidth / 100
+                If Me.m_IsPreview = True Then PageWidth = Me.m_PageBounds.Width / 100
                 Return PageWidth
             Else ' flipped for landscape orientation
                 If Me.m_IsPreview = True Then
-                    PageWidth = Me.m_OutputTo.VisibleClipBounds.Height
+                    PageWidth = Me.m_PageBounds.Height
                     PageWidth = PageWidth / 100
                 End If
                 If Me.m_YOffset > 0 And Me.m_IsPreview = False Then

@@ -48,7 +48,7 @@ Public Class PrintTests
         Dim Last As Bitmap = CType(Pages.Last.Image, Bitmap)
         Assert.True(First.Height > First.Width, "the header is upright")
         Assert.True(Ink(First) > 1000, "the header is drawn")
-        Assert.True(Ink(CType(Pages(Pages.Length - 2).Image, Bitmap)) > 1000, "the log is drawn")
+        Assert.True(Ink(Last) > 1000, "the log is drawn")
     End Sub
 
     ''' <summary>
