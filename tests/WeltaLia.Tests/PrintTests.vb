@@ -75,6 +75,31 @@ Public Class PrintTests
     End Sub
 
     ''' <summary>
+    ''' Append all cores: after the well's log, CORE1.hbin beside the well follows with its core
+    ''' header and log.
+    ''' </summary>
+    <Fact>
+    Public Sub AppendAllCoresAddsTheCorePages()
+        Dim Folder As String = UI.TempFolder
+        ExportTests.SampleWell(Folder)
+        UI.Choose("SaveToolStripMenuItem_Click")
+        IO.File.Copy(IO.Path.Combine(Folder, "well.hbin"), IO.Path.Combine(Folder, "CORE1.hbin"))
+        Dim Counts As New List(Of Integer)
+        For Each Cores As Boolean In {False, True}
+            ChooseOptions(Sub(D) D.chkAppendCores.Checked = Cores)
+            UI.OnShown(Of PrintPreviewDialog)(Sub(D)
+                                                  Dim Controller As New PreviewPrintController
+                                                  D.Document.PrintController = Controller
+                                                  D.Document.Print()
+                                                  Counts.Add(Controller.GetPreviewPageInfo.Length)
+                                                  D.Close()
+                                              End Sub)
+            UI.Choose("PrintPreviewToolStripMenuItem_Click")
+        Next
+        Assert.True(Counts(1) > Counts(0), String.Join(" ", Counts))
+    End Sub
+
+    ''' <summary>
     ''' File>Printer Setup keeps the settings chosen in the printer dialog for the prints.
     ''' </summary>
     <Fact>
