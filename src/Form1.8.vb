@@ -317,8 +317,11 @@ Partial Public Class Form1
         If Bounds.IsEmpty Or (e.PageSettings.Landscape And Bounds.Width < Bounds.Height) Then
             ' mono's printer graphics has no size, and mono keeps landscape pages upright: the page
             ' is drawn as a preview page in its own orientation, then put on the paper.
-            PrinterPage = New Bitmap(e.PageSettings.PaperSize.Width, e.PageSettings.PaperSize.Height)
-            If e.PageSettings.Landscape Then PrinterPage = New Bitmap(e.PageSettings.PaperSize.Height, e.PageSettings.PaperSize.Width)
+            If e.PageSettings.Landscape Then
+                PrinterPage = New Bitmap(e.PageSettings.PaperSize.Height, e.PageSettings.PaperSize.Width)
+            Else
+                PrinterPage = New Bitmap(e.PageSettings.PaperSize.Width, e.PageSettings.PaperSize.Height)
+            End If
             GraphicObject = New clsGraphicOutput(System.Drawing.Graphics.FromImage(PrinterPage))
             CType(GraphicObject, clsGraphicOutput).Clear(Color.White)
             GraphicObject.Landscape = False

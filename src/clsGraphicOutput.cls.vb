@@ -336,6 +336,16 @@ Public Class clsGraphicOutput
 #End Region
 
     ''' <summary>
+    ''' The bounds a page is measured from: for a preview, those it had when it was made.
+    ''' </summary>
+    Private ReadOnly Property PageBounds() As RectangleF
+        Get
+            If Me.m_IsPreview Then Return Me.m_PageBounds
+            Return Me.m_OutputTo.VisibleClipBounds
+        End Get
+    End Property
+
+    ''' <summary>
     ''' In landscape preview the clip width serves as the height. Preview sizes are divided by 100,
     ''' e.g. an 850-wide clip gives 8.5. Outside preview, a positive StartY offset is added.
     ''' </summary>
@@ -344,16 +354,15 @@ Public Class clsGraphicOutput
             Dim PageHeight As Double
 
             If m_Landscape = False Then
-                PageHeight = Me.m_OutputTo.VisibleClipBounds.Height
+                PageHeight = Me.PageBounds.Height
             Else
                 If Me.m_IsPreview = True Then
-                    PageHeight = Me.m_PageBounds.Width
+                    PageHeight = Me.PageBounds.Width
                 Else
-                    PageHeight = Me.m_OutputTo.VisibleClipBounds.Height
+                    PageHeight = Me.PageBounds.Height
                 End If
             End If
 
-            If Me.m_IsPreview = True And m_Landscape = False Then PageHeight = Me.m_PageBounds.Height
             If Me.m_IsPreview = True Then PageHeight = PageHeight / 100
             If Me.m_YOffset > 0 And Me.m_IsPreview = False Then
                 PageHeight += Me.m_YOffset
@@ -578,15 +587,15 @@ Public Class clsGraphicOutput
     Public ReadOnly Property Width() As Double Implements IGraphicsObject.Width
         Get
             Dim PageWidth As Double
-            PageWidth = Me.m_OutputTo.VisibleClipBounds.Width
+            PageWidth = Me.PageBounds.Width
             ' In portrait the StartY offset is never added. In landscape without preview the clip
             ' width is kept and the offset is added.
             If m_Landscape = False Then
-                If Me.m_IsPreview = True Then PageWidth = Me.m_PageBounds.Width / 100
+                If Me.m_IsPreview = True Then PageWidth = PageWidth / 100
                 Return PageWidth
             Else ' flipped for landscape orientation
                 If Me.m_IsPreview = True Then
-                    PageWidth = Me.m_PageBounds.Height
+                    PageWidth = Me.PageBounds.Height
                     PageWidth = PageWidth / 100
                 End If
                 If Me.m_YOffset > 0 And Me.m_IsPreview = False Then
