@@ -72,6 +72,20 @@ Public Class ImportTests
     End Sub
 
     ''' <summary>
+    ''' File>Import>Survey Data with the survey file read, into LINEARTRACK, MD, Inc, Azi and TVD
+    ''' in columns 1 to 4.
+    ''' </summary>
+    Public Shared Function SurveyForm(ByVal Survey As String) As frmImportSurvey
+        UI.Choose("ImportSurveys_Click")
+        Dim Form As frmImportSurvey = Application.OpenForms.OfType(Of frmImportSurvey).Single
+        UI.OnDialog(Of OpenFileDialog)(Sub(F) F.FileName = Survey)
+        UI.Click(Form.btnSurveyFile)
+        Form.lstDestinationTrack.SelectedItem = UI.Track("LINEARTRACK")
+        Form.MDCol.Value = 1 : Form.IncCol.Value = 2 : Form.AZICol.Value = 3 : Form.TVDCol.Value = 4
+        Return Form
+    End Function
+
+    ''' <summary>
     ''' File>Import>Survey Data without a well file: after Yes to going on, each survey line in
     ''' the well's depths becomes a survey label on the chosen track, its first four columns in
     ''' the text.
@@ -82,13 +96,8 @@ Public Class ImportTests
         UI.NewWell(Folder)
         Dim Survey As String = IO.Path.Combine(Folder, "survey.txt")
         IO.File.WriteAllText(Survey, "MD Inc Azi TVD" & vbCrLf & "2010.7 1.5 45 2010.6" & vbCrLf & "9000 2 46 8999" & vbCrLf)
-        UI.Choose("ImportSurveys_Click")
-        Dim Form As frmImportSurvey = Application.OpenForms.OfType(Of frmImportSurvey).Single
-        UI.OnDialog(Of OpenFileDialog)(Sub(F) F.FileName = Survey)
-        UI.Click(Form.btnSurveyFile)
+        Dim Form As frmImportSurvey = SurveyForm(Survey)
         Assert.StartsWith("MD Inc Azi TVD", Form.txtSurveyFilePreview.Text)
-        Form.lstDestinationTrack.SelectedItem = UI.Track("LINEARTRACK")
-        Form.MDCol.Value = 1 : Form.IncCol.Value = 2 : Form.AZICol.Value = 3 : Form.TVDCol.Value = 4
         UI.Answers.Enqueue(DialogResult.Yes)
         UI.Click(Form.btnImport)
         Assert.Equal("Well file is unavailable, do you want to continue?", UI.Messages.Single)

@@ -68,14 +68,9 @@ Public Class OfficeTests
         Dim Survey As String = IO.Path.Combine(Folder, "survey.txt")
         IO.File.WriteAllText(Survey, String.Join(vbCrLf, {"2010 1.5 45 2009.9", "2050 2.5 46 2049.8", "2090 3 47 2089.7", "2120 3 47 2119.6", "2150 3 47 2149.5", "2180 3 47 2179.4", ""}))
         Dim Saved As String = IO.Path.Combine(Folder, "wellfile.doc")
-        UI.Choose("ImportSurveys_Click")
-        Dim Form As frmImportSurvey = Application.OpenForms.OfType(Of frmImportSurvey).Single
-        UI.OnDialog(Of OpenFileDialog)(Sub(F) F.FileName = Survey)
-        UI.Click(Form.btnSurveyFile)
+        Dim Form As frmImportSurvey = ImportTests.SurveyForm(Survey)
         UI.OnDialog(Of OpenFileDialog)(Sub(F) F.FileName = UI.DataPath("Blanks/WellFile.doc"))
         UI.Click(Form.btnSelectWellFile)
-        Form.lstDestinationTrack.SelectedItem = UI.Track("LINEARTRACK")
-        Form.MDCol.Value = 1 : Form.IncCol.Value = 2 : Form.AZICol.Value = 3 : Form.TVDCol.Value = 4
         UI.Answers.Enqueue(DialogResult.Yes)
         UI.OnDialog(Of SaveFileDialog)(Sub(F) F.FileName = Saved)
         UI.Click(Form.btnImport)

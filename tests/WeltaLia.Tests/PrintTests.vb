@@ -26,15 +26,10 @@ Public Class PrintTests
     End Sub
 
     ''' <summary>
-    ''' File>Print Preview: the preview holds the header's pages and then the log's, drawn
-    ''' through GPPrintDocument with a preview controller.
+    ''' File>Print Preview; its pages, drawn through GPPrintDocument with a preview controller.
     ''' </summary>
-    <Fact>
-    Public Sub PreviewHoldsTheHeaderAndTheLog()
-        ExportTests.SampleWell(UI.TempFolder)
-        UI.Choose("SaveToolStripMenuItem_Click")
+    Private Function Preview() As PreviewPageInfo()
         Dim Pages() As PreviewPageInfo = Nothing
-        ChooseOptions(Sub(D) Return)
         UI.OnShown(Of PrintPreviewDialog)(Sub(D)
                                               Dim Controller As New PreviewPrintController
                                               D.Document.PrintController = Controller
@@ -43,6 +38,19 @@ Public Class PrintTests
                                               D.Close()
                                           End Sub)
         UI.Choose("PrintPreviewToolStripMenuItem_Click")
+        Return Pages
+    End Function
+
+    ''' <summary>
+    ''' File>Print Preview: the preview holds the header's pages and then the log's, drawn
+    ''' through GPPrintDocument with a preview controller.
+    ''' </summary>
+    <Fact>
+    Public Sub PreviewHoldsTheHeaderAndTheLog()
+        ExportTests.SampleWell(UI.TempFolder)
+        UI.Choose("SaveToolStripMenuItem_Click")
+        ChooseOptions(Sub(D) Return)
+        Dim Pages() As PreviewPageInfo = Preview()
         Assert.InRange(Pages.Length, 3, 10)
         Dim First As Bitmap = CType(Pages(0).Image, Bitmap)
         Dim Last As Bitmap = CType(Pages.Last.Image, Bitmap)
@@ -87,14 +95,7 @@ Public Class PrintTests
         Dim Counts As New List(Of Integer)
         For Each Cores As Boolean In {False, True}
             ChooseOptions(Sub(D) D.chkAppendCores.Checked = Cores)
-            UI.OnShown(Of PrintPreviewDialog)(Sub(D)
-                                                  Dim Controller As New PreviewPrintController
-                                                  D.Document.PrintController = Controller
-                                                  D.Document.Print()
-                                                  Counts.Add(Controller.GetPreviewPageInfo.Length)
-                                                  D.Close()
-                                              End Sub)
-            UI.Choose("PrintPreviewToolStripMenuItem_Click")
+            Counts.Add(Preview().Length)
         Next
         Assert.True(Counts(1) > Counts(0), String.Join(" ", Counts))
     End Sub
@@ -120,20 +121,12 @@ Public Class PrintTests
     Public Sub OnePagePreviewsTheSummary()
         ExportTests.SampleWell(UI.TempFolder)
         UI.Choose("SaveToolStripMenuItem_Click")
-        Dim Pages() As PreviewPageInfo = Nothing
         ChooseOptions(Sub(D)
                           D.chkHeader.Checked = False
                           D.RadOnePage.Checked = True
                           UI.OnDialog(Of OpenFileDialog)(Sub(F) F.FileName = UI.DataPath("Templates/wellpath.htgp"))
                       End Sub)
-        UI.OnShown(Of PrintPreviewDialog)(Sub(D)
-                                              Dim Controller As New PreviewPrintController
-                                              D.Document.PrintController = Controller
-                                              D.Document.Print()
-                                              Pages = Controller.GetPreviewPageInfo
-                                              D.Close()
-                                          End Sub)
-        UI.Choose("PrintPreviewToolStripMenuItem_Click")
+        Dim Pages() As PreviewPageInfo = Preview()
         Assert.Single(Pages)
         Assert.True(Ink(CType(Pages(0).Image, Bitmap)) > 1000)
     End Sub
