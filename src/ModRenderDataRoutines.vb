@@ -53,7 +53,8 @@ Module ModRenderDataRoutines
     ''' other type point to point; points without a value (-999.25) or a scale are left out. Wrap
     ''' redraws the curve one track width over, PlotAnnotation fills the curve's annotations, and
     ''' each scale range starts with its high and low values. On a lithology track the points also
-    ''' make the section that RenderLithoData fills with the rocks above and below the curve.
+    ''' make the section that RenderLithoData fills with the rocks above and below the curve, and
+    ''' the TVD curve the outline of each zone.
     ''' </summary>
     Public Sub RenderData(ByVal objgraphics As IGraphicsObject, ByVal FromDepth As Double, ByVal EndDepth As Double, ByVal inc As Double, ByVal y As Double, ByVal dy As Double, ByVal DataToRender As clsDataCurve)
         Dim Attributes As clsAttributes = DataToRender.CurveAttributes
@@ -65,6 +66,8 @@ Module ModRenderDataRoutines
         Dim Annotation As clsAnnotationItem
         Dim ThisScale As clsScaleItem
         Dim Section As clsCurveSection = Nothing
+        Dim Zones As clsZoneObject = Nothing
+        Dim ThisZone As clsZoneItem
         Dim Curve As IPlotType
         Dim PlotFreq As Integer
         Dim Wrap As Boolean
@@ -92,6 +95,11 @@ Module ModRenderDataRoutines
             Section.HotSectionUpper = 0.25
             Section.HotSectionLower = 0.25
             AddToTVDnames(DataToRender.DataName)
+            ' The TVD curve places the track's zones, which RenderLithoData fills.
+            If Section.DataName.ToUpper = "TVD" Then
+                ClearZones()
+                Zones = CType(DataToRender.Track.Item("objZone"), clsZoneObject)
+            End If
         End If
 
         DataToRender.Track.FindDepthLimits(Top, Bottom)
@@ -105,7 +113,15 @@ Module ModRenderDataRoutines
             If ThisScale IsNot Nothing Then Value = DataToRender.ExportNumber(CurDepth, CurDepth + inc / PlotFreq - 0.1 * inc)
             If Value > -999 Then
                 Curve.AddPoint(DataToRender.Scaling.CalcScale(Left, Width, UnitWidth, ThisScale.ScaleHigh, ThisScale.ScaleLow, Value), CurY)
-                If Section IsNot Nothing Then Section.AddDataPoint(CurDepth, CurY, DataToRender.Scaling.CalcScale(Left, Width, UnitWidth, ThisScale.ScaleHigh, ThisScale.ScaleLow, Value), "", "")
+                ' A section point takes the rocks of the record one step below its depth, so each
+                ' point is named one step above the depth it is drawn at.
+                If Section IsNot Nothing Then Section.AddDataPoint(CurDepth - inc, CurY, DataToRender.Scaling.CalcScale(Left, Width, UnitWidth, ThisScale.ScaleHigh, ThisScale.ScaleLow, Value), "", "")
+                If Zones IsNot Nothing Then
+                    ThisZone = Zones.RetrieveZoneItemByDepth(CurDepth)
+                    If ThisZone IsNot Nothing Then AddZoneRegion(CurY, New clsZoneCoordinates With {.X = CurY, _
+                        .YTop = DataToRender.Scaling.CalcScale(Left, Width, UnitWidth, ThisScale.ScaleHigh, ThisScale.ScaleLow, ThisZone.GetTVDTop(CurDepth)), _
+                        .YBottom = DataToRender.Scaling.CalcScale(Left, Width, UnitWidth, ThisScale.ScaleHigh, ThisScale.ScaleLow, ThisZone.GetTVDBottom(CurDepth))})
+                End If
                 If ThisScale.IsScaleFromDepth(CurDepth) Then
                     objgraphics.DrawString(CurY, Left, CurY + StringWidth(ThisScale.ScaleHigh.ToString, 7) + 0.1, Left + 0.2, ThisScale.ScaleHigh.ToString, 7)
                     objgraphics.DrawString(CurY, Left + Width - 0.2, CurY + StringWidth(ThisScale.ScaleLow.ToString, 7) + 0.1, Left + Width, ThisScale.ScaleLow.ToString, 7)

@@ -570,13 +570,24 @@ Public Class clsGraphicOutput
 
         objBrush = New SolidBrush(objFillColor)
 
-        ' Mono's libgdiplus loses combined regions at inch scale, so the region is filled in device
-        ' pixels: the world transform followed by the inch-to-pixel scale.
+        FillDeviceRegion(rgn, objBrush)
+    End Sub
+
+    ''' <summary>
+    ''' Mono's libgdiplus rasterises a path region in its own units, so at inch scale it loses all
+    ''' but what lies near the origin: the region is filled in device pixels, the world transform
+    ''' followed by the inch-to-pixel scale, and a texture's tile is placed by the same transform.
+    ''' </summary>
+    Private Sub FillDeviceRegion(ByVal rgn As Region, ByVal objBrush As Brush)
         Dim DeviceRegion As Region = rgn.Clone
         Dim State As Drawing2D.GraphicsState = Me.m_OutputTo.Save
         Dim ToDevice As Matrix = Me.m_OutputTo.Transform
         If Me.m_OutputTo.PageUnit = GraphicsUnit.Inch Then ToDevice.Scale(Me.m_OutputTo.DpiX * Me.m_OutputTo.PageScale, Me.m_OutputTo.DpiY * Me.m_OutputTo.PageScale, MatrixOrder.Append)
         DeviceRegion.Transform(ToDevice)
+        If TypeOf objBrush Is TextureBrush Then
+            objBrush = CType(objBrush.Clone, TextureBrush)
+            CType(objBrush, TextureBrush).MultiplyTransform(ToDevice, MatrixOrder.Append)
+        End If
         Me.m_OutputTo.ResetTransform()
         Me.m_OutputTo.PageUnit = GraphicsUnit.Pixel
         Me.m_OutputTo.FillRegion(objBrush, DeviceRegion)
@@ -624,7 +635,7 @@ Public Class clsGraphicOutput
     End Sub
 
     Public Sub FillRegion(ByVal rgn As Region, ByVal brush As TextureBrush) Implements IGraphicsObject.FillRegion
-        Me.m_OutputTo.FillRegion(brush, rgn)
+        FillDeviceRegion(rgn, brush)
     End Sub
 
     Public Property Landscape() As Boolean Implements IGraphicsObject.Landscape

@@ -43,12 +43,19 @@ Public Class EditTests
     End Sub
 
     ''' <summary>
-    ''' Edit>Move curve up/down shifts the checked curve by the amount; Edit>Interpolate a curve
-    ''' fills the nulls between two values on a line.
+    ''' Edit>Move curve up/down shifts the checked curve by the amount, and moved rocks are drawn
+    ''' at their new depths along the TVD line; Edit>Interpolate a curve fills the nulls between
+    ''' two values on a line.
     ''' </summary>
     <Fact>
     Public Sub MoveAndInterpolateACurve()
         UI.NewWell(UI.TempFolder)
+        For Depth As Integer = 2000 To 2040
+            UI.Curve("TVD").Item(Depth) = 1050.0
+        Next
+        For Depth As Integer = 2000 To 2015
+            UI.Curve("Lithology").Item(Depth)("ULitho") = "Sandstone"
+        Next
         UI.Curve("GAS").Item(2005.0) = 10.0
         UI.Curve("ROP").Item(2010.0) = 10.0
         UI.Curve("ROP").Item(2012.0) = 30.0
@@ -60,9 +67,19 @@ Public Class EditTests
         Move.txtEndDepth.Text = "2010"
         Move.txtAmountToMove.Text = "2"
         UI.Click(Move.btnMoveSelected)
+        Move.chkDataToMove.SetItemChecked(Move.chkDataToMove.CheckedIndices(0), False)
+        Check(Move.chkDataToMove, "Lithology")
+        Move.txtEndDepth.Text = "2015"
+        Move.txtAmountToMove.Text = "20"
+        UI.Click(Move.btnMoveSelected)
         UI.Click(Move.btnOK)
         Assert.Equal(10.0, Value("GAS", 2007.0))
         Assert.NotEqual(10.0, Value("GAS", 2005.0))
+        Assert.Equal("Sandstone", CStr(UI.Curve("Lithology").Item(2035)("ULitho")))
+        UI.Repaint()
+        Dim Picture As Bitmap = UI.Plot(2000)
+        Assert.Equal(Color.Yellow.ToArgb, Picture.GetPixel(CInt(25.5 * 0.25 * 96), CInt(1.9 * 96)).ToArgb)
+        Assert.Equal(Color.White.ToArgb, Picture.GetPixel(CInt(10.5 * 0.25 * 96), CInt(1.9 * 96)).ToArgb)
 
         UI.Choose("InterpolateACurveToolStripMenuItem_Click")
         Dim Interpolate As frmInterpolateData = Shown(Of frmInterpolateData)()
@@ -171,11 +188,16 @@ Public Class EditTests
 
     ''' <summary>
     ''' Edit>Zone adds a zone to the lithology track; an MD start past its end gets the form's
-    ''' message.
+    ''' message. Filled solid, the zone is drawn between its MDs and its TVDs on the TVD curve's
+    ''' scale (1200 to 900 across the track): at MD 2007.5 from TVD 1010 to 1020.
     ''' </summary>
     <Fact>
     Public Sub ZoneIsAddedToTheLithologyTrack()
         UI.NewWell(UI.TempFolder, "Data/Full.HTGP")
+        For Depth As Integer = 2000 To 2030
+            UI.Curve("TVD").Item(Depth) = 1050.0
+        Next
+        UI.OnDialog(Of ColorDialog)(Sub(C) C.Color = Color.Blue)
         UI.OnShown(Of frmZoneEntry)(Sub(D)
                                         D.txtMDStart.Text = "2010"
                                         D.txtMDEnd.Text = "2005"
@@ -187,12 +209,21 @@ Public Class EditTests
                                         D.txtMDStart.Text = "2005"
                                         D.txtMDEnd.Text = "2010"
                                         UI.Click(D.btnAdd)
+                                        D.optFillSolid.Checked = True
+                                        UI.CallMember(D.optFillSolid, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0))
+                                        UI.Click(D.btnSelectColor)
                                         UI.Click(D.btnOK)
                                     End Sub)
         UI.Choose("ZonesToolStripMenuItem_Click")
         Assert.Equal("MD start must be less than MD End.", UI.Messages.Single)
         Dim Zones As clsZoneObject = CType(UI.Track("LITHO")("objZone"), clsZoneObject)
         Assert.Equal(2005.0, Zones.RetrieveZoneItemByDepth(2007).ZoneMDStart)
+        Dim Picture As Bitmap = UI.Plot(2000)
+        Dim Across As Integer = CInt((1 + 2 * 185 / 300) * 96)
+        Dim Inside As Color = Picture.GetPixel(CInt(7.5 * 0.25 * 96), Across)
+        Assert.True(Inside.B > Inside.R + 10, Inside.ToString)
+        Assert.Equal(Color.White.ToArgb, Picture.GetPixel(CInt(12.5 * 0.25 * 96), Across).ToArgb)
+        Assert.Equal(Color.White.ToArgb, Picture.GetPixel(CInt(3.5 * 0.25 * 96), Across).ToArgb)
     End Sub
 
     ''' <summary>

@@ -45,7 +45,7 @@ Public Class PlotTests
     ''' <summary>
     ''' Sandstone chosen from Symbols>Lithology is painted by a click above the TVD line
     ''' and by a drag below it; the record of each depth keeps the rock of its half, and the plot
-    ''' fills the band with it.
+    ''' fills the band with it in the step that was clicked, not in the step above.
     ''' </summary>
     <Fact>
     Public Sub LithologyIsPaintedByClickAndDragAlongTheCurve()
@@ -70,7 +70,9 @@ Public Class PlotTests
         Assert.Null(Litho.Item(2003)("LLitho"))
         Assert.Equal("Sandstone", CStr(Litho.Item(2007)("LLitho")))
         Assert.NotEqual("Sandstone", CStr(Litho.Item(2010)("LLitho")))
-        Assert.True(HasColor(UI.Plot(2000), 2.5 * 0.25, Line - 0.12, Color.Yellow))
+        Dim Picture As Bitmap = UI.Plot(2000)
+        Assert.True(HasColor(Picture, 3.5 * 0.25, Line - 0.12, Color.Yellow))
+        Assert.False(HasColor(Picture, 2.5 * 0.25, Line - 0.12, Color.Yellow))
     End Sub
 
     ''' <summary>
