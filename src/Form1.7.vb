@@ -355,6 +355,11 @@ Partial Public Class Form1
         End Select
     End Sub
 
+    Private Sub VScrollBar1_PreviewKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles VScrollBar1.PreviewKeyDown
+        ' mono's vertical scroll bar takes no Left or Right key: they would only move the focus.
+        If e.KeyCode = Keys.Left Or e.KeyCode = Keys.Right Then e.IsInputKey = True
+    End Sub
+
     Private Sub VScrollBar1_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles VScrollBar1.KeyUp
         CancelMultiSelect(e.KeyValue)
     End Sub
@@ -373,7 +378,9 @@ Partial Public Class Form1
         Me.Refresh()
     End Sub
     Public Sub UpdateCurvesOnly()
-        Redraw = 2
+        ' A full update still waiting for its paint is kept: mono paints a quick click's mouse
+        ' down only after its mouse up.
+        If Redraw <> 0 Then Redraw = 2
         FastScrollTimer = 0
         PictureBox1.Invalidate()
         Me.Refresh()

@@ -474,18 +474,20 @@ End Class
         ' Set up front curve lines for polygon definition
         Dim polyPts((PtsCounter + 1)) As PointF
         Dim frontPts((PtsCounter - 1)) As PointF
-        ' The polygon starts and ends at (0, 1000). Its region spans from the curve out to that
-        ' point, and the annotation types are clipped against it.
-        polyPts(0).X = 0
-        polyPts(0).Y = 1000
+        ' The polygon starts and ends at Y = 16, beyond the tracks as in WrapCurve, below the
+        ' curve's first and last points (libgdiplus can't fill a region that reaches 1000 inches
+        ' in device pixels). Its region spans from the curve out to that line, and the annotation
+        ' types are clipped against it.
+        polyPts(0).X = tmpPtsArray(0).X
+        polyPts(0).Y = 16
 
         Dim i As Integer
         For i = 0 To PtsCounter - 1
             polyPts(i + 1).X = tmpPtsArray(i).X
             polyPts(i + 1).Y = tmpPtsArray(i).Y
         Next i
-        polyPts((PtsCounter + 1)).X = 0
-        polyPts((PtsCounter + 1)).Y = 1000
+        polyPts((PtsCounter + 1)).X = tmpPtsArray(PtsCounter - 1).X
+        polyPts((PtsCounter + 1)).Y = 16
 
         ' Set up a path for the curve's region
         Dim regionPath As New GraphicsPath(FillMode.Winding)

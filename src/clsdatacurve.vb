@@ -152,39 +152,42 @@ Imports System.Text
         Dim oGr As clsGrainSizeData
         Dim oRSR As clsRNDSRTSNDRData
 
+        ' Both ends are snapped down to whole steps of inc, so FromDepth 10.7 starts the fill at
+        ' 10 with inc 1 and at 10.7 with inc 0.1; the 0.001 keeps 10.7 / 0.1 = 106.99... whole.
+        FromDepth = Fix(FromDepth / inc + 0.001) * inc
+        ToDepth = Fix(ToDepth / inc + 0.001) * inc
         ' Value must not be Nothing, because ToString is called on it. A numeric string such as
         ' "5" is stored as the Double 5.
         If IsNumeric(Value.ToString) Or TypeOf Value Is Double Then
-            ' Fix truncates toward zero, so FromDepth 10.7 starts the fill at 10. The small extra
-            ' on the end keeps the last step even when repeated addition of inc drifts just past
-            ' ToDepth.
-            For depth = Fix(FromDepth) To Fix(ToDepth) + 0.01 Step inc
+            ' The small extra on the end keeps the last step even when repeated addition of inc
+            ' drifts just past ToDepth.
+            For depth = FromDepth To ToDepth + 0.01 Step inc
                 m_Data(Key(depth)) = CDbl(Value)
             Next
         ElseIf TypeOf Value Is clsLithoData Then
-            For depth = Fix(FromDepth) To Fix(ToDepth) + 0.02 Step inc
+            For depth = FromDepth To ToDepth + 0.02 Step inc
                 ' Each depth gets its own new instance, so editing one depth cannot change
                 ' another.
                 oLi = New clsLithoData
                 m_Data(Key(depth)) = oLi
             Next
         ElseIf TypeOf Value Is clsDepthData Then
-            For depth = Fix(FromDepth) To Fix(ToDepth) + 0.02 Step inc
+            For depth = FromDepth To ToDepth + 0.02 Step inc
                 oDepth = New clsDepthData
                 m_Data(Key(depth)) = oDepth
             Next
         ElseIf TypeOf Value Is clsPercentPorosityData Then
-            For depth = Fix(FromDepth) To Fix(ToDepth) + 0.02 Step inc
+            For depth = FromDepth To ToDepth + 0.02 Step inc
                 oPP = New clsPercentPorosityData
                 m_Data(Key(depth)) = oPP
             Next
         ElseIf TypeOf Value Is clsGrainSizeData Then
-            For depth = Fix(FromDepth) To Fix(ToDepth) + 0.02 Step inc
+            For depth = FromDepth To ToDepth + 0.02 Step inc
                 oGr = New clsGrainSizeData
                 m_Data(Key(depth)) = oGr
             Next
         ElseIf TypeOf Value Is clsRNDSRTSNDRData Then
-            For depth = Fix(FromDepth) To Fix(ToDepth) + 0.02 Step inc
+            For depth = FromDepth To ToDepth + 0.02 Step inc
                 oRSR = New clsRNDSRTSNDRData
                 m_Data(Key(depth)) = oRSR
             Next

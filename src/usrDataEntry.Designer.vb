@@ -177,7 +177,8 @@ Partial Class usrDataEntry
         'usrDataEntry
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        ' Not scaled by font: the forms around it place their depth labels 20 pixels apart.
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.Controls.Add(Me.btnInterpolate)
         Me.Controls.Add(Me.lblItemToEdit)
         Me.Controls.Add(Me.txtValue13)

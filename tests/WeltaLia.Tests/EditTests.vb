@@ -144,8 +144,10 @@ Public Class EditTests
     End Sub
 
     ''' <summary>
-    ''' Edit>Annotations adds a band to a curve that then shows in its colour on the plot, and
-    ''' deletes it again; a start depth that is no number gets the form's message.
+    ''' Edit>Annotations adds bands to a curve that then show in their colour on the plot: a
+    ''' rectangle, a "Gas like" band under the curve up to its low value and a "ROP like" band
+    ''' above the curve up to its high value; Delete takes one away again. A start depth that is
+    ''' no number gets the form's message.
     ''' </summary>
     <Fact>
     Public Sub AnnotationIsAddedShownAndDeleted()
@@ -161,20 +163,26 @@ Public Class EditTests
                                               Form.cmbCurveToAnnotate.SelectedItem = Gas
                                               Form.txtStartDepth.Text = "x"
                                               UI.Click(Form.btnAddAnnotation)
-                                              Form.txtStartDepth.Text = "2004"
-                                              Form.txtEndDepth.Text = "2008"
-                                              Form.cmbAnnotationType.SelectedIndex = 2
-                                              Form.txtLowValue.Text = "0"
-                                              Form.txtHighValue.Text = "100"
-                                              Form.btnColor.BackColor = Color.Blue
-                                              UI.Click(Form.btnAddAnnotation)
+                                              For Each Band In {Tuple.Create(2004, 2, Color.Blue), Tuple.Create(2010, 0, Color.Green), Tuple.Create(2016, 1, Color.Blue)}
+                                                  Form.txtStartDepth.Text = CStr(Band.Item1)
+                                                  Form.txtEndDepth.Text = CStr(Band.Item1 + 4)
+                                                  Form.cmbAnnotationType.SelectedIndex = Band.Item2
+                                                  Form.txtLowValue.Text = "60"
+                                                  Form.txtHighValue.Text = "90"
+                                                  Form.btnColor.BackColor = Band.Item3
+                                                  UI.Click(Form.btnAddAnnotation)
+                                              Next
                                               UI.Click(Form.btnExit)
                                           End Sub)
         UI.Choose("MnuAnnotations_Click")
         Assert.Equal("Needs a numeric start depth", UI.Messages.Single)
         Dim Picture As Bitmap = UI.Plot(2000)
-        Dim Shade As Color = Picture.GetPixel(CInt(1.45 * 96), CInt((Left + Width * 0.33) * 96))
-        Assert.True(Shade.B > Shade.R + 40, Shade.ToString)
+        Dim Shade = Function(Depth As Double, Value As Double) Picture.GetPixel(CInt((Depth - 2000) * 0.25 * 96), CInt((Left + Width * (1 - Value / 100)) * 96))
+        Assert.True(Shade(2005.8, 67).B > Shade(2005.8, 67).R + 40, Shade(2005.8, 67).ToString)
+        Assert.True(Shade(2012, 25).G > Shade(2012, 25).R + 40, Shade(2012, 25).ToString)
+        Assert.False(Shade(2012, 55).G > Shade(2012, 55).R + 40, Shade(2012, 55).ToString)
+        Assert.True(Shade(2017.6, 70).B > Shade(2017.6, 70).R + 40, Shade(2017.6, 70).ToString)
+        Assert.False(Shade(2017.6, 25).B > Shade(2017.6, 25).R + 40, Shade(2017.6, 25).ToString)
 
         UI.OnShown(Of frmEditAnnotations)(Sub(Form)
                                               Form.cmbCurveToAnnotate.SelectedItem = Gas
@@ -183,7 +191,7 @@ Public Class EditTests
                                               UI.Click(Form.btnExit)
                                           End Sub)
         UI.Choose("MnuAnnotations_Click")
-        Assert.Equal(0, Gas.Annotations.AllItems.Count)
+        Assert.Equal(2, Gas.Annotations.AllItems.Count)
     End Sub
 
     ''' <summary>
@@ -238,6 +246,7 @@ Public Class EditTests
                                                                      End Sub)
         Dim MaxDepth, MinDepth As Double
         UI.NewWell(UI.TempFolder)
+        UI.Curve("ROP").Item(2200.0) = 7.0
         Answer("2100")
         UI.Choose("ExtendDepthToolStripMenuItem_Click")
         Assert.Equal("Invalid end depth", UI.Messages.Single)
@@ -249,6 +258,8 @@ Public Class EditTests
         Assert.Equal(1900.0, MinDepth)
         Assert.Equal(2300.0, MaxDepth)
         Assert.True(UI.Curve("ROP")(1900.5))
+        Assert.True(UI.Curve("ROP")(1999.9))
+        Assert.Equal(7.0, Value("ROP", 2200.0))
         Assert.True(UI.Curve("Lithology")(2299))
     End Sub
 
@@ -401,7 +412,8 @@ Public Class EditTests
 
     ''' <summary>
     ''' Edit>Edit Data: a checked curve gets a column of boxes; Go To Depth (an empty list gets its
-    ''' message) moves them, and values typed there land in the curve on OK.
+    ''' message) moves them, and values typed there land in the curve on OK, each at the depth of
+    ''' the label beside its box.
     ''' </summary>
     <Fact>
     Public Sub EditDataWritesTypedValuesIntoTheCurve()
@@ -416,10 +428,11 @@ Public Class EditTests
         UI.Click(Form.btnGotoDepth)
         Dim Column As usrDataEntry = Form.Controls.OfType(Of usrDataEntry).Last
         Column.Controls("txtValue1").Text = "12"
-        Column.Controls("txtValue3").Text = "14"
+        Dim Label As Label = Form.Controls.OfType(Of Label).Single(Function(L) L.Text = "2018.00")
+        Column.Controls.OfType(Of TextBox).Single(Function(T) Math.Abs(Column.Top + T.Top + T.Height / 2 - Label.Top - Label.Height / 2) < 10).Text = "14"
         UI.Click(Form.btnOK)
         Assert.Equal(12.0, Value("ROP", 2010.0))
-        Assert.Equal(14.0, Value("ROP", 2012.0))
+        Assert.Equal(14.0, Value("ROP", 2018.0))
     End Sub
 
 End Class

@@ -182,7 +182,7 @@ Public Class PlotTests
 
     ''' <summary>
     ''' The zoom box with Update scales the plot; Go To Depth scrolls to the depth typed in its
-    ''' box.
+    ''' box; the Right, Left and Page Down keys on the plot's scroll bar scroll along the depths.
     ''' </summary>
     <Fact>
     Public Sub ZoomAndGoToDepthMoveTheView()
@@ -197,6 +197,14 @@ Public Class PlotTests
         UI.Repaint()
         Assert.Equal(2100.0, Main.HScrollBar1.Value * UI.Tracks.StepSize, 1)
         Assert.Equal((Main.HScrollBar1.Value - 11) * UI.Tracks.StepSize, CDbl(UI.Tracks.Item("Rndr_startdepth")), 3)
+
+        Dim Start As Integer = Main.HScrollBar1.Value
+        For Each Pressed As Keys In {Keys.Right, Keys.Right, Keys.Left, Keys.PageDown}
+            ' As mono's message loop hands a key to the focused control.
+            Dim Key As Message = Message.Create(Main.VScrollBar1.Handle, &H100, New IntPtr(Pressed), IntPtr.Zero)
+            If Main.VScrollBar1.PreProcessControlMessage(Key) <> PreProcessControlState.MessageProcessed Then UI.CallMember(Main.VScrollBar1, "WndProc", Key)
+        Next
+        Assert.Equal(Start + 1 + Main.HScrollBar1.LargeChange, Main.HScrollBar1.Value)
     End Sub
     ''' <summary>
     ''' Right-clicking the depth column offers its marks: a core (frmEnterCore) writes recovered
@@ -265,7 +273,7 @@ Public Class PlotTests
 
     ''' <summary>
     ''' Edit>Insert Image takes a picture, and the next click on a text track places it at that
-    ''' depth; it shows on the plot and Delete on its menu removes it.
+    ''' depth; it shows on the plot once the click is done, and Delete on its menu removes it.
     ''' </summary>
     <Fact>
     Public Sub ImageIsInsertedWhereTheTextTrackIsClicked()
@@ -278,8 +286,7 @@ Public Class PlotTests
 
         UI.OnDialog(Of OpenFileDialog)(Sub(D) D.FileName = Picture)
         UI.Choose("InsertImageToolStripMenuItem_Click")
-        UI.Mouse("Down", 2012, CDbl(UI.Track("Text")("Left")) + 0.5)
-        UI.Repaint()
+        UI.Mouse("Click", 2012, CDbl(UI.Track("Text")("Left")) + 0.5)
 
         Dim Images As clsBitmapObject = CType(UI.Track("Text")("objImage"), clsBitmapObject)
         Assert.Equal(2012.0, Images.ImageItems(0, 99999).Single.Depth)

@@ -98,7 +98,8 @@ Friend Module UI
 
     ''' <summary>
     ''' A mouse event on the plot at a depth and at a position across the tracks (inches from the
-    ''' top of the plot), through Form1's PictureBox1 handlers: "Down", "Move" or "Up".
+    ''' top of the plot), through Form1's PictureBox1 handlers: "Down", "Move" or "Up", or "Click",
+    ''' a press and release that arrive together, so that mono paints only after both.
     ''' </summary>
     Public Sub Mouse(ByVal Kind As String, ByVal Depth As Double, ByVal Across As Double, Optional ByVal Button As MouseButtons = MouseButtons.Left)
         Dim Main As Form1 = MainForm()
@@ -113,7 +114,9 @@ Friend Module UI
             Repaint()
             Y = CInt((Across - Main.VScrollBar1.Value * 0.1) * Dpi * Zoom)
         End If
-        CallMember(Main, "PictureBox1_Mouse" & Kind, Main.PictureBox1, New MouseEventArgs(Button, 1, X, Y, 0))
+        For Each Part As String In If(Kind = "Click", {"Down", "Up"}, {Kind})
+            CallMember(Main, "PictureBox1_Mouse" & Part, Main.PictureBox1, New MouseEventArgs(Button, 1, X, Y, 0))
+        Next
         Application.DoEvents()
     End Sub
 
