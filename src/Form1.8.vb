@@ -275,7 +275,8 @@ Partial Public Class Form1
         If m_LastSavedFileName.Trim = "" Then Exit Sub
 
         If Not PrintingSetupOK() Then Exit Sub
-
+        ' The preview shows the pages; only File>Print writes them as a TIFF.
+        CreateTIFFBitmap = False
 
         If Not frmPrintOptions.PressedPrint Then Exit Sub
         If Not MyPrinterSettings Is Nothing Then
@@ -330,7 +331,8 @@ Partial Public Class Form1
             GraphicObject.Landscape = e.PageSettings.Landscape
         End If
         GraphicObject.IsPreview = GPPrintDocument.PrintController.IsPreview Or PrinterPage IsNot Nothing
-        If (CreateTIFFBitmap Or m_OnePageSummary) And Not GraphicObject.IsPreview Then
+        ' Only File>Print makes a TIFF, through a preview controller: each page gets its own bitmap.
+        If CreateTIFFBitmap Or m_OnePageSummary And Not GraphicObject.IsPreview Then
             NewBitmap = GetBitmap(GraphicObject)
             GraphicObject = New clsGraphicOutput(System.Drawing.Graphics.FromImage(NewBitmap))
             GraphicObject.Landscape = e.PageSettings.Landscape

@@ -105,7 +105,8 @@ Partial Public Class Form1
 
         If Not MyPrinterSettings Is Nothing Then
             GPPrintDocument.PrinterSettings = MyPrinterSettings
-            GPPrintDocument.PrintController = New StandardPrintController
+            ' A TIFF's pages are drawn into bitmaps, not printed: mono can't cancel a started print.
+            If CreateTIFFBitmap Then GPPrintDocument.PrintController = New PreviewPrintController Else GPPrintDocument.PrintController = New StandardPrintController
             GPPrintDocument.Print()
             lblStatus.Text = "Printing"
         Else

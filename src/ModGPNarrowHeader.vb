@@ -231,10 +231,11 @@ Module ModGPNarrowHeader
         If loc > 1 Then loc = 1
 
         ' Any failure loading or drawing a logo is swallowed, so a bad image file only loses that
-        ' logo.
+        ' logo. A Bitmap takes the path with the system's separator: libgdiplus opens the file
+        ' itself, where MONO_IOMAP doesn't reach.
         Try
             If My.Computer.FileSystem.FileExists(dir + "\ClientLogos\" + ClientLogo) Then
-                Dim lBit As Bitmap = New Bitmap(dir + "\ClientLogos\" + ClientLogo)
+                Dim lBit As Bitmap = New Bitmap((dir + "\ClientLogos\" + ClientLogo).Replace("\"c, IO.Path.DirectorySeparatorChar))
                 Dim lHeigh As Double = 1
                 ' Logos are drawn 1 inch tall with width taken from the image aspect ratio. Wider
                 ' than 3.25 inches, the width is capped and the height shrinks instead. Example: a
@@ -254,7 +255,7 @@ Module ModGPNarrowHeader
 
         Try
             If My.Computer.FileSystem.FileExists(dir + "\Contractor\" + Contractor) Then
-                Dim lBit As Bitmap = New Bitmap(dir + "\Contractor\" + Contractor)
+                Dim lBit As Bitmap = New Bitmap((dir + "\Contractor\" + Contractor).Replace("\"c, IO.Path.DirectorySeparatorChar))
                 Dim lHeigh As Double = 1
                 LogoWidth = lHeigh * lBit.Width / lBit.Height
                 If LogoWidth > 3.25 Then

@@ -1411,9 +1411,11 @@ Module ModGPWideHeader
 
         'Load Client Logo if Exists
         Try
-            ' A logo that fails to load is skipped silently and drawing continues.
+            ' A logo that fails to load is skipped silently and drawing continues. A Bitmap takes
+            ' the path with the system's separator: libgdiplus opens the file itself, where
+            ' MONO_IOMAP doesn't reach.
             If My.Computer.FileSystem.FileExists(Logoellsceenamepath & "\ClientLogos\" & clname) Then
-                bmp = New System.Drawing.Bitmap(Logoellsceenamepath & "\ClientLogos\" & clname)
+                bmp = New System.Drawing.Bitmap((Logoellsceenamepath & "\ClientLogos\" & clname).Replace("\"c, IO.Path.DirectorySeparatorChar))
                 GraphicsScaleFactor = 1.0
                 ' Logos are drawn 1 in tall, with the width taken from the image's aspect ratio.
                 LogoWidth = GraphicsScaleFactor * (bmp.Width / bmp.Height)
@@ -1435,7 +1437,7 @@ Module ModGPWideHeader
         'Load LogCo if Exists
         Try
             If My.Computer.FileSystem.FileExists(Logoellsceenamepath & "\Contractor\" & LogCo) Then
-                bmp = New System.Drawing.Bitmap(Logoellsceenamepath & "\Contractor\" & LogCo)
+                bmp = New System.Drawing.Bitmap((Logoellsceenamepath & "\Contractor\" & LogCo).Replace("\"c, IO.Path.DirectorySeparatorChar))
                 GraphicsScaleFactor = 1.0
                 LogoWidth = GraphicsScaleFactor * (bmp.Width / bmp.Height)
                 If LogoWidth > 3.25 Then

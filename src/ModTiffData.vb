@@ -4,11 +4,15 @@ Imports System.Drawing
 Imports System.Drawing.Imaging
 Imports System.IO
 Imports System.Security
+Imports BitMiracle.LibTiff.Classic
 
 Module ModTiffData
 
     ' Create the master Bitmap
     Dim Multi As Bitmap = Nothing
+    ' Where SaveAdd is not implemented (mono's libgdiplus), the pages go to this LibTiff.Net file.
+    Dim MultiFilename As String
+    Dim MultiTiff As Tiff = Nothing
 
     ''' <summary>
     ''' Blank 300 dpi bitmap the size of the page. Example: 8.5 x 11 in gives 2550 x 3300 px.
@@ -40,6 +44,7 @@ Module ModTiffData
             ' This is the first page
             ' Save the first page (frame).
             Multi = MyBitmap
+            MultiFilename = Filename
             ' The first frame opens a multi-frame TIFF, 24-bit and LZW compressed.
             Encoder5Params = New EncoderParameters(3)
             Encoder5Params.Param(0) = GetColorDepthParameter()
@@ -54,7 +59,13 @@ Module ModTiffData
             Encoder5Params.Param(2) = GetFlushParameter()
             ' The Flush flag finishes the file. Clearing Multi lets the next call start a new
             ' file.
-            Multi.SaveAdd(Encoder5Params)
+            Try
+                Multi.SaveAdd(Encoder5Params)
+            Catch ex As NotImplementedException
+                If MultiTiff Is Nothing Then WriteTIFFPage(Multi)
+                MultiTiff.Close()
+                MultiTiff = Nothing
+            End Try
             Multi = Nothing
         Else
             ' Save a new page (frame).
@@ -63,8 +74,51 @@ Module ModTiffData
             Encoder5Params.Param(1) = GetCompressionParameter()
             ' Each later page is added as a new page frame.
             Encoder5Params.Param(2) = GetPageDimensionParameter()
-            Multi.SaveAdd(MyBitmap, Encoder5Params)
+            Try
+                Multi.SaveAdd(MyBitmap, Encoder5Params)
+            Catch ex As NotImplementedException
+                If MultiTiff Is Nothing Then WriteTIFFPage(Multi)
+                WriteTIFFPage(MyBitmap)
+            End Try
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Writes the page as the next frame of the LibTiff.Net file, opened by the first one: 24-bit
+    ''' RGB, LZW compressed, at the bitmap's resolution.
+    ''' </summary>
+    Private Sub WriteTIFFPage(ByVal Page As Bitmap)
+        Dim Data As BitmapData
+        Dim Row() As Byte
+        Dim Blue As Byte
+
+        If MultiTiff Is Nothing Then MultiTiff = Tiff.Open(MultiFilename, "w")
+        MultiTiff.SetField(TiffTag.SUBFILETYPE, FileType.PAGE)
+        MultiTiff.SetField(TiffTag.IMAGEWIDTH, Page.Width)
+        MultiTiff.SetField(TiffTag.IMAGELENGTH, Page.Height)
+        MultiTiff.SetField(TiffTag.SAMPLESPERPIXEL, 3)
+        MultiTiff.SetField(TiffTag.BITSPERSAMPLE, 8)
+        MultiTiff.SetField(TiffTag.PHOTOMETRIC, Photometric.RGB)
+        MultiTiff.SetField(TiffTag.PLANARCONFIG, PlanarConfig.CONTIG)
+        MultiTiff.SetField(TiffTag.COMPRESSION, Compression.LZW)
+        MultiTiff.SetField(TiffTag.ROWSPERSTRIP, 16)
+        MultiTiff.SetField(TiffTag.XRESOLUTION, Page.HorizontalResolution)
+        MultiTiff.SetField(TiffTag.YRESOLUTION, Page.VerticalResolution)
+        MultiTiff.SetField(TiffTag.RESOLUTIONUNIT, ResUnit.INCH)
+        Data = Page.LockBits(New Rectangle(0, 0, Page.Width, Page.Height), ImageLockMode.ReadOnly, PixelFormat.Format24bppRgb)
+        ReDim Row(Page.Width * 3 - 1)
+        For y As Integer = 0 To Page.Height - 1
+            Runtime.InteropServices.Marshal.Copy(IntPtr.Add(Data.Scan0, y * Data.Stride), Row, 0, Row.Length)
+            ' The bitmap keeps each pixel as blue, green, red.
+            For x As Integer = 0 To Row.Length - 3 Step 3
+                Blue = Row(x)
+                Row(x) = Row(x + 2)
+                Row(x + 2) = Blue
+            Next
+            MultiTiff.WriteScanline(Row, y)
+        Next
+        Page.UnlockBits(Data)
+        MultiTiff.WriteDirectory()
     End Sub
 
     Private Function GetFlushParameter() As EncoderParameter

@@ -29,6 +29,8 @@ Public Class clsGraphicOutput
     ' The page as the Graphics first shows it. mono's visible bounds follow each track's clip, so a
     ' preview page is measured from these.
     Private m_PageBounds As RectangleF
+    ' libgdiplus gives visible bounds in pixels whatever the page unit.
+    Private m_BoundsInPixels As Boolean
 #End Region
 
 #Region " Constructor "
@@ -42,6 +44,10 @@ Public Class clsGraphicOutput
         Me.m_DPIx = m_OutputTo.DpiX
         m_DPIy = m_OutputTo.DpiY
         m_PageBounds = m_OutputTo.VisibleClipBounds
+        Dim Unit As GraphicsUnit = m_OutputTo.PageUnit
+        m_OutputTo.PageUnit = GraphicsUnit.Inch
+        m_BoundsInPixels = m_PageBounds.Width > 0 And m_OutputTo.VisibleClipBounds.Width = m_PageBounds.Width
+        m_OutputTo.PageUnit = Unit
 
         m_OutputTo.CompositingQuality = CompositingQuality.HighSpeed
         m_OutputTo.SmoothingMode = SmoothingMode.HighSpeed
@@ -341,6 +347,13 @@ Public Class clsGraphicOutput
     Private ReadOnly Property PageBounds() As RectangleF
         Get
             If Me.m_IsPreview Then Return Me.m_PageBounds
+            ' Where the bounds come in pixels, and follow each track's clip, an inch page is
+            ' measured from the bounds it had when made, its resolution and its scale.
+            If m_BoundsInPixels And Me.m_OutputTo.PageUnit = GraphicsUnit.Inch Then
+                Dim Elements() As Single = Me.m_OutputTo.Transform.Elements
+                Dim PageScale As Double = Math.Sqrt(Elements(0) ^ 2 + Elements(1) ^ 2) * Me.m_OutputTo.PageScale
+                Return New RectangleF(0, 0, CSng(m_PageBounds.Width / Me.m_OutputTo.DpiX / PageScale), CSng(m_PageBounds.Height / Me.m_OutputTo.DpiY / PageScale))
+            End If
             Return Me.m_OutputTo.VisibleClipBounds
         End Get
     End Property

@@ -1,4 +1,5 @@
 Imports System.Drawing.Printing
+Imports BitMiracle.LibTiff.Classic
 
 ''' <summary>
 ''' Printing needs a printer under mono: .ci/run sets up CUPS with a PDF printer.
@@ -43,20 +44,39 @@ Public Class PrintTests
 
     ''' <summary>
     ''' File>Print Preview: the preview holds the header's pages and then the log's, drawn
-    ''' through GPPrintDocument with a preview controller.
+    ''' through GPPrintDocument with a preview controller; the chosen client logo (red) stands at
+    ''' the header's top right and the contractor's (blue) at its top left.
     ''' </summary>
     <Fact>
     Public Sub PreviewHoldsTheHeaderAndTheLog()
         ExportTests.SampleWell(UI.TempFolder)
         UI.Choose("SaveToolStripMenuItem_Click")
-        ChooseOptions(Sub(D) Return)
-        Dim Pages() As PreviewPageInfo = Preview()
-        Assert.InRange(Pages.Length, 3, 10)
-        Dim First As Bitmap = CType(Pages(0).Image, Bitmap)
-        Dim Last As Bitmap = CType(Pages.Last.Image, Bitmap)
-        Assert.True(First.Height > First.Width, "the header is upright")
-        Assert.True(Ink(First) > 1000, "the header is drawn")
-        Assert.True(Ink(Last) > 1000, "the log is drawn")
+        Dim Logos As New Dictionary(Of String, Color) From {{"ClientLogos/Red.png", Color.Red}, {"Contractor/Blue.png", Color.Blue}}
+        For Each Logo In Logos
+            Dim Picture As New Bitmap(80, 60)
+            Graphics.FromImage(Picture).Clear(Logo.Value)
+            Picture.Save(UI.DataPath(Logo.Key), Imaging.ImageFormat.Png)
+        Next
+        Try
+            ChooseOptions(Sub(D)
+                              D.CmbClientLogos.SelectedItem = "Red.png"
+                              D.CmbContractorLogo.SelectedItem = "Blue.png"
+                          End Sub)
+            Dim Pages() As PreviewPageInfo = Preview()
+            Assert.InRange(Pages.Length, 3, 10)
+            Dim First As Bitmap = CType(Pages(0).Image, Bitmap)
+            Dim Last As Bitmap = CType(Pages.Last.Image, Bitmap)
+            Assert.True(First.Height > First.Width, "the header is upright")
+            Assert.True(Ink(First) > 1000, "the header is drawn")
+            Assert.True(Ink(Last) > 1000, "the log is drawn")
+
+            Assert.Equal(Color.Red.ToArgb, First.GetPixel(First.Width - 60, 50).ToArgb)
+            Assert.Equal(Color.Blue.ToArgb, First.GetPixel(50, 50).ToArgb)
+        Finally
+            For Each Logo In Logos
+                IO.File.Delete(UI.DataPath(Logo.Key))
+            Next
+        End Try
     End Sub
 
     ''' <summary>
@@ -80,6 +100,37 @@ Public Class PrintTests
         Threading.Thread.Sleep(1000)
         Dim Pages As Integer = Text.RegularExpressions.Regex.Matches(IO.File.ReadAllText(Printed.FullName, Text.Encoding.ASCII), "/Type\s*/Page[^s]").Count
         Assert.InRange(Pages, 3, 10)
+    End Sub
+
+    ''' <summary>
+    ''' File>Print with Create TIFF draws a two-page print into one multi-page TIFF beside the
+    ''' well, well.hbin_image1.tif, each page the paper's size (as the preview's pages, which count
+    ''' hundredths of an inch) at 300 dots an inch.
+    ''' </summary>
+    <Fact>
+    Public Sub CreateTIFFWritesThePagesIntoOneTIFF()
+        Dim Folder As String = UI.TempFolder
+        ExportTests.SampleWell(Folder)
+        UI.Choose("SaveToolStripMenuItem_Click")
+        Dim Options = Sub(D As frmPrintOptions)
+                          D.chkHeader.Checked = False
+                          D.txtEndDepth.Text = "2080"
+                          D.chkCreateTIFF.Checked = True
+                      End Sub
+        ChooseOptions(Options)
+        Dim Paper As Image = Preview()(0).Image
+        ChooseOptions(Options)
+        UI.Choose("PrintToolStripMenuItem_Click")
+        Using Written As Tiff = Tiff.Open(IO.Path.Combine(Folder, "well.hbin_image1.tif"), "r")
+            Assert.Equal(2, CInt(Written.NumberOfDirectories))
+            For Page As Short = 0 To 1
+                Written.SetDirectory(Page)
+                Dim Size() As Integer = {Written.GetField(TiffTag.IMAGEWIDTH)(0).ToInt, Written.GetField(TiffTag.IMAGELENGTH)(0).ToInt}
+                Assert.Equal({Paper.Width * 3, Paper.Height * 3}.OrderBy(Function(N) N), Size.OrderBy(Function(N) N))
+                Assert.Equal(300.0F, Written.GetField(TiffTag.XRESOLUTION)(0).ToFloat)
+                Assert.Equal(Compression.LZW, CType(Written.GetField(TiffTag.COMPRESSION)(0).ToInt, Compression))
+            Next
+        End Using
     End Sub
 
     ''' <summary>
