@@ -92,7 +92,9 @@ Public Class frmImportLAS
     End Sub
 
     Private Sub lstGPVariables_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstGPVariables.MouseMove
-        If Not DragMethod = "1to2" Then
+        ' Only a move with the button held starts a drag: mono hands the list another move once
+        ' the button is up, while its drag is still running.
+        If Not DragMethod = "1to2" Or e.Button <> MouseButtons.Left Then
 
         Else
             ' Between ListBoxes
@@ -253,7 +255,7 @@ Public Class frmImportLAS
     Private Sub lstLASVariables_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstLASVariables.MouseMove
         Dim tempVar As clsDataCurveToField
 
-        If Not DragMethod = "2to1" Then
+        If Not DragMethod = "2to1" Or e.Button <> MouseButtons.Left Then
 
         Else
             ' Between ListBoxes

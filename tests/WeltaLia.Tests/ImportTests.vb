@@ -20,28 +20,41 @@ Public Class ImportTests
     End Function
 
     ''' <summary>
-    ''' Select File reads the LAS curves; the press in the GP list starts the drag that drops GAS
-    ''' onto the file's third column, and Import writes that column at the well's depths.
+    ''' Select File reads the LAS curves; GAS, pressed in the GP list, dragged and released over
+    ''' the file's third column (as the X server hands mono the mouse), is dropped there on the
+    ''' release, and Import writes that column at the well's depths.
     ''' </summary>
     <Fact>
     Public Sub LasImportFillsTheDraggedCurve()
         Dim Folder As String = UI.TempFolder
+        Dim Dropped, Rescued As Boolean
         UI.NewWell(Folder)
         Dim LasFile As String = WriteLas(Folder, " VERS.   2.0:   CWLS LOG ASCII STANDARD - VERSION 2.0")
         UI.OnShown(Of frmImportLAS)(Sub(D)
                                         UI.OnDialog(Of OpenFileDialog)(Sub(F) F.FileName = LasFile)
                                         UI.Click(D.btnSelectFile)
                                         Assert.Equal({"DEPT", "GR", "GAS"}, D.lstLASVariables.Items.Cast(Of clsDataCurveToField).Select(Function(F) F.Mnemonic.Trim))
-                                        D.lstGPVariables.SelectedItem = UI.Curve("GAS")
-                                        UI.CallMember(D, "lstGPVariables_MouseDown", D.lstGPVariables, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
-                                        Dim Data As New DataObject(D.lstGPVariables.SelectedItems)
-                                        Dim Over As Point = D.lstLASVariables.PointToScreen(New Point(5, D.lstLASVariables.GetItemHeight(0) * 2 + 2))
-                                        UI.CallMember(D, "lstLASVariables_DragOver", D.lstLASVariables, New DragEventArgs(Data, 0, Over.X, Over.Y, DragDropEffects.Move, DragDropEffects.None))
-                                        UI.CallMember(D, "lstLASVariables_DragDrop", D.lstLASVariables, New DragEventArgs(Data, 0, Over.X, Over.Y, DragDropEffects.Move, DragDropEffects.Move))
+                                        AddHandler D.lstLASVariables.DragDrop, Sub() Dropped = True
+                                        Dim Row = Function(List As ListBox, Index As Integer) List.PointToScreen(New Point(10, List.GetItemHeight(0) * Index + 3))
+                                        Dim From As Point = Row(D.lstGPVariables, D.lstGPVariables.Items.IndexOf(UI.Curve("GAS")))
+                                        Dim Onto As Point = Row(D.lstLASVariables, 2)
+                                        Dim Pointer As Process = Process.Start("xdotool", String.Format("mousemove {0} {1} sleep 0.3 mousedown 1 sleep 0.3 mousemove {2} {1} sleep 0.3 mousemove {3} {4} sleep 0.3 mousemove {5} {6} sleep 0.5 mouseup 1", From.X, From.Y, From.X + 20, (From.X + Onto.X) \ 2, (From.Y + Onto.Y) \ 2, Onto.X, Onto.Y))
+                                        ' A drag still running well after the release is ended by another click.
+                                        Threading.Tasks.Task.Run(Sub()
+                                                                     Pointer.WaitForExit()
+                                                                     Threading.Thread.Sleep(3000)
+                                                                     Rescued = Not Dropped
+                                                                     If Rescued Then Process.Start("xdotool", "click 1")
+                                                                 End Sub)
+                                        Do Until Dropped Or Rescued
+                                            Application.DoEvents()
+                                            Threading.Thread.Sleep(20)
+                                        Loop
                                         UI.Click(D.btnImport)
                                         UI.Click(D.btnCancel)
                                     End Sub)
         UI.Choose("ImportLAS_Click")
+        Assert.False(Rescued, "the drag went on after the release")
         Assert.Equal(12.5, CDbl(UI.Curve("GAS").Item(2000.0)))
         Assert.Equal(13.5, CDbl(UI.Curve("GAS").Item(2000.1)))
         Assert.Equal(-999.25, CDbl(UI.Curve("GAS").Item(2000.2)))
