@@ -298,6 +298,8 @@ Module ModImportGPNet_XML
         'The font size before putting in the text.
         objLabelSizeTester.BorderStyle = BorderStyle.FixedSingle
         objLabelSizeTester.AutoSize = True
+        ' Measured as GDI+ draws: only then does mono count the border in the preferred size.
+        objLabelSizeTester.UseCompatibleTextRendering = True
         objLabelSizeTester.MaximumSize = New System.Drawing.Size(SizeCalc, SizeLimit)
         objLabelSizeTester.MinimumSize = New System.Drawing.Size(MinSizeCalc, MinSizeLimit)
 

@@ -945,6 +945,8 @@ Module ModImportGP_XML
 
         LabelSize.BorderStyle = BorderStyle.FixedSingle
         LabelSize.AutoSize = True
+        ' Measured as GDI+ draws: only then does mono count the border in the preferred size.
+        LabelSize.UseCompatibleTextRendering = True
         ' Size takes width first. The label is therefore at most 240 px wide and PrintX tall, and
         ' at least 24 px wide and PrintStartY tall. With a fixed box width, both height limits
         ' equal the full track width in pixels.

@@ -91,11 +91,9 @@ Module ModXMLBatchImport
         Dim rndSRTSNDR As clsDataCurve
         Dim DCurve As clsDataCurve
 
-        ' DataSet.Clear removes rows but keeps the tables and columns from earlier files. A
-        ' Contains check below can therefore be true for a table this file did not supply. Such a
-        ' table has no rows, so its loop does nothing, but an empty header table makes
-        ' GetWellParameters throw.
-        m_Data.Clear()
+        ' Reset drops the tables and columns of earlier files too, so ReadXml reads every table
+        ' of this file and the Contains checks below see only those.
+        m_Data.Reset()
 
         m_Data.ReadXml(XMLFile)
 
@@ -973,6 +971,8 @@ Module ModXMLBatchImport
         With TextBox
             .BorderStyle = Windows.Forms.BorderStyle.FixedSingle
             .AutoSize = True
+            ' Measured as GDI+ draws: only then does mono count the border in the preferred size.
+            .UseCompatibleTextRendering = True
             ' Size takes the width first, so the label may grow to iHgt (240) wide and iWdth tall,
             ' and is at least iTop (24) wide and iLeft tall.
             .MaximumSize = New Size(iHgt, iWdth)

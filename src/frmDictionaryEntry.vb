@@ -1,8 +1,8 @@
 Imports System.Text.RegularExpressions
 
 ''' <summary>
-''' File>Expand sample descriptions: the labels of the chosen text track in depth order, each word
-''' that GP.dic holds as a shorthand replaced by its longhand. Save writes them to OutputFile and
+''' File>Expand sample descriptions: the labels of the chosen text track in depth order, each
+''' shorthand that GP.dic holds replaced by its longhand. Save writes them to OutputFile and
 ''' a copy beside SaveCopy.
 ''' </summary>
 Public Class frmDictionaryEntry
@@ -46,13 +46,15 @@ Public Class frmDictionaryEntry
 
     ''' <summary>
     ''' One line a label: its depth, then its interval and text as the plot shows them, with every
-    ''' whole word found in the dictionary expanded, whatever its case.
+    ''' shorthand of the dictionary that stands there as whole words expanded, whatever its case,
+    ''' the longer shorthand first.
     ''' </summary>
     Public Function ExpandDescriptions(ByVal TextTrack As clsTrackItem, ByVal Entries As Dictionary(Of String, String)) As String
         Dim Result As New System.Text.StringBuilder
         Dim TextObject As clsTextObject = CType(TextTrack.Item("objText"), clsTextObject)
         Dim Labels() As clsTextItem
         Dim Description As String
+        Dim Shorthands As String = "\b(" & String.Join("|", Entries.Keys.OrderByDescending(Function(Key) Key.Length).Select(Function(Key) Regex.Escape(Key))) & ")\b"
 
         If TextObject Is Nothing Then Return ""
         Labels = TextObject.RenderToLabel(0, 99999)
@@ -60,7 +62,7 @@ Public Class frmDictionaryEntry
         Array.Sort(Labels, Function(a As clsTextItem, b As clsTextItem) CDbl(a("Depth")).CompareTo(CDbl(b("Depth"))))
         For Each Label As clsTextItem In Labels
             Description = LTrim(CStr(Label("Interval")) & " ") & CStr(Label("Text"))
-            Description = Regex.Replace(Description, "\w+", Function(Word As Match) If(Entries.ContainsKey(Word.Value), Entries(Word.Value), Word.Value))
+            If Entries.Count > 0 Then Description = Regex.Replace(Description, Shorthands, Function(Found As Match) Entries(Found.Value), RegexOptions.IgnoreCase)
             Result.AppendLine(Format(CDbl(Label("Depth")), "####0.00") & vbTab & Description.Replace(vbCrLf, " "))
         Next
         Return Result.ToString

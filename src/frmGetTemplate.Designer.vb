@@ -214,7 +214,7 @@ Partial Class frmGetTemplate
         '
         'dlgTemplate
         '
-        Me.dlgTemplate.Filter = "Templates (*.htgp)|*.htgp"
+        Me.dlgTemplate.Filter = "Templates (*.htgp)|*.htgp;*.HTGP"
         '
         'dlgProjectFile
         '

@@ -62,6 +62,13 @@ Public Class frmImportSurvey
         End If
         Dim SelTrack As clsTrackItem = CType(Me.lstDestinationTrack.SelectedItem, clsTrackItem)
 
+        ' mono takes the first number typed into a box for the box's own first text, not an edit,
+        ' so each box is given its text again as typed.
+        For Each Box As NumericUpDown In {MDCol, IncCol, AZICol, TVDCol, NorthCol, EastCol, VertCol, DogLegCol, BuildCol, TurnCol}
+            Dim Typed As String = Box.Text
+            Box.Text = ""
+            Box.Text = Typed
+        Next
         ' Slots 0 to 9 follow this fixed order, not the on-screen layout. Each value is 0 to 10,
         ' and 0 means no data.
         TheseColms(0) = CInt(Me.MDCol.Value)

@@ -50,14 +50,15 @@ Public Class ExportTests
 
     ''' <summary>
     ''' File>Expand sample descriptions: the chosen track's labels, in depth order with GP.dic's
-    ''' shorthands expanded, are saved to the chosen file and to SampleDesc beside the well.
+    ''' shorthands expanded (those of two words too), are saved to the chosen file and to
+    ''' SampleDesc beside the well.
     ''' </summary>
     <Fact>
     Public Sub ExpandSampleDescriptionsWritesTheLabelsExpanded()
         Dim Folder As String = UI.TempFolder
         UI.NewWell(Folder)
         Dim Labels As New clsTextObject
-        For Each Sample In {New With {.Depth = 2010.0, .Text = "Sh grey"}, New With {.Depth = 2004.0, .Text = "Sst, fine"}}
+        For Each Sample In {New With {.Depth = 2010.0, .Text = "Sh grey"}, New With {.Depth = 2004.0, .Text = "Sst, f gr, gy"}}
             Dim Label As New clsTextItem
             Label.Item("Depth") = Sample.Depth
             Label.Item("Text") = Sample.Text
@@ -76,7 +77,7 @@ Public Class ExportTests
                                             End Sub)
         UI.OnShown(Of frmDictionaryEntry)(Sub(D) UI.Click(D.btnSave))
         UI.Choose("ExpandSampleDescriptionsToolStripMenuItem_Click")
-        Dim Expected As String = "2004.00" & vbTab & "sandstone, fine" & Environment.NewLine & "2010.00" & vbTab & "shale grey" & Environment.NewLine
+        Dim Expected As String = "2004.00" & vbTab & "sandstone, fine grained, grey" & Environment.NewLine & "2010.00" & vbTab & "shale grey" & Environment.NewLine
         Assert.Equal(Expected, IO.File.ReadAllText(IO.Path.Combine(Folder, "well.txt")))
         Assert.Equal(Expected, IO.File.ReadAllText(IO.Path.Combine(Folder, "SampleDesc", "well.txt")))
     End Sub

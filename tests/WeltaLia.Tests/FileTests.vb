@@ -6,13 +6,31 @@ Public Class FileTests
     End Sub
 
 
+    ''' <summary>
+    ''' File>New: the template button lists the shipped templates, Batch.HTGP and wellpath.htgp;
+    ''' the chosen one gives the new well its tracks over the chosen depths, saved at once.
+    ''' </summary>
     <Fact>
     Public Sub NewWellTakesTheTemplatesTracksOverTheChosenDepths()
         Dim Folder As String = UI.TempFolder
-        Dim Main As Form1 = UI.NewWell(Folder)
+        Dim Listed() As String = Nothing
+        Dim Main As Form1 = UI.MainForm
         Dim MaxDepth, MinDepth As Double
+        UI.OnShown(Of frmGetTemplate)(Sub(D)
+                                          UI.OnDialog(Of OpenFileDialog)(Sub(F)
+                                                                             Listed = CType(UI.GetField(F, "mwfFileView"), ListView).Items.Cast(Of ListViewItem).Select(Function(I) I.Text).ToArray
+                                                                             F.FileName = UI.DataPath("Templates/Batch.HTGP")
+                                                                         End Sub)
+                                          UI.Click(D.btnTemplate)
+                                          D.txtStartDepth.Text = "2000"
+                                          D.txtEndDepth.Text = "2200"
+                                          D.txtProjectFile.Text = IO.Path.Combine(Folder, "well")
+                                          UI.Click(D.btnOK)
+                                      End Sub)
+        UI.Choose("NewToolStripMenuItem_Click")
         Dim Tracks As clsTrackObject = CType(UI.GetField(Main, "AllTracks"), clsTrackObject)
 
+        Assert.Equal({"Batch.HTGP", "wellpath.htgp"}, Listed.OrderBy(Function(Name) Name.ToLower))
         Assert.True(IO.File.Exists(IO.Path.Combine(Folder, "well.hbin")))
         Tracks.FindDepthLimits(MinDepth, MaxDepth)
         Assert.Equal(2000.0, MinDepth)

@@ -86,7 +86,7 @@ Public Class ImportTests
 
     ''' <summary>
     ''' File>Import>Survey Data with the survey file read, into LINEARTRACK, MD, Inc, Azi and TVD
-    ''' in columns 1 to 4.
+    ''' in columns 1 to 4, typed into their boxes.
     ''' </summary>
     Public Shared Function SurveyForm(ByVal Survey As String) As frmImportSurvey
         UI.Choose("ImportSurveys_Click")
@@ -94,7 +94,9 @@ Public Class ImportTests
         UI.OnDialog(Of OpenFileDialog)(Sub(F) F.FileName = Survey)
         UI.Click(Form.btnSurveyFile)
         Form.lstDestinationTrack.SelectedItem = UI.Track("LINEARTRACK")
-        Form.MDCol.Value = 1 : Form.IncCol.Value = 2 : Form.AZICol.Value = 3 : Form.TVDCol.Value = 4
+        For Each Typed In {Tuple.Create(Form.MDCol, "1"), Tuple.Create(Form.IncCol, "2"), Tuple.Create(Form.AZICol, "3"), Tuple.Create(Form.TVDCol, "4")}
+            Typed.Item1.Controls.OfType(Of TextBox).Single.Text = Typed.Item2
+        Next
         Return Form
     End Function
 
@@ -188,11 +190,13 @@ Public Class ImportTests
         Assert.Equal(10, CInt(UI.Curve("GAS").CurveAttributes("PlotFreq")))
         Assert.Equal(2, CInt(UI.Curve("GAS").CurveAttributes("PlotType")))
         Assert.Equal("Ss fine grained", UI.Labels("LITHOTRACK").Single.Item("Text"))
+        Assert.True(UI.LabelShowsText("Ss fine grained"))
     End Sub
 
     ''' <summary>
     ''' File>XML Batch Import: each GP_XML under TestXMLs beside the program becomes a well file
-    ''' made from Templates/Batch.HTGP over the header's depths, which opens with the file's data.
+    ''' made from Templates/Batch.HTGP over the header's depths, which opens with the file's data;
+    ''' a second file with other tables (ROP, ENGTEXT) keeps its own.
     ''' </summary>
     <Fact>
     Public Sub XmlBatchImportMakesAWellFileForEachXml()
@@ -200,10 +204,10 @@ Public Class ImportTests
         If IO.Directory.Exists(Folder) Then IO.Directory.Delete(Folder, True)
         IO.Directory.CreateDirectory(Folder)
         IO.File.Copy(UI.DataPath("Data/GP.xml"), IO.Path.Combine(Folder, "gp.xml"))
+        IO.File.WriteAllText(IO.Path.Combine(Folder, "gp2.xml"), IO.File.ReadAllText(UI.DataPath("Data/GP.xml")).Replace("Batch 1", "Batch 2").Replace("GAS", "ROP").Replace("LITHOTEXT", "ENGTEXT"))
         Dim Main As Form1 = UI.MainForm
         UI.Choose("XMLBatchImportToolStripMenuItem_Click")
-        Dim Made As String = IO.Directory.GetFiles(Folder, "*.HBIN").Single
-        UI.CallMember(Main, "OpenFile", Made)
+        UI.CallMember(Main, "OpenFile", IO.Path.Combine(Folder, "GP.HBIN"))
         Assert.Equal("Batch 1", CType(UI.GetField(Main, "Header"), IControlLookUp).Item("txtWellName"))
         Dim Max, Min As Double
         UI.Curve("GAS").FindDepthLimits(Max, Min)
@@ -211,6 +215,11 @@ Public Class ImportTests
         Assert.Equal(25.0, CDbl(UI.Curve("GAS").Item(2001.0)))
         Assert.Equal("Siltstone", UI.Curve("Lithology").Item(2003.0)("LLitho"))
         Assert.Equal("Ss fine grained", UI.Labels("LITHOTRACK").Single.Item("Text"))
+        Assert.True(UI.LabelShowsText("Ss fine grained"))
+        UI.CallMember(Main, "OpenFile", IO.Path.Combine(Folder, "GP2.HBIN"))
+        Assert.Equal("Batch 2", CType(UI.GetField(Main, "Header"), IControlLookUp).Item("txtWellName"))
+        Assert.Equal(25.0, CDbl(UI.Curve("ROP").Item(2001.0)))
+        Assert.Equal("Ss fine grained", UI.Labels("LINEARTRACK").Single.Item("Text"))
         IO.Directory.Delete(Folder, True)
     End Sub
 

@@ -22,6 +22,8 @@ Friend Module UI
         If Not Main.Visible Then Main.Show()
         Application.DoEvents()
         If Watcher Is Nothing Then
+            ' As the application framework starts the program: its text rendering, then Startup.
+            Application.SetCompatibleTextRenderingDefault(CBool(CallMember(WeltaLia.My.MyProject.Application, "get_UseCompatibleTextRendering")))
             CallMember(WeltaLia.My.MyProject.Application, "MyApplication_Startup", Nothing, Nothing)
             Watcher = New Timer With {.Interval = 40}
             AddHandler Watcher.Tick, AddressOf Watch
@@ -136,6 +138,18 @@ Friend Module UI
         Dim TextObject As clsTextObject = CType(Track(TrackName)("objText"), clsTextObject)
         If TextObject Is Nothing Then Return New clsTextItem() {}
         Return If(TextObject.RenderToLabel(0, 99999), New clsTextItem() {})
+    End Function
+
+    ''' <summary>
+    ''' Whether the plot shows the label of this text with its text drawn: dark pixels within its
+    ''' box, as the screen shows it.
+    ''' </summary>
+    Public Function LabelShowsText(ByVal Text As String) As Boolean
+        Repaint()
+        Dim Shown As Label = MainForm.PictureBox1.Controls.OfType(Of Label).First(Function(L) L.Text.Trim = Text)
+        Dim Inside As New Bitmap(Shown.ClientSize.Width - 2, Shown.ClientSize.Height - 2)
+        Graphics.FromImage(Inside).CopyFromScreen(Shown.PointToScreen(New Point(1, 1)), Point.Empty, Inside.Size)
+        Return Enumerable.Range(0, Inside.Width * Inside.Height).Count(Function(I) Inside.GetPixel(I Mod Inside.Width, I \ Inside.Width).GetBrightness < 0.5) > 100
     End Function
 
     ''' <summary>
