@@ -611,7 +611,7 @@ Partial Public Class Form1
         m_TemplateEnd = -9999
         m_TemplateStart = -9999
         Me.Text = FileName
-        m_LastSavedFileName = FileName
+        ' OpenFile(FileName) binds the well to its file once the file is loaded.
         OpenFile(FileName)
         If m_SaveLastFileName = False Then
             m_LastSavedFileName = ""

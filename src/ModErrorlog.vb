@@ -47,6 +47,8 @@ Module ModErrorlog
                 Dim fa As New System.Net.Mail.Attachment(m_CopyOfErrorFile)
                 fa.TransferEncoding = System.Net.Mime.TransferEncoding.Base64
                 em.Attachments.Add(fa)
+                ' The attachment keeps SendErrorLog.txt open until it is disposed, once sent.
+                AddHandler EmailSender.SendCompleted, Sub() fa.Dispose()
             End If
 
             ' Returns at once and the result arrives in EmailSender_SendCompleted, with subject as

@@ -1,7 +1,7 @@
 ' Stand-in for the rig's WITS instrument at the other end of the serial line, a device this
 ' machine lacks. It puts the serial port into the UART's internal loopback, so what it writes
 ' into the port comes back to the program reading it, and sends one WITS level-0 record a line
-' of the table it is given (depth, ROP, gas), over and over until it is stopped:
+' of the table it is given (depth, ROP, gas), once, then holds the line open until it is stopped:
 '   mono WitsStandIn.exe /dev/ttyS0 table.txt [milliseconds between records]
 Imports System.Runtime.InteropServices
 
@@ -48,16 +48,16 @@ Module WitsStandIn
         ioctlValue(Fd, TCFLSH, TCIOFLUSH)
         Dim Pause As Integer = If(Args.Length > 2, CInt(Args(2)), 200)
         Dim Lines() As String = IO.File.ReadAllLines(Args(1))
-        Do
-            For Each Line As String In Lines
-                Dim Fields() As String = Line.Split(New Char() {" "c, ","c, ControlChars.Tab}, StringSplitOptions.RemoveEmptyEntries)
-                If Fields.Length < 3 Then Continue For
-                ' The program's port settings may reset the modem lines, so loopback is set each time.
-                ioctl(Fd, TIOCMBIS, TIOCM_LOOP)
-                Dim Bytes() As Byte = Text.Encoding.ASCII.GetBytes(Record(Fields(0), Fields(1), Fields(2)))
-                write(Fd, Bytes, New IntPtr(Bytes.Length))
-                Threading.Thread.Sleep(Pause)
-            Next
-        Loop
+        For Each Line As String In Lines
+            Dim Fields() As String = Line.Split(New Char() {" "c, ","c, ControlChars.Tab}, StringSplitOptions.RemoveEmptyEntries)
+            If Fields.Length < 3 Then Continue For
+            ' The program's port settings may reset the modem lines, so loopback is set each time.
+            ioctl(Fd, TIOCMBIS, TIOCM_LOOP)
+            Dim Bytes() As Byte = Text.Encoding.ASCII.GetBytes(Record(Fields(0), Fields(1), Fields(2)))
+            write(Fd, Bytes, New IntPtr(Bytes.Length))
+            Threading.Thread.Sleep(Pause)
+        Next
+        Threading.Thread.Sleep(Threading.Timeout.Infinite)
+        Return 0
     End Function
 End Module

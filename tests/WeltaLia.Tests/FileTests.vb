@@ -80,6 +80,17 @@ Public Class FileTests
         UI.CallMember(Main, "OpenFile", IO.Path.Combine(Folder, "copy.henc"))
         UI.Tracks.FindDepthLimits(MinDepth, MaxDepth)
         Assert.Equal(2300.0, MaxDepth)
+
+        ' File>Open of the .henc, cancelled at its password, leaves the well bound to no file, so
+        ' File>Save then writes nothing over the .henc.
+        UI.CallMember(Main, "OpenFile", IO.Path.Combine(Folder, "well.hbin"))
+        Dim Kept() As Byte = IO.File.ReadAllBytes(IO.Path.Combine(Folder, "copy.henc"))
+        UI.OnDialog(Of OpenFileDialog)(Sub(D) D.FileName = IO.Path.Combine(Folder, "copy.henc"))
+        UI.OnShown(Of frmPassword)(Sub(D) UI.Click(D.btnCancel))
+        UI.Choose("OpenToolStripMenuItem_Click")
+        Answer("other")
+        UI.Choose("SaveToolStripMenuItem_Click")
+        Assert.Equal(Kept, IO.File.ReadAllBytes(IO.Path.Combine(Folder, "copy.henc")))
     End Sub
 
     <Fact>
@@ -146,7 +157,7 @@ Public Class FileTests
     ''' <summary>
     ''' An error met in a job (GPNET_XML import of a broken file) lands in errorlog.txt beside the
     ''' program; File>E-Mail Errorlog sends a copy of it, as SendErrorLog.txt, to the server named
-    ''' in the settings, here a listener on loopback.
+    ''' in the settings, here a listener on loopback, and does so again when asked again.
     ''' </summary>
     <Fact>
     Public Sub ErrorLogIsWrittenAndMailed()
@@ -169,6 +180,7 @@ Public Class FileTests
         Listener.Start()
         Dim Received As New Text.StringBuilder
         Dim Server As Task = Task.Run(Sub()
+                                          For Mail As Integer = 1 To 2
                                           Using Client As Net.Sockets.TcpClient = Listener.AcceptTcpClient(), Stream As Net.Sockets.NetworkStream = Client.GetStream()
                                               Dim Reader As New IO.StreamReader(Stream)
                                               Dim Writer As New IO.StreamWriter(Stream) With {.AutoFlush = True, .NewLine = vbCrLf}
@@ -192,20 +204,25 @@ Public Class FileTests
                                                   Line = Reader.ReadLine()
                                               Loop
                                           End Using
+                                          Next
                                       End Sub)
         WeltaLia.My.Settings.Item("SmtpHost") = "127.0.0.1"
         WeltaLia.My.Settings.Item("SmtpPort") = CType(Listener.LocalEndpoint, Net.IPEndPoint).Port
         Try
-            UI.Choose("EMailErrorlogToolStripMenuItem_Click")
-            Dim Until As Date = Now.AddSeconds(20)
-            Do While Main.lblStatus.Text <> "Error log send" AndAlso Now < Until
-                Application.DoEvents()
-            Loop
+            For Mail As Integer = 1 To 2
+                Main.lblStatus.Text = ""
+                UI.Choose("EMailErrorlogToolStripMenuItem_Click")
+                Dim Until As Date = Now.AddSeconds(20)
+                Do While Main.lblStatus.Text <> "Error log send" AndAlso Now < Until
+                    Application.DoEvents()
+                Loop
+            Next
         Finally
             WeltaLia.My.Settings.Reload()
             Listener.Stop()
         End Try
         Assert.Equal("Error log send", Main.lblStatus.Text)
+        Assert.Equal(2, Text.RegularExpressions.Regex.Matches(Received.ToString, "(?m)^DATA").Count)
         Assert.Contains("SendErrorLog.txt", Received.ToString)
         Assert.Equal(IO.File.ReadAllText(Log), IO.File.ReadAllText(UI.DataPath("SendErrorLog.txt")))
     End Sub

@@ -10,8 +10,8 @@ Public Class WitsTests
     End Sub
 
     ''' <summary>
-    ''' Records for 2001 to 2025 fill ROP at the hole depth and gas at the lagged depth; the
-    ''' record whose ROP the code rejects leaves ROP at 2026 at -999.25; choosing the menu again
+    ''' Records for 2001 to 2050 fill ROP at the hole depth and gas at the lagged depth; the
+    ''' record whose ROP the code rejects leaves ROP at 2051 at -999.25; choosing the menu again
     ''' and Cancel stops the timer and closes the port.
     ''' </summary>
     <Fact>
@@ -19,7 +19,7 @@ Public Class WitsTests
         Dim Folder As String = UI.TempFolder
         Dim Main As Form1 = UI.NewWell(Folder)
         Dim Table As String = IO.Path.Combine(Folder, "wits.txt")
-        IO.File.WriteAllLines(Table, Enumerable.Range(1, 25).Select(Function(i) (2000 + i) & ".0 " & (10 + i) & ".5 " & (100 + 3 * i)).Concat({"2026.0 -5 -300"}))
+        IO.File.WriteAllLines(Table, Enumerable.Range(1, 50).Select(Function(i) (2000 + i) & ".0 " & (10 + i) & ".5 " & (100 + 3 * i)).Concat({"2051.0 -5 -300"}))
         Dim StandIn As String = IO.Path.GetFullPath(UI.DataPath("../../../../../stubs/Wits/bin/Debug/net48/WitsStandIn.exe"))
         Dim Sender As Process = Process.Start(New ProcessStartInfo("mono", """" & StandIn & """ /dev/ttyS0 """ & Table & """ 50") With {.UseShellExecute = False})
         Try
@@ -38,7 +38,7 @@ Public Class WitsTests
             Assert.Equal(20.5, CDbl(UI.Curve("ROP").Item(2010.0)))
             Assert.Equal(130.0, CDbl(UI.Curve("GAS").Item(2010.0)))
             Assert.Equal(35.5, CDbl(UI.Curve("ROP").Item(2025.0)))
-            Assert.Equal(-999.25, CDbl(UI.Curve("ROP").Item(2026.0)))
+            Assert.Equal(-999.25, CDbl(UI.Curve("ROP").Item(2051.0)))
         Finally
             Sender.Kill()
         End Try
