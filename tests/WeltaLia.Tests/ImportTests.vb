@@ -38,18 +38,19 @@ Public Class ImportTests
                                         Dim Row = Function(List As ListBox, Index As Integer) List.PointToScreen(New Point(10, List.GetItemHeight(0) * Index + 3))
                                         Dim From As Point = Row(D.lstGPVariables, D.lstGPVariables.Items.IndexOf(UI.Curve("GAS")))
                                         Dim Onto As Point = Row(D.lstLASVariables, 2)
-                                        Dim Pointer As Process = Process.Start("xdotool", String.Format("mousemove {0} {1} sleep 0.3 mousedown 1 sleep 0.3 mousemove {2} {1} sleep 0.3 mousemove {3} {4} sleep 0.3 mousemove {5} {6} sleep 0.5 mouseup 1", From.X, From.Y, From.X + 20, (From.X + Onto.X) \ 2, (From.Y + Onto.Y) \ 2, Onto.X, Onto.Y))
+                                        ' The pointer ends in a corner: mono's file dialogs open the place that a resting pointer is on.
+                                        Dim Pointer As Process = Process.Start("xdotool", String.Format("mousemove {0} {1} sleep 0.3 mousedown 1 sleep 0.3 mousemove {2} {1} sleep 0.3 mousemove {3} {4} sleep 0.3 mousemove {5} {6} sleep 1 mousemove {5} {7} sleep 1 mouseup 1 sleep 0.5 mousemove 0 0", From.X, From.Y, From.X + 20, (From.X + Onto.X) \ 2, (From.Y + Onto.Y) \ 2, Onto.X, Onto.Y, Onto.Y + 1))
                                         ' A drag still running well after the release is ended by another click.
                                         Threading.Tasks.Task.Run(Sub()
                                                                      Pointer.WaitForExit()
                                                                      Threading.Thread.Sleep(3000)
-                                                                     Rescued = Not Dropped
-                                                                     If Rescued Then Process.Start("xdotool", "click 1")
+                                                                     If Not Dropped Then Process.Start("xdotool", "click 1").WaitForExit() : Rescued = True
                                                                  End Sub)
                                         Do Until Dropped Or Rescued
                                             Application.DoEvents()
                                             Threading.Thread.Sleep(20)
                                         Loop
+                                        Pointer.WaitForExit()
                                         UI.Click(D.btnImport)
                                         UI.Click(D.btnCancel)
                                     End Sub)
