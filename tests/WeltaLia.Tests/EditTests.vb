@@ -177,12 +177,18 @@ Public Class EditTests
         UI.Choose("MnuAnnotations_Click")
         Assert.Equal("Needs a numeric start depth", UI.Messages.Single)
         Dim Picture As Bitmap = UI.Plot(2000)
-        Dim Shade = Function(Depth As Double, Value As Double) Picture.GetPixel(CInt((Depth - 2000) * 0.25 * 96), CInt((Left + Width * (1 - Value / 100)) * 96))
-        Assert.True(Shade(2005.8, 67).B > Shade(2005.8, 67).R + 40, Shade(2005.8, 67).ToString)
-        Assert.True(Shade(2012, 25).G > Shade(2012, 25).R + 40, Shade(2012, 25).ToString)
-        Assert.False(Shade(2012, 55).G > Shade(2012, 55).R + 40, Shade(2012, 55).ToString)
-        Assert.True(Shade(2017.6, 70).B > Shade(2017.6, 70).R + 40, Shade(2017.6, 70).ToString)
-        Assert.False(Shade(2017.6, 25).B > Shade(2017.6, 25).R + 40, Shade(2017.6, 25).ToString)
+        ' Whether the plot at a depth and a GAS value shows the blue or green of a band.
+        Dim Tinted = Function(Depth As Double, Value As Double, Tint As Func(Of Color, Integer))
+                         Dim Shade As Color = Picture.GetPixel(CInt((Depth - 2000) * 0.25 * 96), CInt((Left + Width * (1 - Value / 100)) * 96))
+                         Return Tint(Shade) > Shade.R + 40
+                     End Function
+        Dim Blue As Func(Of Color, Integer) = Function(C) C.B
+        Dim Green As Func(Of Color, Integer) = Function(C) C.G
+        Assert.True(Tinted(2005.8, 67, Blue))
+        Assert.True(Tinted(2012, 25, Green))
+        Assert.False(Tinted(2012, 55, Green))
+        Assert.True(Tinted(2017.6, 70, Blue))
+        Assert.False(Tinted(2017.6, 25, Blue))
 
         UI.OnShown(Of frmEditAnnotations)(Sub(Form)
                                               Form.cmbCurveToAnnotate.SelectedItem = Gas
