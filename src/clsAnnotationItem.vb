@@ -136,6 +136,27 @@
     End Property
 
     ''' <summary>
+    ''' The region between a curve's points and the far side of the rectangle (y2), over the
+    ''' rectangle's depths and one point beyond each end, that the annotation types are clipped
+    ''' against. It stays about the size of the rectangle, as libgdiplus fills no region of more
+    ''' than about two million device pixels.
+    ''' </summary>
+    Public Function CurveRegion(ByVal Pts() As PointF, ByVal Count As Integer) As Region
+        Dim Bounds As RectangleF = Rect
+        Dim Polygon As New List(Of PointF)
+        Dim i As Integer
+        For i = 0 To Count - 1
+            If Pts(Math.Min(i + 1, Count - 1)).X >= Bounds.Left And Pts(Math.Max(i - 1, 0)).X <= Bounds.Right Then Polygon.Add(Pts(i))
+        Next i
+        If Polygon.Count = 0 Then Return New Region(RectangleF.Empty)
+        Polygon.Insert(0, New PointF(Polygon(0).X, Bounds.Bottom))
+        Polygon.Add(New PointF(Polygon(Polygon.Count - 1).X, Bounds.Bottom))
+        Dim Path As New Drawing2D.GraphicsPath(Drawing2D.FillMode.Winding)
+        Path.AddPolygon(Polygon.ToArray)
+        Return New Region(Path)
+    End Function
+
+    ''' <summary>
     ''' Copies depths, values, colour and type, but not the x/y coordinates.
     ''' </summary>
     Public Sub SetEqualTo(ByVal Arg As clsAnnotationItem)

@@ -116,29 +116,11 @@ Option Explicit On
         If PtsCounter <= 0 Then Exit Sub
         If Annotations.Count = 0 Then Exit Sub
 
-        ReDim tmpPtsMain(PtsCounter + 1)
-        ReDim tmpPts(PtsCounter - 1)
-
-        ' The polygon runs from (0,1000) through the curve and back to (0,1000), enclosing the
-        ' area between the curve and X = 0.
-        tmpPtsMain(0).X = 0
-        tmpPtsMain(0).Y = 1000
-        For i = 0 To PtsCounter - 1
-            tmpPtsMain(i + 1).X = tmpPtsArray(i).X
-            tmpPtsMain(i + 1).Y = tmpPtsArray(i).Y
-        Next
-        tmpPtsMain(PtsCounter + 1).X = 0
-        tmpPtsMain(PtsCounter + 1).Y = 1000
-
-        rPath = New Drawing2D.GraphicsPath(Drawing2D.FillMode.Winding)
-        rPath.AddPolygon(tmpPtsMain)
-        rPath.CloseFigure()
-        CurveRegion1 = New Region(rPath)
-
         For Each entr In Annotations
             saveItem = CType(entr.Value, clsAnnotationItem)
             SaveRegion = saveItem.RectRegion
             SaveColor = saveItem.FillColor
+            CurveRegion1 = saveItem.CurveRegion(tmpPtsArray, PtsCounter)
             Select Case saveItem.AnnotationType
                 Case eAnnotationType.anInclude
                     ' Intersect and Exclude change the annotation's own RectRegion.

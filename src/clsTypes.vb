@@ -471,30 +471,6 @@ End Class
 
         AddPoint(LastX, LastY)
 
-        ' Set up front curve lines for polygon definition
-        Dim polyPts((PtsCounter + 1)) As PointF
-        Dim frontPts((PtsCounter - 1)) As PointF
-        ' The polygon starts and ends at Y = 16, beyond the tracks as in WrapCurve, below the
-        ' curve's first and last points (libgdiplus can't fill a region that reaches 1000 inches
-        ' in device pixels). Its region spans from the curve out to that line, and the annotation
-        ' types are clipped against it.
-        polyPts(0).X = tmpPtsArray(0).X
-        polyPts(0).Y = 16
-
-        Dim i As Integer
-        For i = 0 To PtsCounter - 1
-            polyPts(i + 1).X = tmpPtsArray(i).X
-            polyPts(i + 1).Y = tmpPtsArray(i).Y
-        Next i
-        polyPts((PtsCounter + 1)).X = tmpPtsArray(PtsCounter - 1).X
-        polyPts((PtsCounter + 1)).Y = 16
-
-        ' Set up a path for the curve's region
-        Dim regionPath As New GraphicsPath(FillMode.Winding)
-        regionPath.AddPolygon(polyPts)
-        regionPath.CloseFigure()
-        Dim CurveBndsReg As Region = New Region(regionPath)
-
         ' Now do our happy fill thing (with annotations)
         Dim Marker As DictionaryEntry
         ' Set up an Enumerator
@@ -507,6 +483,7 @@ End Class
             AnnotationItem = CType(Marker.Value, clsAnnotationItem)
             Dim AnnoReg As Region = AnnotationItem.RectRegion
             Dim AnnoFillColour As Color = AnnotationItem.FillColor
+            Dim CurveBndsReg As Region = AnnotationItem.CurveRegion(tmpPtsArray, PtsCounter)
 
             ' Type 0 keeps only the part of the annotation rectangle inside the curve region. Type
             ' 1 keeps only the part outside it. Type 2, and any other value, fills the rectangle

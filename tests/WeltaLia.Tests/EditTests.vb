@@ -146,8 +146,8 @@ Public Class EditTests
     ''' <summary>
     ''' Edit>Annotations adds bands to a curve that then show in their colour on the plot: a
     ''' rectangle, a "Gas like" band under the curve up to its low value and a "ROP like" band
-    ''' above the curve up to its high value; Delete takes one away again. A start depth that is
-    ''' no number gets the form's message.
+    ''' above the curve up to its high value, at zoom 200 too and on a block curve; Delete takes
+    ''' one away again. A start depth that is no number gets the form's message.
     ''' </summary>
     <Fact>
     Public Sub AnnotationIsAddedShownAndDeleted()
@@ -176,19 +176,25 @@ Public Class EditTests
                                           End Sub)
         UI.Choose("MnuAnnotations_Click")
         Assert.Equal("Needs a numeric start depth", UI.Messages.Single)
-        Dim Picture As Bitmap = UI.Plot(2000)
-        ' Whether the plot at a depth and a GAS value shows the blue or green of a band.
-        Dim Tinted = Function(Depth As Double, Value As Double, Tint As Func(Of Color, Integer))
-                         Dim Shade As Color = Picture.GetPixel(CInt((Depth - 2000) * 0.25 * 96), CInt((Left + Width * (1 - Value / 100)) * 96))
-                         Return Tint(Shade) > Shade.R + 40
-                     End Function
-        Dim Blue As Func(Of Color, Integer) = Function(C) C.B
-        Dim Green As Func(Of Color, Integer) = Function(C) C.G
-        Assert.True(Tinted(2005.8, 67, Blue))
-        Assert.True(Tinted(2012, 25, Green))
-        Assert.False(Tinted(2012, 55, Green))
-        Assert.True(Tinted(2017.6, 70, Blue))
-        Assert.False(Tinted(2017.6, 25, Blue))
+        ' As a point-to-point curve, zoomed to 200 and as a block curve.
+        Dim PointToPoint As Object = Gas.CurveAttributes("PlotType")
+        For Each View In {Tuple.Create(PointToPoint, 100), Tuple.Create(PointToPoint, 200), Tuple.Create(CObj(2), 100)}
+            Gas.CurveAttributes("PlotType") = View.Item1
+            Dim Dots As Double = 0.96 * View.Item2
+            Dim Picture As Bitmap = UI.Plot(2000, View.Item2)
+            ' Whether the plot at a depth and a GAS value shows the blue or green of a band.
+            Dim Tinted = Function(Depth As Double, Value As Double, Tint As Func(Of Color, Integer))
+                             Dim Shade As Color = Picture.GetPixel(CInt((Depth - 2000) * 0.25 * Dots), CInt((Left + Width * (1 - Value / 100)) * Dots))
+                             Return Tint(Shade) > Shade.R + 40
+                         End Function
+            Dim Blue As Func(Of Color, Integer) = Function(C) C.B
+            Dim Green As Func(Of Color, Integer) = Function(C) C.G
+            Assert.True(Tinted(2005.8, 67, Blue))
+            Assert.True(Tinted(2012, 25, Green))
+            Assert.False(Tinted(2012, 55, Green))
+            Assert.True(Tinted(2017.6, 70, Blue))
+            Assert.False(Tinted(2017.6, 25, Blue))
+        Next
 
         UI.OnShown(Of frmEditAnnotations)(Sub(Form)
                                               Form.cmbCurveToAnnotate.SelectedItem = Gas

@@ -82,17 +82,18 @@ Friend Module UI
     End Function
 
     ''' <summary>
-    ''' The tracks drawn onto a bitmap as the plot draws them, from StartDepth at the left edge.
+    ''' The tracks drawn onto a bitmap as the plot draws them, from StartDepth at the left edge,
+    ''' at a zoom in percent.
     ''' </summary>
-    Public Function Plot(ByVal StartDepth As Double) As Bitmap
-        Dim Picture As New Bitmap(1200, 700)
+    Public Function Plot(ByVal StartDepth As Double, Optional ByVal Zoom As Double = 100) As Bitmap
+        Dim Picture As New Bitmap(CInt(12 * Zoom), CInt(7 * Zoom))
         Dim Output As New clsGraphicOutput(Graphics.FromImage(Picture))
         Output.Clear()
-        Output.Scale = 100
+        Output.Scale = Zoom
         Output.DrawingUnits = GraphicsUnit.Inch
         Tracks.Item("Rndr_startdepth") = StartDepth
         Tracks.Item("Rndr_stopdepth") = StartDepth + 50
-        Tracks.Item("Rndr_Scale") = 100
+        Tracks.Item("Rndr_Scale") = Zoom
         Tracks.Item("Rndr_Trans_Y") = 0
         Tracks.Render(Output, 0)
         Return Picture
