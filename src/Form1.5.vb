@@ -67,6 +67,9 @@ Partial Public Class Form1
         FormationWizard.ReadFormationsFile()
         InitGuiSymbols()
         SetRulerState()
+        ' mono's scroll bar scrolls itself from a KeyDown handler of its own, ahead of
+        ' VScrollBar1_KeyDown; taken off, the keys do only what VScrollBar1_KeyDown says.
+        RemoveHandler VScrollBar1.KeyDown, CType([Delegate].CreateDelegate(GetType(KeyEventHandler), VScrollBar1, "OnKeyDownSB", False, False), KeyEventHandler)
         Control.CheckForIllegalCrossThreadCalls = True
         Control.CheckForIllegalCrossThreadCalls = True
         Control.CheckForIllegalCrossThreadCalls = True

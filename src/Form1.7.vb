@@ -356,8 +356,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub VScrollBar1_PreviewKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles VScrollBar1.PreviewKeyDown
-        ' mono's vertical scroll bar takes no Left or Right key: they would only move the focus.
-        If e.KeyCode = Keys.Left Or e.KeyCode = Keys.Right Then e.IsInputKey = True
+        ' mono's vertical scroll bar takes no arrow key: it would only move the focus.
+        If e.KeyCode = Keys.Left Or e.KeyCode = Keys.Right Or e.KeyCode = Keys.Up Or e.KeyCode = Keys.Down Then e.IsInputKey = True
     End Sub
 
     Private Sub VScrollBar1_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles VScrollBar1.KeyUp

@@ -182,7 +182,8 @@ Public Class PlotTests
 
     ''' <summary>
     ''' The zoom box with Update scales the plot; Go To Depth scrolls to the depth typed in its
-    ''' box; the Right, Left and Page Down keys on the plot's scroll bar scroll along the depths.
+    ''' box; the Right, Left and Page Down keys on the plot's scroll bar scroll along the depths,
+    ''' Down and Up across the tracks, each once, and the scroll bar keeps the focus.
     ''' </summary>
     <Fact>
     Public Sub ZoomAndGoToDepthMoveTheView()
@@ -199,12 +200,16 @@ Public Class PlotTests
         Assert.Equal((Main.HScrollBar1.Value - 11) * UI.Tracks.StepSize, CDbl(UI.Tracks.Item("Rndr_startdepth")), 3)
 
         Dim Start As Integer = Main.HScrollBar1.Value
-        For Each Pressed As Keys In {Keys.Right, Keys.Right, Keys.Left, Keys.PageDown}
+        Dim Across As Integer = Main.VScrollBar1.Value
+        Main.VScrollBar1.Select()
+        For Each Pressed As Keys In {Keys.Right, Keys.Right, Keys.Left, Keys.PageDown, Keys.Down, Keys.Down, Keys.Up}
             ' As mono's message loop hands a key to the focused control.
             Dim Key As Message = Message.Create(Main.VScrollBar1.Handle, &H100, New IntPtr(Pressed), IntPtr.Zero)
             If Main.VScrollBar1.PreProcessControlMessage(Key) <> PreProcessControlState.MessageProcessed Then UI.CallMember(Main.VScrollBar1, "WndProc", Key)
         Next
         Assert.Equal(Start + 1 + Main.HScrollBar1.LargeChange, Main.HScrollBar1.Value)
+        Assert.Equal(Across + Main.VScrollBar1.SmallChange, Main.VScrollBar1.Value)
+        Assert.Same(Main.VScrollBar1, Main.ActiveControl)
     End Sub
     ''' <summary>
     ''' Right-clicking the depth column offers its marks: a core (frmEnterCore) writes recovered
