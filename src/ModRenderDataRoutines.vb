@@ -68,6 +68,8 @@ Module ModRenderDataRoutines
         Dim Section As clsCurveSection = Nothing
         Dim Zones As clsZoneObject = Nothing
         Dim ThisZone As clsZoneItem
+        Dim LastZone As clsZoneItem = Nothing
+        Dim LastY As Double
         Dim Curve As IPlotType
         Dim PlotFreq As Integer
         Dim Wrap As Boolean
@@ -118,6 +120,14 @@ Module ModRenderDataRoutines
                 If Section IsNot Nothing Then Section.AddDataPoint(CurDepth - inc, CurY, DataToRender.Scaling.CalcScale(Left, Width, UnitWidth, ThisScale.ScaleHigh, ThisScale.ScaleLow, Value), "", "")
                 If Zones IsNot Nothing Then
                     ThisZone = Zones.RetrieveZoneItemByDepth(CurDepth)
+                    ' RenderZones joins each point to the one before: a point of no height at the
+                    ' X of each end of a zone keeps the gap to the next zone unfilled.
+                    If ThisZone IsNot LastZone Then
+                        If LastZone IsNot Nothing Then AddZoneRegion(LastY + 0.0001, New clsZoneCoordinates With {.X = LastY})
+                        If ThisZone IsNot Nothing Then AddZoneRegion(CurY - 0.0001, New clsZoneCoordinates With {.X = CurY})
+                        LastZone = ThisZone
+                    End If
+                    LastY = CurY
                     If ThisZone IsNot Nothing Then AddZoneRegion(CurY, New clsZoneCoordinates With {.X = CurY, _
                         .YTop = DataToRender.Scaling.CalcScale(Left, Width, UnitWidth, ThisScale.ScaleHigh, ThisScale.ScaleLow, ThisZone.GetTVDTop(CurDepth)), _
                         .YBottom = DataToRender.Scaling.CalcScale(Left, Width, UnitWidth, ThisScale.ScaleHigh, ThisScale.ScaleLow, ThisZone.GetTVDBottom(CurDepth))})

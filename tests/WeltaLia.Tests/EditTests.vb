@@ -208,13 +208,14 @@ Public Class EditTests
 
     ''' <summary>
     ''' Edit>Zone adds a zone to the lithology track; an MD start past its end gets the form's
-    ''' message. Filled solid, the zone is drawn between its MDs and its TVDs on the TVD curve's
-    ''' scale (1200 to 900 across the track): at MD 2007.5 from TVD 1010 to 1020.
+    ''' message. Filled solid, each zone is drawn between its MDs and its TVDs on the TVD curve's
+    ''' scale (1200 to 900 across the track): at MD 2007.5 from TVD 1010 to 1020, and a second
+    ''' zone from MD 2030 is not joined to the first.
     ''' </summary>
     <Fact>
     Public Sub ZoneIsAddedToTheLithologyTrack()
         UI.NewWell(UI.TempFolder, "Data/Full.HTGP")
-        For Depth As Integer = 2000 To 2030
+        For Depth As Integer = 2000 To 2040
             UI.Curve("TVD").Item(Depth) = 1050.0
         Next
         UI.OnDialog(Of ColorDialog)(Sub(C) C.Color = Color.Blue)
@@ -229,6 +230,9 @@ Public Class EditTests
                                         D.txtMDStart.Text = "2005"
                                         D.txtMDEnd.Text = "2010"
                                         UI.Click(D.btnAdd)
+                                        D.txtMDStart.Text = "2030"
+                                        D.txtMDEnd.Text = "2036"
+                                        UI.Click(D.btnAdd)
                                         D.optFillSolid.Checked = True
                                         UI.CallMember(D.optFillSolid, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0))
                                         UI.Click(D.btnSelectColor)
@@ -240,9 +244,12 @@ Public Class EditTests
         Assert.Equal(2005.0, Zones.RetrieveZoneItemByDepth(2007).ZoneMDStart)
         Dim Picture As Bitmap = UI.Plot(2000)
         Dim Across As Integer = CInt((1 + 2 * 185 / 300) * 96)
-        Dim Inside As Color = Picture.GetPixel(CInt(7.5 * 0.25 * 96), Across)
-        Assert.True(Inside.B > Inside.R + 10, Inside.ToString)
+        For Each Md As Double In {7.5, 33.5}
+            Dim Inside As Color = Picture.GetPixel(CInt(Md * 0.25 * 96), Across)
+            Assert.True(Inside.B > Inside.R + 10, Inside.ToString)
+        Next
         Assert.Equal(Color.White.ToArgb, Picture.GetPixel(CInt(12.5 * 0.25 * 96), Across).ToArgb)
+        Assert.Equal(Color.White.ToArgb, Picture.GetPixel(CInt(20.5 * 0.25 * 96), Across).ToArgb)
         Assert.Equal(Color.White.ToArgb, Picture.GetPixel(CInt(3.5 * 0.25 * 96), Across).ToArgb)
     End Sub
 
