@@ -156,6 +156,13 @@ Module ModRenderDataRoutines
         Curve.PlotAnnotations(objgraphics, Annotations)
         Curve.Plot(objgraphics)
         If Curve.GetCurveRegion IsNot Nothing Then DataToRender.AddRegion(Curve.GetCurveRegion)
+        ' The last point once more, named just short of the depth it is drawn at: the last step
+        ' then has a later point, which a click in it needs (clsCurveSection.MouseDown).
+        If Section IsNot Nothing AndAlso Section.Count > 0 Then
+            With Section(Section.Count - 1)
+                Section.AddDataPoint(.Depth + inc - 0.01, .X, .Y, "", "")
+            End With
+        End If
         If Section IsNot Nothing Then AddSection(Section)
         DataToRender.LastDepthRendered = CurDepth
         DataToRender.LastYRendered = CurY

@@ -44,14 +44,15 @@ Public Class PlotTests
 
     ''' <summary>
     ''' Sandstone chosen from Symbols>Lithology is painted by a click above the TVD line
-    ''' and by a drag below it; the record of each depth keeps the rock of its half, and the plot
-    ''' fills the band with it in the step that was clicked, not in the step above.
+    ''' and by a drag below it, and by a click in the line's last step; the record of each depth
+    ''' keeps the rock of its half, and the plot fills the band with it in the step that was
+    ''' clicked, not in the step above.
     ''' </summary>
     <Fact>
     Public Sub LithologyIsPaintedByClickAndDragAlongTheCurve()
         Dim Main As Form1 = UI.NewWell(UI.TempFolder, "Data/Full.HTGP")
         Dim Line As Double = CDbl(UI.Track("LITHO")("Left")) + 1
-        For Depth As Integer = 2000 To 2030
+        For Depth As Integer = 2000 To 2020
             UI.Curve("TVD").Item(Depth) = 1050.0
         Next
         UI.Repaint()
@@ -64,12 +65,14 @@ Public Class PlotTests
             UI.Mouse("Move", Depth, Line + 0.1)
         Next
         UI.Mouse("Up", 2008.5, Line + 0.1)
+        UI.Mouse("Click", 2019.5, Line - 0.1)
 
         Dim Litho As clsDataCurve = UI.Curve("Lithology")
         Assert.Equal("Sandstone", CStr(Litho.Item(2003)("ULitho")))
         Assert.Null(Litho.Item(2003)("LLitho"))
         Assert.Equal("Sandstone", CStr(Litho.Item(2007)("LLitho")))
         Assert.NotEqual("Sandstone", CStr(Litho.Item(2010)("LLitho")))
+        Assert.Equal("Sandstone", CStr(Litho.Item(2019)("ULitho")))
         Dim Picture As Bitmap = UI.Plot(2000)
         Assert.True(HasColor(Picture, 3.5 * 0.25, Line - 0.12, Color.Yellow))
         Assert.False(HasColor(Picture, 2.5 * 0.25, Line - 0.12, Color.Yellow))
