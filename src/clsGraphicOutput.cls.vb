@@ -589,20 +589,25 @@ Public Class clsGraphicOutput
     ''' <summary>
     ''' Mono's libgdiplus rasterises a path region in its own units, so at inch scale it loses all
     ''' but what lies near the origin: the region is filled in device pixels, the world transform
-    ''' followed by the inch-to-pixel scale, and a texture's tile is placed by the same transform.
+    ''' followed by the inch-to-pixel scale, and a texture's tile and the clip are placed by the
+    ''' same transform.
     ''' </summary>
     Private Sub FillDeviceRegion(ByVal rgn As Region, ByVal objBrush As Brush)
         Dim DeviceRegion As Region = rgn.Clone
+        Dim DeviceClip As Region = Me.m_OutputTo.Clip
         Dim State As Drawing2D.GraphicsState = Me.m_OutputTo.Save
         Dim ToDevice As Matrix = Me.m_OutputTo.Transform
         If Me.m_OutputTo.PageUnit = GraphicsUnit.Inch Then ToDevice.Scale(Me.m_OutputTo.DpiX * Me.m_OutputTo.PageScale, Me.m_OutputTo.DpiY * Me.m_OutputTo.PageScale, MatrixOrder.Append)
         DeviceRegion.Transform(ToDevice)
+        DeviceClip.Transform(ToDevice)
         If TypeOf objBrush Is TextureBrush Then
             objBrush = CType(objBrush.Clone, TextureBrush)
             CType(objBrush, TextureBrush).MultiplyTransform(ToDevice, MatrixOrder.Append)
         End If
         Me.m_OutputTo.ResetTransform()
         Me.m_OutputTo.PageUnit = GraphicsUnit.Pixel
+        ' libgdiplus keeps a clip's numbers when the page unit changes: it is set again in pixels.
+        Me.m_OutputTo.Clip = DeviceClip
         Me.m_OutputTo.FillRegion(objBrush, DeviceRegion)
         Me.m_OutputTo.Restore(State)
     End Sub

@@ -45,11 +45,15 @@ Public Class PrintTests
     ''' <summary>
     ''' File>Print Preview: the preview holds the header's pages and then the log's, drawn
     ''' through GPPrintDocument with a preview controller; the chosen client logo (red) stands at
-    ''' the header's top right and the contractor's (blue) at its top left.
+    ''' the header's top right and the contractor's (blue) at its top left, and the log flipped
+    ''' 180 degrees keeps its rocks.
     ''' </summary>
     <Fact>
     Public Sub PreviewHoldsTheHeaderAndTheLog()
         ExportTests.SampleWell(UI.TempFolder)
+        For Depth As Integer = 2000 To 2010
+            UI.Curve("TVD").Item(Depth) = 1000.0
+        Next
         UI.Choose("SaveToolStripMenuItem_Click")
         Dim Logos As New Dictionary(Of String, Color) From {{"ClientLogos/Red.png", Color.Red}, {"Contractor/Blue.png", Color.Blue}}
         For Each Logo In Logos
@@ -61,6 +65,7 @@ Public Class PrintTests
             ChooseOptions(Sub(D)
                               D.CmbClientLogos.SelectedItem = "Red.png"
                               D.CmbContractorLogo.SelectedItem = "Blue.png"
+                              D.chkFlipLog.Checked = True
                           End Sub)
             Dim Pages() As PreviewPageInfo = Preview()
             Assert.InRange(Pages.Length, 3, 10)
@@ -69,6 +74,7 @@ Public Class PrintTests
             Assert.True(First.Height > First.Width, "the header is upright")
             Assert.True(Ink(First) > 1000, "the header is drawn")
             Assert.True(Ink(Last) > 1000, "the log is drawn")
+            Assert.True(Ink(Last, Function(C) C.ToArgb = Color.Yellow.ToArgb) > 50, "the sandstone is drawn on the flipped log")
 
             Assert.Equal(Color.Red.ToArgb, First.GetPixel(First.Width - 60, 50).ToArgb)
             Assert.Equal(Color.Blue.ToArgb, First.GetPixel(50, 50).ToArgb)
@@ -185,11 +191,11 @@ Public Class PrintTests
     ''' <summary>
     ''' Pixels that are not white, counted on a grid.
     ''' </summary>
-    Private Function Ink(ByVal Page As Bitmap) As Integer
+    Private Function Ink(ByVal Page As Bitmap, Optional ByVal Shade As Func(Of Color, Boolean) = Nothing) As Integer
         Dim Count As Integer
         For x As Integer = 0 To Page.Width - 1 Step 2
             For y As Integer = 0 To Page.Height - 1 Step 2
-                If Page.GetPixel(x, y).GetBrightness < 0.9 Then Count += 1
+                If If(Shade, Function(C) C.GetBrightness < 0.9)(Page.GetPixel(x, y)) Then Count += 1
             Next
         Next
         Return Count
