@@ -100,15 +100,9 @@ Public Class frmImportLAS
             ' Between ListBoxes
             If Not Me.DragBounds.Contains(e.X, e.Y) Then
 
-                ' the mouse was outside the rectangle, so start a drag & drop
-                ' Added to remove selected items from source listbox
-                If Me.lstGPVariables.DoDragDrop(lstGPVariables.SelectedItems, DragDropEffects.Move) = DragDropEffects.Move Then
-                    ' Removing index 0 until the selection is empty avoids walking a collection
-                    ' that shrinks on every removal.
-                    Do While Me.lstGPVariables.SelectedItems.Count > 0
-                        Me.lstGPVariables.Items.Remove(Me.lstGPVariables.SelectedItems(0))
-                    Loop
-                End If
+                ' the mouse was outside the rectangle, so start a drag & drop; the drop removes
+                ' the dragged items, as mono's DoDragDrop can return before the drop is handled.
+                Me.lstGPVariables.DoDragDrop(lstGPVariables.SelectedItems, DragDropEffects.Move)
                 DragMethod = ""
 
             End If
@@ -155,6 +149,11 @@ Public Class frmImportLAS
                     Me.lstLASVariables.Items(Me.lstLASVariables.SelectedIndex) = tempField
                 End If
             Next
+            ' Added to remove selected items from source listbox. Removing index 0 until the
+            ' selection is empty avoids walking a collection that shrinks on every removal.
+            Do While Me.lstGPVariables.SelectedItems.Count > 0
+                Me.lstGPVariables.Items.Remove(Me.lstGPVariables.SelectedItems(0))
+            Loop
             Me.lstLASVariables.ClearSelected()
 
         Catch ex As Exception

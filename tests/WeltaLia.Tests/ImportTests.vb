@@ -5,6 +5,11 @@ Public Class ImportTests
         UI.Reset()
     End Sub
 
+    Private Declare Function XOpenDisplay Lib "libX11" (ByVal Name As IntPtr) As IntPtr
+    Private Declare Function XGrabServer Lib "libX11" (ByVal Display As IntPtr) As Integer
+    Private Declare Function XSync Lib "libX11" (ByVal Display As IntPtr, ByVal Discard As Boolean) As Integer
+    Private Declare Function XCloseDisplay Lib "libX11" (ByVal Display As IntPtr) As Integer
+
     ''' <summary>
     ''' A LAS file as the program reads it: CR LF lines, ~C for the curves, ~A for the data.
     ''' </summary>
@@ -20,37 +25,54 @@ Public Class ImportTests
     End Function
 
     ''' <summary>
-    ''' Select File reads the LAS curves; GAS, pressed in the GP list, dragged and released over
-    ''' the file's third column (as the X server hands mono the mouse), is dropped there on the
-    ''' release, and Import writes that column at the well's depths.
+    ''' Select File reads the LAS curves; GAS and then GAMMA, each pressed in the GP list, dragged
+    ''' and released over a column of the file (as the X server hands mono the mouse), are dropped
+    ''' there on the release, also where the drop reaches the list late, and Import writes each
+    ''' column at the well's depths.
     ''' </summary>
     <Fact>
     Public Sub LasImportFillsTheDraggedCurve()
         Dim Folder As String = UI.TempFolder
-        Dim Dropped, Rescued As Boolean
+        Dim Drops As Integer
+        Dim Rescued As Boolean
         UI.NewWell(Folder)
         Dim LasFile As String = WriteLas(Folder, " VERS.   2.0:   CWLS LOG ASCII STANDARD - VERSION 2.0")
         UI.OnShown(Of frmImportLAS)(Sub(D)
                                         UI.OnDialog(Of OpenFileDialog)(Sub(F) F.FileName = LasFile)
                                         UI.Click(D.btnSelectFile)
                                         Assert.Equal({"DEPT", "GR", "GAS"}, D.lstLASVariables.Items.Cast(Of clsDataCurveToField).Select(Function(F) F.Mnemonic.Trim))
-                                        AddHandler D.lstLASVariables.DragDrop, Sub() Dropped = True
+                                        AddHandler D.lstLASVariables.DragDrop, Sub() Drops += 1
+                                        ' A busy X server: on the release another client holds it for half a second,
+                                        ' so the drop's message reaches the list only after DoDragDrop has returned.
+                                        AddHandler D.lstGPVariables.QueryContinueDrag, Sub(Sender As Object, E As QueryContinueDragEventArgs)
+                                                                                           If E.Action <> DragAction.Drop Then Return
+                                                                                           Dim Display As IntPtr = XOpenDisplay(IntPtr.Zero)
+                                                                                           XGrabServer(Display)
+                                                                                           XSync(Display, False)
+                                                                                           Threading.Tasks.Task.Run(Sub()
+                                                                                                                        Threading.Thread.Sleep(500)
+                                                                                                                        XCloseDisplay(Display)
+                                                                                                                    End Sub)
+                                                                                       End Sub
                                         Dim Row = Function(List As ListBox, Index As Integer) List.PointToScreen(New Point(10, List.GetItemHeight(0) * Index + 3))
-                                        Dim From As Point = Row(D.lstGPVariables, D.lstGPVariables.Items.IndexOf(UI.Curve("GAS")))
-                                        Dim Onto As Point = Row(D.lstLASVariables, 2)
-                                        ' The pointer ends in a corner: mono's file dialogs open the place that a resting pointer is on.
-                                        Dim Pointer As Process = Process.Start("xdotool", String.Format("mousemove {0} {1} sleep 0.3 mousedown 1 sleep 0.3 mousemove {2} {1} sleep 0.3 mousemove {3} {4} sleep 0.3 mousemove {5} {6} sleep 1 mousemove {5} {7} sleep 1 mouseup 1 sleep 0.5 mousemove 0 0", From.X, From.Y, From.X + 20, (From.X + Onto.X) \ 2, (From.Y + Onto.Y) \ 2, Onto.X, Onto.Y, Onto.Y + 1))
-                                        ' A drag still running well after the release is ended by another click.
-                                        Threading.Tasks.Task.Run(Sub()
-                                                                     Pointer.WaitForExit()
-                                                                     Threading.Thread.Sleep(3000)
-                                                                     If Not Dropped Then Process.Start("xdotool", "click 1").WaitForExit() : Rescued = True
-                                                                 End Sub)
-                                        Do Until Dropped Or Rescued
-                                            Application.DoEvents()
-                                            Threading.Thread.Sleep(20)
-                                        Loop
-                                        Pointer.WaitForExit()
+                                        For Each Drag In {Tuple.Create("GAS", 2), Tuple.Create("GAMMA", 1)}
+                                            Dim Expected As Integer = Drops + 1
+                                            Dim From As Point = Row(D.lstGPVariables, D.lstGPVariables.Items.IndexOf(UI.Curve(Drag.Item1)))
+                                            Dim Onto As Point = Row(D.lstLASVariables, Drag.Item2)
+                                            ' The pointer ends in a corner: mono's file dialogs open the place that a resting pointer is on.
+                                            Dim Pointer As Process = Process.Start("xdotool", String.Format("mousemove {0} {1} sleep 0.3 mousedown 1 sleep 0.3 mousemove {2} {1} sleep 0.3 mousemove {3} {4} sleep 0.3 mousemove {5} {6} sleep 1 mousemove {5} {7} sleep 1 mouseup 1 sleep 0.5 mousemove 0 0", From.X, From.Y, From.X + 20, (From.X + Onto.X) \ 2, (From.Y + Onto.Y) \ 2, Onto.X, Onto.Y, Onto.Y + 1))
+                                            ' A drag still running well after the release is ended by another click.
+                                            Threading.Tasks.Task.Run(Sub()
+                                                                         Pointer.WaitForExit()
+                                                                         Threading.Thread.Sleep(3000)
+                                                                         If Drops < Expected Then Process.Start("xdotool", "click 1").WaitForExit() : Rescued = True
+                                                                     End Sub)
+                                            Do Until Drops >= Expected Or Rescued
+                                                Application.DoEvents()
+                                                Threading.Thread.Sleep(20)
+                                            Loop
+                                            Pointer.WaitForExit()
+                                        Next
                                         UI.Click(D.btnImport)
                                         UI.Click(D.btnCancel)
                                     End Sub)
@@ -60,6 +82,7 @@ Public Class ImportTests
         Assert.Equal(13.5, CDbl(UI.Curve("GAS").Item(2000.1)))
         Assert.Equal(-999.25, CDbl(UI.Curve("GAS").Item(2000.2)))
         Assert.False(UI.Curve("GAS").ContainsDepth(9000.0))
+        Assert.Equal(81.0, CDbl(UI.Curve("GAMMA").Item(2000.1)))
     End Sub
 
     ''' <summary>
