@@ -109,8 +109,9 @@ Module ModCustomOnePageReport
 
 
         Dim twlkFiles As New OpenFileDialog
-        twlkFiles.InitialDirectory = My.Application.Info.DirectoryPath & "\templates"
-        twlkFiles.Filter = "Template (wellpath*.HTGP)|wellpath*.HTGP"
+        ' The folder's own case and both cases of the extension: mono's file dialog matches case.
+        twlkFiles.InitialDirectory = My.Application.Info.DirectoryPath & "\Templates"
+        twlkFiles.Filter = "Template (wellpath*.HTGP)|wellpath*.htgp;wellpath*.HTGP"
         Dim twlkFileRes As DialogResult = twlkFiles.ShowDialog()
 
         If twlkFileRes = Windows.Forms.DialogResult.Cancel Then

@@ -171,19 +171,24 @@ Public Class PrintTests
     End Sub
 
     ''' <summary>
-    ''' The One page option re-homes the well's curves into the chosen wellpath template and
-    ''' previews the summary on one page.
+    ''' The One page option offers the wellpath template from the Templates folder, re-homes the
+    ''' well's curves into the chosen template and previews the summary on one page.
     ''' </summary>
     <Fact>
     Public Sub OnePagePreviewsTheSummary()
+        Dim Listed() As String = Nothing
         ExportTests.SampleWell(UI.TempFolder)
         UI.Choose("SaveToolStripMenuItem_Click")
         ChooseOptions(Sub(D)
                           D.chkHeader.Checked = False
                           D.RadOnePage.Checked = True
-                          UI.OnDialog(Of OpenFileDialog)(Sub(F) F.FileName = UI.DataPath("Templates/wellpath.htgp"))
+                          UI.OnDialog(Of OpenFileDialog)(Sub(F)
+                                                             Listed = CType(UI.GetField(F, "mwfFileView"), ListView).Items.Cast(Of ListViewItem).Select(Function(I) I.Text).ToArray
+                                                             F.FileName = UI.DataPath("Templates/wellpath.htgp")
+                                                         End Sub)
                       End Sub)
         Dim Pages() As PreviewPageInfo = Preview()
+        Assert.Equal({"wellpath.htgp"}, Listed)
         Assert.Single(Pages)
         Assert.True(Ink(CType(Pages(0).Image, Bitmap)) > 1000)
     End Sub
