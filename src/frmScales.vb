@@ -14,6 +14,9 @@ Public Class frmScales
             Dim MaxDepth, MinDepth As Double
             m_Curve = value
             Me.Text = "Scales of " & value.DataName
+            ' An edit left open when the dialog was last hidden is dropped before its rows go.
+            grdScales.CancelEdit()
+            grdScales.EndEdit()
             grdScales.Rows.Clear()
             If value.Scales IsNot Nothing Then
                 For Index As Integer = 1 To value.Scales.Count
@@ -36,6 +39,11 @@ Public Class frmScales
         Dim NewScales As New clsScaleObject
         Dim Item As clsScaleItem
 
+        ' A cell still being edited takes its text only if it reads as the cell's number.
+        If Not grdScales.EndEdit() Then
+            MsgBox("Every value must be a number.")
+            Exit Sub
+        End If
         For Each Row As DataGridViewRow In grdScales.Rows
             If Not Row.IsNewRow Then
                 For Each Cell As DataGridViewCell In Row.Cells

@@ -393,7 +393,9 @@ Public Class EditTests
 
     ''' <summary>
     ''' A right-click on a curve opens its menu: Properties (frmCurveAttributes) renames its label,
-    ''' Edit (frmDataEntry) types a value at the depth and Scales (frmScales) sets its range.
+    ''' Edit (frmDataEntry) types a value at the depth and Scales (frmScales) sets its range, as
+    ''' Scales in Edit>Layout does, where a value typed that is no number gets the form's message
+    ''' and leaves no edit behind when the scales are opened again.
     ''' </summary>
     <Fact>
     Public Sub CurveMenuEditsPropertiesScalesAndValues()
@@ -423,9 +425,39 @@ Public Class EditTests
                                      UI.Click(D.btnOK)
                                  End Sub)
         Main.ScalesToolStripMenuItem.PerformClick()
+        Assert.Equal(200.0, Gas.Scales.ScaleAtDepth(2010).ScaleHigh)
+        ' Edit>Layout's Scales, typed into with the X server's keyboard: "abc" in High and Tab get
+        ' the form's message on OK; opened again, a click picks the cell it is on.
+        Dim Picked As DataGridViewCell = Nothing
+        UI.OnShown(Of frmTreeView)(Sub(D)
+                                       D.TreeView1.SelectedNode = D.TreeView1.Nodes.Cast(Of TreeNode).SelectMany(Function(T) T.Nodes.Cast(Of TreeNode)).First(Function(N) N.Text = "GAS")
+                                       D.ScalesToolStripMenuItem.PerformClick()
+                                       Dim Scales As frmScales = Application.OpenForms.OfType(Of frmScales).Single
+                                       Dim High As Rectangle = Scales.grdScales.GetCellDisplayRectangle(3, 0, True)
+                                       Dim At As Point = Scales.grdScales.PointToScreen(New Point(High.X + High.Width \ 2, High.Y + High.Height \ 2))
+                                       Dim Keyboard = Sub(Keys As String)
+                                                          Dim Typing As Process = Process.Start("xdotool", String.Format("mousemove {0} {1} sleep 0.3 {2} sleep 0.5 mousemove 0 0", At.X, At.Y, Keys))
+                                                          Do Until Typing.HasExited
+                                                              Application.DoEvents()
+                                                              Threading.Thread.Sleep(20)
+                                                          Loop
+                                                      End Sub
+                                       Keyboard("click 1 sleep 0.3 type abc sleep 0.3 key Tab")
+                                       UI.Click(Scales.btnOK)
+                                       UI.Click(Scales.btnCancel)
+                                       D.ScalesToolStripMenuItem.PerformClick()
+                                       Keyboard("click 1")
+                                       Picked = Scales.grdScales.CurrentCell
+                                       Scales.grdScales.Rows(0).Cells(3).Value = 150
+                                       UI.Click(Scales.btnOK)
+                                       UI.Click(D.btnOK)
+                                   End Sub)
+        UI.Choose("LayoutToolStripMenuItem_Click")
+        Assert.Equal("Every value must be a number.", UI.Messages.Single)
+        Assert.Equal({0, 3}, {Picked.RowIndex, Picked.ColumnIndex})
 
         Assert.Equal("Total gas", CStr(Gas.CurveAttributes("Label")))
-        Assert.Equal(200.0, Gas.Scales.ScaleAtDepth(2010).ScaleHigh)
+        Assert.Equal(150.0, Gas.Scales.ScaleAtDepth(2010).ScaleHigh)
         Assert.Equal(77.0, CDbl(Gas.Item(2005.0)))
     End Sub
 
