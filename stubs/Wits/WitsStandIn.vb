@@ -1,7 +1,7 @@
 ' Stand-in for the rig's WITS instrument at the other end of the serial line, a device this
-' machine lacks. It puts the serial port into the UART's internal loopback, so what it writes
-' into the port comes back to the program reading it, and sends one WITS level-0 record a line
-' of the table it is given (depth, ROP, gas), once, then holds the line open until it is stopped:
+' machine lacks. It puts the serial port into raw mode and the UART's internal loopback, so what
+' it writes into the port comes back to the program reading it, and sends one WITS level-0 record
+' a line of the table it is given (depth, ROP, gas), once, then holds the line open until stopped:
 '   mono WitsStandIn.exe /dev/ttyS0 table.txt [milliseconds between records]
 Imports System.Runtime.InteropServices
 
@@ -12,6 +12,7 @@ Module WitsStandIn
     Private Const TIOCM_LOOP As Integer = &H8000
     Private Const TCFLSH As UInteger = &H540B
     Private Const TCIOFLUSH As Integer = 2
+    Private Const TCSANOW As Integer = 0
 
     <DllImport("libc", SetLastError:=True)>
     Private Function open(ByVal Path As String, ByVal Flags As Integer) As Integer
@@ -23,6 +24,18 @@ Module WitsStandIn
 
     <DllImport("libc", EntryPoint:="ioctl", SetLastError:=True)>
     Private Function ioctlValue(ByVal Fd As Integer, ByVal Request As UInteger, ByVal Value As Integer) As Integer
+    End Function
+
+    <DllImport("libc", SetLastError:=True)>
+    Private Function tcgetattr(ByVal Fd As Integer, <[In], Out> ByVal Termios() As Byte) As Integer
+    End Function
+
+    <DllImport("libc")>
+    Private Sub cfmakeraw(<[In], Out> ByVal Termios() As Byte)
+    End Sub
+
+    <DllImport("libc", SetLastError:=True)>
+    Private Function tcsetattr(ByVal Fd As Integer, ByVal Actions As Integer, ByVal Termios() As Byte) As Integer
     End Function
 
     <DllImport("libc", SetLastError:=True)>
@@ -44,6 +57,13 @@ Module WitsStandIn
             Console.Error.WriteLine("cannot open " & Args(0) & ": error " & Marshal.GetLastWin32Error)
             Return 1
         End If
+        ' A device sends exactly its bytes: the port goes into raw mode (no echo, no CR/LF
+        ' translation) before anything is written, whatever mode the machine left it in. The
+        ' termios structure is handed to libc as an opaque buffer, larger than any libc's.
+        Dim Termios(255) As Byte
+        tcgetattr(Fd, Termios)
+        cfmakeraw(Termios)
+        tcsetattr(Fd, TCSANOW, Termios)
         ' What an earlier run left in the port is dropped, as a device that starts anew sends none.
         ioctlValue(Fd, TCFLSH, TCIOFLUSH)
         Dim Pause As Integer = If(Args.Length > 2, CInt(Args(2)), 200)

@@ -21,6 +21,9 @@ Public Class WitsTests
         Dim Table As String = IO.Path.Combine(Folder, "wits.txt")
         IO.File.WriteAllLines(Table, Enumerable.Range(1, 50).Select(Function(i) (2000 + i) & ".0 " & (10 + i) & ".5 " & (100 + 3 * i)).Concat({"2051.0 -5 -300"}))
         Dim StandIn As String = IO.Path.GetFullPath(UI.DataPath("../../../../../stubs/Wits/bin/Debug/net48/WitsStandIn.exe"))
+        ' The port as a new machine leaves it (cooked, with echo), and the device already sending
+        ' before the program opens it.
+        Process.Start("stty", "-F /dev/ttyS0 sane").WaitForExit()
         Dim Sender As Process = Process.Start(New ProcessStartInfo("mono", """" & StandIn & """ /dev/ttyS0 """ & Table & """ 50") With {.UseShellExecute = False})
         Try
             UI.OnShown(Of frmSetWitsDataCurves)(Sub(D)
@@ -29,6 +32,7 @@ Public Class WitsTests
                                                     D.cmbSerialPorts.Text = "/dev/ttyS0"
                                                     UI.Click(D.btnOK)
                                                 End Sub)
+            Threading.Thread.Sleep(1500)
             UI.Choose("TestWitsToolStripMenuItem_Click")
             Dim Until As Date = Now.AddSeconds(30)
             Do While CDbl(UI.Curve("ROP").Item(2025.0)) <> 35.5 AndAlso Now < Until
