@@ -102,10 +102,6 @@ Option Explicit On
     End Sub
 
     Public Sub PlotAnnotations(ByVal objgraphics As IGraphicsObject, ByRef Annotations As Hashtable) Implements IPlotType.PlotAnnotations
-        Dim i As Integer
-        Dim tmpPts() As PointF
-        Dim rPath As Drawing2D.GraphicsPath
-        Dim tmpPtsMain() As PointF
         Dim SaveColor As Color
         Dim uu As Integer
         Dim entr As DictionaryEntry
