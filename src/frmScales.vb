@@ -84,4 +84,15 @@ Public Class frmScales
         Hide()
     End Sub
 
+    ''' <summary>
+    ''' Mono's ShowDialog disables every open form, hidden ones too, and a window shown again keeps
+    ''' its place beneath windows made since; shown, this one is usable and comes in front.
+    ''' </summary>
+    Private Sub frmScales_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
+        If Visible Then
+            Enabled = True
+            BeginInvoke(New MethodInvoker(AddressOf BringToFront))
+        End If
+    End Sub
+
 End Class

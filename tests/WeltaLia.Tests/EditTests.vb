@@ -355,8 +355,9 @@ Public Class EditTests
     End Sub
 
     ''' <summary>
-    ''' Edit>Layout: Add Track (frmTrackProperties) and Add Data Curve (frmCurveAttributes) make a
-    ''' new track with its curve; Delete removes curves and Undo brings the last one back.
+    ''' Edit>Layout: Add Track (frmTrackProperties) and Add Data Curve (frmCurveAttributes) open
+    ''' usable, though the dialog loop gets no Idle event, and make a new track with its curve;
+    ''' Delete removes curves and Undo brings the last one back.
     ''' </summary>
     <Fact>
     Public Sub LayoutAddsATrackWithACurveAndDeletes()
@@ -385,6 +386,7 @@ Public Class EditTests
                                    End Sub)
         UI.Choose("LayoutToolStripMenuItem_Click")
 
+        Assert.Empty(UI.Messages)
         Assert.Equal(2.0, CDbl(UI.Track("CHROMA")("Width")))
         Assert.Same(UI.Track("CHROMA"), UI.Curve("C1").Track)
         Assert.False(UI.Tracks.AllDataCurves.Any(Function(C) C IsNot Nothing AndAlso C.DataName = "GAS2"))
@@ -427,38 +429,50 @@ Public Class EditTests
         Main.ScalesToolStripMenuItem.PerformClick()
         Assert.Equal(200.0, Gas.Scales.ScaleAtDepth(2010).ScaleHigh)
         ' Edit>Layout's Scales, typed into with the X server's keyboard: "abc" in High and Tab get
-        ' the form's message on OK; opened again, a click picks the cell it is on.
-        Dim Picked As DataGridViewCell = Nothing
-        UI.OnShown(Of frmTreeView)(Sub(D)
-                                       D.TreeView1.SelectedNode = D.TreeView1.Nodes.Cast(Of TreeNode).SelectMany(Function(T) T.Nodes.Cast(Of TreeNode)).First(Function(N) N.Text = "GAS")
-                                       D.ScalesToolStripMenuItem.PerformClick()
-                                       Dim Scales As frmScales = Application.OpenForms.OfType(Of frmScales).Single
-                                       Dim High As Rectangle = Scales.grdScales.GetCellDisplayRectangle(3, 0, True)
-                                       Dim At As Point = Scales.grdScales.PointToScreen(New Point(High.X + High.Width \ 2, High.Y + High.Height \ 2))
-                                       Dim Keyboard = Sub(Keys As String)
-                                                          Dim Typing As Process = Process.Start("xdotool", String.Format("mousemove {0} {1} sleep 0.3 {2} sleep 0.5 mousemove 0 0", At.X, At.Y, Keys))
-                                                          Do Until Typing.HasExited
-                                                              Application.DoEvents()
-                                                              Threading.Thread.Sleep(20)
-                                                          Loop
-                                                      End Sub
-                                       Keyboard("click 1 sleep 0.3 type abc sleep 0.3 key Tab")
-                                       UI.Click(Scales.btnOK)
-                                       UI.Click(Scales.btnCancel)
-                                       D.ScalesToolStripMenuItem.PerformClick()
-                                       Keyboard("click 1")
-                                       Picked = Scales.grdScales.CurrentCell
-                                       Scales.grdScales.Rows(0).Cells(3).Value = 150
-                                       UI.Click(Scales.btnOK)
-                                       UI.Click(D.btnOK)
-                                   End Sub)
-        UI.Choose("LayoutToolStripMenuItem_Click")
+        ' the form's message on OK; opened again, a click picks the cell it is on. Scales and Edit
+        ' come usable and in front in the first Layout and again in a second: their OK takes the X
+        ' server's click.
+        Dim Keyboard = Sub(At As Point, Keys As String)
+                           Dim Typing As Process = Process.Start("xdotool", String.Format("mousemove {0} {1} sleep 0.3 {2} sleep 0.5 mousemove 0 0", At.X, At.Y, Keys))
+                           Do Until Typing.HasExited
+                               Application.DoEvents()
+                               Threading.Thread.Sleep(20)
+                           Loop
+                       End Sub
+        Dim ClickOK = Sub(OK As Button) Keyboard(OK.PointToScreen(New Point(OK.Width \ 2, OK.Height \ 2)), "click 1")
+        Dim Picked() As Integer = Nothing
+        For Each Session As Integer In {1, 2}
+            UI.OnShown(Of frmTreeView)(Sub(D)
+                                           D.TreeView1.SelectedNode = D.TreeView1.Nodes.Cast(Of TreeNode).SelectMany(Function(T) T.Nodes.Cast(Of TreeNode)).First(Function(N) N.Text = "GAS")
+                                           D.ScalesToolStripMenuItem.PerformClick()
+                                           Dim Scales As frmScales = Application.OpenForms.OfType(Of frmScales).Single
+                                           If Session = 1 Then
+                                               Dim High As Rectangle = Scales.grdScales.GetCellDisplayRectangle(3, 0, True)
+                                               Dim At As Point = Scales.grdScales.PointToScreen(New Point(High.X + High.Width \ 2, High.Y + High.Height \ 2))
+                                               Keyboard(At, "click 1 sleep 0.3 type abc sleep 0.3 key Tab")
+                                               UI.Click(Scales.btnOK)
+                                               UI.Click(Scales.btnCancel)
+                                               D.ScalesToolStripMenuItem.PerformClick()
+                                               Keyboard(At, "click 1")
+                                               Picked = {Scales.grdScales.CurrentCell.RowIndex, Scales.grdScales.CurrentCell.ColumnIndex}
+                                           End If
+                                           Scales.grdScales.Rows(0).Cells(3).Value = 150 * Session
+                                           ClickOK(Scales.btnOK)
+                                           D.EditToolStripMenuItem.PerformClick()
+                                           Dim DataEntry As frmDataEntry = Application.OpenForms.OfType(Of frmDataEntry).Single
+                                           DataEntry.UsrDataEntry1.Controls("txtValue1").Text = CStr(Session)
+                                           ClickOK(DataEntry.btnOK)
+                                           UI.Click(D.btnOK)
+                                       End Sub)
+            UI.Choose("LayoutToolStripMenuItem_Click")
+        Next
         Assert.Equal("Every value must be a number.", UI.Messages.Single)
-        Assert.Equal({0, 3}, {Picked.RowIndex, Picked.ColumnIndex})
+        Assert.Equal({0, 3}, Picked)
 
         Assert.Equal("Total gas", CStr(Gas.CurveAttributes("Label")))
-        Assert.Equal(150.0, Gas.Scales.ScaleAtDepth(2010).ScaleHigh)
+        Assert.Equal(300.0, Gas.Scales.ScaleAtDepth(2010).ScaleHigh)
         Assert.Equal(77.0, CDbl(Gas.Item(2005.0)))
+        Assert.Equal(2.0, CDbl(Gas.Item(2000.0)))
     End Sub
 
     ''' <summary>

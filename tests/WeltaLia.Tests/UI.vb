@@ -13,6 +13,7 @@ Friend Module UI
     Private ReadOnly Pending As New List(Of KeyValuePair(Of Type, Action(Of Form)))
     <ThreadStatic> Private Watcher As Timer
     Private ReadOnly Acting As New List(Of Form)
+    Private ReadOnly DisabledTicks As New Dictionary(Of Form, Integer)
 
     ''' <summary>
     ''' The program's main window, shown so that its Load has run.
@@ -47,6 +48,7 @@ Friend Module UI
         Inputs.Clear()
         Pending.Clear()
         Acting.Clear()
+        DisabledTicks.Clear()
     End Sub
 
     ''' <summary>
@@ -168,9 +170,9 @@ Friend Module UI
     End Sub
 
     Private Sub Watch(ByVal sender As Object, ByVal e As EventArgs)
-        ' Mono raises no Idle in a dialog loop that a posted action started, so the program's
-        ' idle step that enables the dialog on top is taken here as well.
-        CallMember(WeltaLia.My.MyProject.Application, "EnableFormsAfterDialogs", Nothing, EventArgs.Empty)
+        ' The program's idle step, taken here between steps with no dialog up, as its main loop
+        ' gets Idle there; a dialog loop may get none, as in the program.
+        If Not Application.OpenForms.Cast(Of Form).Any(Function(F) F.Modal AndAlso F.Visible) Then CallMember(WeltaLia.My.MyProject.Application, "EnableFormsAfterDialogs", Nothing, EventArgs.Empty)
         For Each OpenForm As Form In Application.OpenForms.Cast(Of Form).ToList
             If Not OpenForm.Visible Then Continue For
             If OpenForm.GetType.Name = "MessageBoxForm" Then
@@ -206,8 +208,17 @@ Friend Module UI
                     End If
                     Exit Sub
                 End If
-                If Item.Key.IsInstanceOfType(OpenForm) AndAlso OpenForm.Modal AndAlso OpenForm.Enabled AndAlso Not Acting.Contains(OpenForm) Then
-                    ' A dialog that was shown before is enabled by the program when it is idle.
+                If Item.Key.IsInstanceOfType(OpenForm) AndAlso OpenForm.Modal AndAlso Not Acting.Contains(OpenForm) Then
+                    ' A dialog that was shown before is enabled by the program when it is idle;
+                    ' one still disabled after two seconds can't be used: noted, and cancelled.
+                    If Not OpenForm.Enabled Then
+                        DisabledTicks(OpenForm) = If(DisabledTicks.ContainsKey(OpenForm), DisabledTicks(OpenForm), 0) + 1
+                        If DisabledTicks(OpenForm) < 50 Then Continue For
+                        DisabledTicks.Remove(OpenForm)
+                        Messages.Add(OpenForm.Name & " opened disabled")
+                        OpenForm.DialogResult = DialogResult.Cancel
+                        Exit Sub
+                    End If
                     ' Posted, so a message box the action raises is answered by the next tick;
                     ' the next action on the same form waits until this one has closed it.
                     Pending.Remove(Item)
