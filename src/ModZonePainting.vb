@@ -59,7 +59,9 @@ Module ModZonePainting
             v(2).Y = ThisCoord.YBottom
             v(3).X = StartCoord.X
             v(3).Y = StartCoord.YBottom
-            z.AddPolygon(v)
+            ' libgdiplus fills a polygon of no area as a line one pixel wide: such a join, as
+            ' at the points of no height that end each zone, is left out.
+            If StartCoord.X <> ThisCoord.X AndAlso (StartCoord.YTop <> StartCoord.YBottom OrElse ThisCoord.YTop <> ThisCoord.YBottom) Then z.AddPolygon(v)
             StartCoord = ThisCoord
         Next
 

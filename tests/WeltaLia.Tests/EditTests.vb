@@ -210,7 +210,8 @@ Public Class EditTests
     ''' Edit>Zone adds a zone to the lithology track; an MD start past its end gets the form's
     ''' message. Filled solid, each zone is drawn between its MDs and its TVDs on the TVD curve's
     ''' scale (1200 to 900 across the track): at MD 2007.5 from TVD 1010 to 1020, and a second
-    ''' zone from MD 2030 is not joined to the first.
+    ''' zone from MD 2030 is not joined to the first. At zooms 75, 100 and 150 nothing of their
+    ''' fill lies across the track above them.
     ''' </summary>
     <Fact>
     Public Sub ZoneIsAddedToTheLithologyTrack()
@@ -251,6 +252,12 @@ Public Class EditTests
         Assert.Equal(Color.White.ToArgb, Picture.GetPixel(CInt(12.5 * 0.25 * 96), Across).ToArgb)
         Assert.Equal(Color.White.ToArgb, Picture.GetPixel(CInt(20.5 * 0.25 * 96), Across).ToArgb)
         Assert.Equal(Color.White.ToArgb, Picture.GetPixel(CInt(3.5 * 0.25 * 96), Across).ToArgb)
+        For Each Zoom As Double In {75, 100, 150}
+            Dim Zoomed As Bitmap = UI.Plot(2000, Zoom)
+            Dim Above As Integer = CInt(1.9 * 0.96 * Zoom)
+            Dim Tinted = Enumerable.Range(0, Zoomed.Width * Above).Select(Function(I) Zoomed.GetPixel(I Mod Zoomed.Width, I \ Zoomed.Width)).Where(Function(C) C.B > C.R + 10)
+            Assert.Equal(0, Tinted.Count)
+        Next
     End Sub
 
     ''' <summary>
