@@ -2,6 +2,7 @@ Public Class frmImportLAS
 
     Dim DragBounds As Rectangle
     Dim DragMethod As String
+    Dim DragIndex As Integer
 
     Dim FileName As String
     Dim FileContent As String
@@ -36,6 +37,9 @@ Public Class frmImportLAS
         Dim sourceArray As ListBox.SelectedObjectCollection
         Dim tempCurve As clsDataCurveToField
 
+        ' mono's LAS list selects the row at the pointer's height while the drag runs, so the
+        ' pressed field is selected again before its curve is read.
+        Me.lstLASVariables.SelectedIndex = DragIndex
         ' Both lists hand over a SelectedObjectCollection, so the data type alone does not tell
         ' the source apart; DragMethod does.
         sourceArray = e.Data.GetData(Me.lstLASVariables.SelectedItems.GetType)
@@ -52,6 +56,11 @@ Public Class frmImportLAS
                 Me.lstGPVariables.Items.Insert(Me.lstGPVariables.SelectedIndex, tempCurve.DataCurve)
             Next 'tempCurve
         End If
+        ' Writing the field back into its own slot makes the list redraw it without the curve.
+        ' The drop does it, as mono's DoDragDrop can return before the drop is handled.
+        tempCurve = Me.lstLASVariables.SelectedItem
+        tempCurve.DataCurve = Nothing
+        Me.lstLASVariables.Items(Me.lstLASVariables.SelectedIndex) = tempCurve
 
     End Sub
 
@@ -85,8 +94,10 @@ Public Class frmImportLAS
 
             intItemHeight = Me.lstGPVariables.GetItemHeight(0)
             ' This index ignores TopIndex, so it is correct only while the list is scrolled to the
-            ' top.
-            Me.lstGPVariables.SelectedIndex = Fix(p.Y / intItemHeight)
+            ' top. It is clamped to the last item.
+            intIndex = Fix(p.Y / intItemHeight)
+            If intIndex > Me.lstGPVariables.Items.Count - 1 Then intIndex = Me.lstGPVariables.Items.Count - 1
+            Me.lstGPVariables.SelectedIndex = intIndex
         End If
 
     End Sub
@@ -128,6 +139,7 @@ Public Class frmImportLAS
     Private Sub lstLASVariables_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         If e.Button <> MouseButtons.Left Then Exit Sub
         DragMethod = "2to1"
+        DragIndex = lstLASVariables.SelectedIndex
         DragBounds = New Rectangle(New Point(e.X - SystemInformation.DragSize.Width \ 2, e.Y - SystemInformation.DragSize.Height \ 2), SystemInformation.DragSize)
     End Sub
 
@@ -252,7 +264,6 @@ Public Class frmImportLAS
     End Sub
 
     Private Sub lstLASVariables_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstLASVariables.MouseMove
-        Dim tempVar As clsDataCurveToField
 
         If Not DragMethod = "2to1" Or e.Button <> MouseButtons.Left Then
 
@@ -260,14 +271,9 @@ Public Class frmImportLAS
             ' Between ListBoxes
             If Not Me.DragBounds.Contains(e.X, e.Y) Then
 
-                ' the mouse was outside the rectangle, so start a drag & drop
-                If Me.lstLASVariables.DoDragDrop(lstLASVariables.SelectedItems, DragDropEffects.Move) = DragDropEffects.Move Then
-                    ' Writing the field back into its own slot makes the list redraw it without
-                    ' the curve.
-                    tempVar = Me.lstLASVariables.SelectedItem
-                    tempVar.DataCurve = Nothing
-                    Me.lstLASVariables.Items(Me.lstLASVariables.SelectedIndex) = tempVar
-                End If
+                ' the mouse was outside the rectangle, so start a drag & drop; the drop empties
+                ' the field.
+                Me.lstLASVariables.DoDragDrop(lstLASVariables.SelectedItems, DragDropEffects.Move)
                 DragMethod = ""
 
             End If

@@ -27,14 +27,16 @@ Public Class ImportTests
     ''' <summary>
     ''' Select File reads the LAS curves; GAS and then GAMMA, each pressed in the GP list, dragged
     ''' and released over a column of the file (as the X server hands mono the mouse), are dropped
-    ''' there on the release, also where the drop reaches the list late, and Import writes each
-    ''' column at the well's depths.
+    ''' there on the release, also where the drop reaches the list late. GAMMA's column, pressed and
+    ''' dragged back, returns GAMMA alone to the GP list, dropped level with GAS's column and below
+    ''' the list's last curve. Import writes each column still given a curve at the well's depths.
     ''' </summary>
     <Fact>
     Public Sub LasImportFillsTheDraggedCurve()
         Dim Folder As String = UI.TempFolder
         Dim Drops As Integer
         Dim Rescued As Boolean
+        Dim Fields As New List(Of String)
         UI.NewWell(Folder)
         Dim LasFile As String = WriteLas(Folder, " VERS.   2.0:   CWLS LOG ASCII STANDARD - VERSION 2.0")
         UI.OnShown(Of frmImportLAS)(Sub(D)
@@ -42,6 +44,7 @@ Public Class ImportTests
                                         UI.Click(D.btnSelectFile)
                                         Assert.Equal({"DEPT", "GR", "GAS"}, D.lstLASVariables.Items.Cast(Of clsDataCurveToField).Select(Function(F) F.Mnemonic.Trim))
                                         AddHandler D.lstLASVariables.DragDrop, Sub() Drops += 1
+                                        AddHandler D.lstGPVariables.DragDrop, Sub() Drops += 1
                                         ' A busy X server: on the release another client holds it for half a second,
                                         ' so the drop's message reaches the list only after DoDragDrop has returned.
                                         AddHandler D.lstGPVariables.QueryContinueDrag, Sub(Sender As Object, E As QueryContinueDragEventArgs)
@@ -55,10 +58,15 @@ Public Class ImportTests
                                                                                                                     End Sub)
                                                                                        End Sub
                                         Dim Row = Function(List As ListBox, Index As Integer) List.PointToScreen(New Point(10, List.GetItemHeight(0) * Index + 3))
-                                        For Each Drag In {Tuple.Create("GAS", 2), Tuple.Create("GAMMA", 1)}
+                                        Dim Curve = Function(Name As String) New Func(Of Point)(Function() Row(D.lstGPVariables, D.lstGPVariables.Items.IndexOf(UI.Curve(Name))))
+                                        Dim Field = Function(Index As Integer) New Func(Of Point)(Function() Row(D.lstLASVariables, Index))
+                                        Dim LevelWithGas As New Func(Of Point)(Function() Row(D.lstGPVariables, 2))
+                                        Dim BelowLast As New Func(Of Point)(Function() Row(D.lstGPVariables, D.lstGPVariables.Items.Count + 1))
+                                        For Each Drag In {Tuple.Create(Curve("GAS"), Field(2)), Tuple.Create(Curve("GAMMA"), Field(1)), Tuple.Create(Field(1), LevelWithGas),
+                                                          Tuple.Create(Curve("GAMMA"), Field(1)), Tuple.Create(Field(1), BelowLast)}
                                             Dim Expected As Integer = Drops + 1
-                                            Dim From As Point = Row(D.lstGPVariables, D.lstGPVariables.Items.IndexOf(UI.Curve(Drag.Item1)))
-                                            Dim Onto As Point = Row(D.lstLASVariables, Drag.Item2)
+                                            Dim From As Point = Drag.Item1.Invoke
+                                            Dim Onto As Point = Drag.Item2.Invoke
                                             ' The pointer ends in a corner: mono's file dialogs open the place that a resting pointer is on.
                                             Dim Pointer As Process = Process.Start("xdotool", String.Format("mousemove {0} {1} sleep 0.3 mousedown 1 sleep 0.3 mousemove {2} {1} sleep 0.3 mousemove {3} {4} sleep 0.3 mousemove {5} {6} sleep 1 mousemove {5} {7} sleep 1 mouseup 1 sleep 0.5 mousemove 0 0", From.X, From.Y, From.X + 20, (From.X + Onto.X) \ 2, (From.Y + Onto.Y) \ 2, Onto.X, Onto.Y, Onto.Y + 1))
                                             ' A drag still running well after the release is ended by another click.
@@ -72,17 +80,22 @@ Public Class ImportTests
                                                 Threading.Thread.Sleep(20)
                                             Loop
                                             Pointer.WaitForExit()
+                                            Application.DoEvents()
+                                            Fields.Add(String.Join(" ", D.lstLASVariables.Items.Cast(Of clsDataCurveToField).Select(Function(F) If(F.DataCurve Is Nothing, "-", F.DataCurve.DataName))))
                                         Next
+                                        Fields.Add(String.Join(" ", D.lstGPVariables.Items.Cast(Of clsDataCurve).Select(Function(C) C.DataName)))
                                         UI.Click(D.btnImport)
                                         UI.Click(D.btnCancel)
                                     End Sub)
         UI.Choose("ImportLAS_Click")
         Assert.False(Rescued, "the drag went on after the release")
+        Assert.Equal({"- - GAS", "- GAMMA GAS", "- - GAS", "- GAMMA GAS", "- - GAS"}, Fields.Take(5))
+        Assert.Equal("GAS2 ROP GAMMA TVD", Fields.Last)
         Assert.Equal(12.5, CDbl(UI.Curve("GAS").Item(2000.0)))
         Assert.Equal(13.5, CDbl(UI.Curve("GAS").Item(2000.1)))
         Assert.Equal(-999.25, CDbl(UI.Curve("GAS").Item(2000.2)))
         Assert.False(UI.Curve("GAS").ContainsDepth(9000.0))
-        Assert.Equal(81.0, CDbl(UI.Curve("GAMMA").Item(2000.1)))
+        Assert.Equal(-999.25, CDbl(UI.Curve("GAMMA").Item(2000.1)))
     End Sub
 
     ''' <summary>
