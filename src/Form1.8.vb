@@ -323,6 +323,8 @@ Partial Public Class Form1
             Else
                 PrinterPage = New Bitmap(e.PageSettings.PaperSize.Width, e.PageSettings.PaperSize.Height)
             End If
+            ' A pixel is a hundredth of an inch of the paper, where libgdiplus gives a new bitmap 96.
+            PrinterPage.SetResolution(100, 100)
             GraphicObject = New clsGraphicOutput(System.Drawing.Graphics.FromImage(PrinterPage))
             CType(GraphicObject, clsGraphicOutput).Clear(Color.White)
             GraphicObject.Landscape = False

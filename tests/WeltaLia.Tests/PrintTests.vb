@@ -46,7 +46,8 @@ Public Class PrintTests
     ''' File>Print Preview: the preview holds the header's pages and then the log's, drawn
     ''' through GPPrintDocument with a preview controller; the chosen client logo (red) stands at
     ''' the header's top right and the contractor's (blue) at its top left, and the log flipped
-    ''' 180 degrees keeps its rocks.
+    ''' 180 degrees keeps its rocks. At 1:240 its grid lines, every 5 m, lie 0.82 in apart on
+    ''' the page, whose pixels are hundredths of an inch.
     ''' </summary>
     <Fact>
     Public Sub PreviewHoldsTheHeaderAndTheLog()
@@ -75,6 +76,8 @@ Public Class PrintTests
             Assert.True(Ink(First) > 1000, "the header is drawn")
             Assert.True(Ink(Last) > 1000, "the log is drawn")
             Assert.True(Ink(Last, Function(C) C.ToArgb = Color.Yellow.ToArgb) > 50, "the sandstone is drawn on the flipped log")
+            Dim Lines() As Integer = Enumerable.Range(0, Last.Height).Where(Function(Y) Enumerable.Range(0, Last.Width).Count(Function(X) Last.GetPixel(X, Y).GetBrightness < 0.4) > 300).ToArray
+            Assert.Equal(10, Lines.Skip(1).Select(Function(Y, I) Y - Lines(I)).Count(Function(Gap) Math.Abs(Gap - 82) <= 1))
 
             Assert.Equal(Color.Red.ToArgb, First.GetPixel(First.Width - 60, 50).ToArgb)
             Assert.Equal(Color.Blue.ToArgb, First.GetPixel(50, 50).ToArgb)
