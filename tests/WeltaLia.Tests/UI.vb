@@ -219,6 +219,7 @@ Friend Module UI
                         OpenForm.DialogResult = DialogResult.Cancel
                         Exit Sub
                     End If
+                    DisabledTicks.Remove(OpenForm)
                     ' Posted, so a message box the action raises is answered by the next tick;
                     ' the next action on the same form waits until this one has closed it.
                     Pending.Remove(Item)
