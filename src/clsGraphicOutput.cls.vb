@@ -91,12 +91,22 @@ Public Class clsGraphicOutput
 
         ' The pen width here is LineWidth over DpiX, e.g. width 2 at 96 DPI gives about 0.021 page
         ' units. Line and Rectangle divide by 100 instead.
-        penCircle = New Pen(m_PenColor, CSng(m_LineWidth / m_DPIx))
+        penCircle = New Pen(m_PenColor, PenWidth(m_OutputTo, CSng(m_LineWidth / m_DPIx)))
         Me.m_OutputTo.DrawArc(penCircle, CSng(x1), CSng(y1), CSng(x2 - x1), CSng(y2 - y1), CSng(Angle1), CSng(Angle2))
         penCircle.Dispose()
     End Sub
 
 #End Region
+
+    ''' <summary>
+    ''' A pen width in page units as the Graphics draws it. libgdiplus takes a pen's width in
+    ''' device pixels, applying the world transform but not the page unit, so there a width in
+    ''' inches is made pixels.
+    ''' </summary>
+    Public Shared Function PenWidth(ByVal Output As Graphics, ByVal Width As Single) As Single
+        If Type.GetType("Mono.Runtime") Is Nothing Or Output.PageUnit <> GraphicsUnit.Inch Then Return Width
+        Return Width * Output.DpiX * Output.PageScale
+    End Function
 
 #Region " Drawing Units "
     Public Property DrawingUnits() As GraphicsUnit Implements IGraphicsObject.DrawingUnits
@@ -119,7 +129,7 @@ Public Class clsGraphicOutput
         tS = CSng(Me.m_Scale) / 100
         ' Pen width is LineWidth/100, so the 1 to 10 range gives 0.01 to 0.1 page units (inches
         ' when DrawingUnits is Inch).
-        PenLine = New Pen(m_PenColor, CSng(m_LineWidth / 100))
+        PenLine = New Pen(m_PenColor, PenWidth(m_OutputTo, CSng(m_LineWidth / 100)))
 
         PenLine.DashStyle = DashStyle.Custom
         ' Dash length grows with Scale/100 and with the cube of the width. Scale 100 and width 2
@@ -195,7 +205,7 @@ Public Class clsGraphicOutput
             Me.m_OutputTo.FillRectangle(objBrush, CSng(x1), CSng(y1), CSng(x2 - x1), CSng(y2 - y1))
             objBrush.Dispose()
         Else
-            penTrace = New Pen(m_PenColor, CSng(m_LineWidth / 100))
+            penTrace = New Pen(m_PenColor, PenWidth(m_OutputTo, CSng(m_LineWidth / 100)))
             Me.m_OutputTo.DrawRectangle(penTrace, CSng(x1), CSng(y1), CSng(x2 - x1), CSng(y2 - y1))
             penTrace.Dispose()
         End If
@@ -284,7 +294,7 @@ Public Class clsGraphicOutput
         ' The hatch background has alpha 0, so only the hatch lines cover what lies beneath. The
         ' outline pen's dashes scale with Scale only, not with width.
         objBrushhatch = New HatchBrush(Me.m_HatchStyle, Me.m_PenColor, Color.FromArgb(0, 255, 255, 255))
-        objpen = New Pen(Me.m_PenColor, CSng(Me.m_LineWidth / 100))
+        objpen = New Pen(Me.m_PenColor, PenWidth(m_OutputTo, CSng(Me.m_LineWidth / 100)))
 
         objpen.DashStyle = DashStyle.Custom
         Factor = tS
@@ -305,7 +315,7 @@ Public Class clsGraphicOutput
         tS = CSng(Me.m_Scale) / 100
         ' This pen is one width step wider than Line's pen. Its dash factor comes from the
         ' MyFactor table rather than from Scale.
-        PenLine = New Pen(Me.m_PenColor, CSng((Me.m_LineWidth + 1) / 100))
+        PenLine = New Pen(Me.m_PenColor, PenWidth(m_OutputTo, CSng((Me.m_LineWidth + 1) / 100)))
 
         PenLine.DashStyle = DashStyle.Custom
         Factor = MyFactor(CInt(Me.m_LineWidth))

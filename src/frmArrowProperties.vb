@@ -71,6 +71,7 @@ Public Class frmArrowProperties
         Dim arCap As AdjustableArrowCap = New AdjustableArrowCap(CSng(m_ArrowWidth), CSng(m_ArrowHeight), m_ArrowFill)
         gr.Clear(Color.White)
         gr.PageUnit = GraphicsUnit.Inch
+        arPen.Width = clsGraphicOutput.PenWidth(gr, arPen.Width)
         arCap.WidthScale = 1.0F
         arCap.BaseCap = LineCap.Square
         arCap.BaseInset = 0

@@ -401,10 +401,10 @@ Public Class EditTests
     End Sub
 
     ''' <summary>
-    ''' A right-click on a curve opens its menu: Properties (frmCurveAttributes) renames its label,
-    ''' Edit (frmDataEntry) types a value at the depth and Scales (frmScales) sets its range, as
-    ''' Scales in Edit>Layout does, where a value typed that is no number gets the form's message
-    ''' and leaves no edit behind when the scales are opened again.
+    ''' A right-click on a curve opens its menu: Properties (frmCurveAttributes) renames its label
+    ''' and widens its line, Edit (frmDataEntry) types a value at the depth and Scales (frmScales)
+    ''' sets its range, as Scales in Edit>Layout does, where a value typed that is no number gets
+    ''' the form's message and leaves no edit behind when the scales are opened again.
     ''' </summary>
     <Fact>
     Public Sub CurveMenuEditsPropertiesScalesAndValues()
@@ -419,6 +419,7 @@ Public Class EditTests
         RightClick(2005.0)
         UI.OnShown(Of frmCurveAttributes)(Sub(D)
                                               D.txtLabel.Text = "Total gas"
+                                              D.cmbLineWidth.SelectedIndex = 8
                                               UI.Click(D.btnOK)
                                           End Sub)
         Main.PropertiesToolStripMenuItem.PerformClick()
@@ -480,6 +481,9 @@ Public Class EditTests
         Assert.Equal(300.0, Gas.Scales.ScaleAtDepth(2010).ScaleHigh)
         Assert.Equal(77.0, CDbl(Gas.Item(2005.0)))
         Assert.Equal(2.0, CDbl(Gas.Item(2000.0)))
+        ' Line width 8 draws the curve 0.09 in wide, 8 or 9 pixels at 96 an inch (here at 2012).
+        Dim Plotted As Bitmap = UI.Plot(2000)
+        Assert.InRange(Enumerable.Range(0, Plotted.Height).Count(Function(Y) Plotted.GetPixel(288, Y).ToArgb = Color.Red.ToArgb), 8, 9)
     End Sub
 
     ''' <summary>
