@@ -254,12 +254,4 @@ Public Class frmCurveAttributes
         Me.Close()
     End Sub
 
-    ''' <summary>
-    ''' Mono's ShowDialog disables the form itself when it was shown before, as it is here; shown,
-    ''' it is usable.
-    ''' </summary>
-    Private Sub frmCurveAttributes_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
-        If Visible Then Enabled = True
-    End Sub
-
 End Class

@@ -170,9 +170,6 @@ Friend Module UI
     End Sub
 
     Private Sub Watch(ByVal sender As Object, ByVal e As EventArgs)
-        ' The program's idle step, taken here between steps with no dialog up, as its main loop
-        ' gets Idle there; a dialog loop may get none, as in the program.
-        If Not Application.OpenForms.Cast(Of Form).Any(Function(F) F.Modal AndAlso F.Visible) Then CallMember(WeltaLia.My.MyProject.Application, "EnableFormsAfterDialogs", Nothing, EventArgs.Empty)
         For Each OpenForm As Form In Application.OpenForms.Cast(Of Form).ToList
             If Not OpenForm.Visible Then Continue For
             If OpenForm.GetType.Name = "MessageBoxForm" Then
@@ -209,8 +206,8 @@ Friend Module UI
                     Exit Sub
                 End If
                 If Item.Key.IsInstanceOfType(OpenForm) AndAlso OpenForm.Modal AndAlso Not Acting.Contains(OpenForm) Then
-                    ' A dialog that was shown before is enabled by the program when it is idle;
-                    ' one still disabled after two seconds can't be used: noted, and cancelled.
+                    ' A dialog that was shown before is enabled by the program's timer; one still
+                    ' disabled after two seconds can't be used: noted, and cancelled.
                     If Not OpenForm.Enabled Then
                         DisabledTicks(OpenForm) = If(DisabledTicks.ContainsKey(OpenForm), DisabledTicks(OpenForm), 0) + 1
                         If DisabledTicks(OpenForm) < 50 Then Continue For
