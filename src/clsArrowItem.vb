@@ -167,7 +167,7 @@ Imports System.Drawing.Drawing2D
         HeadY = m_EndPoint.Y - Uy * m_ArrowHeight * ShaftWidth
         g.FillPolygon(Brush, New PointF() {ArrowPoint(m_StartPoint.X, m_StartPoint.Y, -Uy, Ux, ShaftWidth / 2), ArrowPoint(m_StartPoint.X, m_StartPoint.Y, -Uy, Ux, -ShaftWidth / 2), ArrowPoint(HeadX, HeadY, -Uy, Ux, -ShaftWidth / 2), ArrowPoint(HeadX, HeadY, -Uy, Ux, ShaftWidth / 2)})
         Dim Head() As PointF = {m_EndPoint, ArrowPoint(HeadX, HeadY, -Uy, Ux, m_ArrowWidth * ShaftWidth / 2), ArrowPoint(HeadX, HeadY, -Uy, Ux, -m_ArrowWidth * ShaftWidth / 2)}
-        If m_ArrowFill Then g.FillPolygon(Brush, Head) Else g.DrawPolygon(New Pen(m_ArrowColor, CSng(ShaftWidth)), Head)
+        If m_ArrowFill Then g.FillPolygon(Brush, Head) Else g.DrawPolygon(New Pen(m_ArrowColor, clsGraphicOutput.PenWidth(g, CSng(ShaftWidth))), Head)
         Brush.Dispose()
     End Sub
 

@@ -32,7 +32,7 @@ Public Class clsGraphicOutput
     ' libgdiplus gives visible bounds in pixels whatever the page unit.
     Private m_BoundsInPixels As Boolean
     ' Looked up once: PenWidth runs for every pen.
-    Private Shared ReadOnly m_OnMono As Boolean = Type.GetType("Mono.Runtime") IsNot Nothing
+    Friend Shared ReadOnly OnMono As Boolean = Type.GetType("Mono.Runtime") IsNot Nothing
 #End Region
 
 #Region " Constructor "
@@ -106,7 +106,7 @@ Public Class clsGraphicOutput
     ''' inches is made pixels.
     ''' </summary>
     Public Shared Function PenWidth(ByVal Output As Graphics, ByVal Width As Single) As Single
-        If Not m_OnMono Or Output.PageUnit <> GraphicsUnit.Inch Then Return Width
+        If Not OnMono Or Output.PageUnit <> GraphicsUnit.Inch Then Return Width
         Return Width * Output.DpiX * Output.PageScale
     End Function
 

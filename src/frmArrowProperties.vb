@@ -71,13 +71,18 @@ Public Class frmArrowProperties
         Dim arCap As AdjustableArrowCap = New AdjustableArrowCap(CSng(m_ArrowWidth), CSng(m_ArrowHeight), m_ArrowFill)
         gr.Clear(Color.White)
         gr.PageUnit = GraphicsUnit.Inch
-        arPen.Width = clsGraphicOutput.PenWidth(gr, arPen.Width)
         arCap.WidthScale = 1.0F
         arCap.BaseCap = LineCap.Square
         arCap.BaseInset = 0
         arPen.CustomEndCap = arCap
         ' The line ends at x = 5/16, so the end cap arrow points left.
-        gr.DrawLine(arPen, 2.0833333F, 5.0F / 16, 5.0F / 16, 5.0F / 16)
+        If clsGraphicOutput.OnMono Then
+            ' libgdiplus sizes a custom cap wrongly, so there the arrow is drawn as the plot draws it.
+            Dim Preview As New clsArrowItem With {.ArrowColor = m_ArrowColor, .ArrowWidth = m_ArrowWidth, .ArrowHeight = m_ArrowHeight, .ArrowFill = m_ArrowFill, .ArrowThickness = m_ArrowThick, .StartDepth = 2.0833333, .EndDepth = 5.0 / 16}
+            Preview.DrawArrow(gr, 0, 5.0 / 16, 1, 1, 1, 0)
+        Else
+            gr.DrawLine(arPen, 2.0833333F, 5.0F / 16, 5.0F / 16, 5.0F / 16)
+        End If
         arPen.Dispose()
         arCap.Dispose()
         Me.HScrollBar1.Focus()

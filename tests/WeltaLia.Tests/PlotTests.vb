@@ -324,10 +324,20 @@ Public Class PlotTests
         Assert.Equal(2004.0, Arrow.StartDepth, 1)
         Assert.Equal(2012.0, Arrow.EndDepth, 1)
 
-        UI.OnShown(Of frmArrowProperties)(Sub(D) UI.Click(D.btnDelete))
+        ' At thickness 10 (0.1 in, 9.6 pixels) the preview's head, 2.5 shaft widths wide, is 24 pixels
+        ' across, with its tip where the line ends at 5/16 in (30 pixels).
+        Dim Preview As New Bitmap(220, 60)
+        UI.OnShown(Of frmArrowProperties)(Sub(D)
+                                              D.LineThickness.Value = 10
+                                              D.picArrowBuff.DrawToBitmap(Preview, New Rectangle(0, 0, 220, 60))
+                                              UI.Click(D.btnDelete)
+                                          End Sub)
         UI.Mouse("Down", 2008, Left + 0.9, MouseButtons.Right)
         UI.Repaint()
         Assert.Null(UI.Track("GASTRACK").ArrowAtMouse(Main.PictureBox1.CreateGraphics, 2, Left + 0.9))
+        Dim Dark = Function(X As Integer) Enumerable.Range(0, 60).Count(Function(Y) Preview.GetPixel(X, Y).R < 128)
+        Assert.InRange(Enumerable.Range(0, 220).Max(Dark), 20, 28)
+        Assert.InRange(Enumerable.Range(0, 220).First(Function(X) Dark(X) > 0), 26, 34)
     End Sub
 
 End Class
