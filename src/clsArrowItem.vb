@@ -137,7 +137,8 @@ Imports System.Drawing.Drawing2D
     ''' <summary>
     ''' Draws the arrow as frmArrowProperties previews it: a shaft ArrowThickness hundredths of an
     ''' inch wide and a head ArrowWidth shaft widths wide and ArrowHeight long, filled or outlined.
-    ''' The shapes are drawn as polygons, which mono's libgdiplus draws where it drops line caps.
+    ''' The shapes are drawn as polygons, which mono's libgdiplus draws where it drops line caps,
+    ''' and a hairline along the shaft keeps one thinner than a pixel in sight.
     ''' Depth runs along X from StartY at Inc per StepSize, and the edges across the track from
     ''' LeftMargin. The rotated rectangle around the line becomes the region that ArrowAtMouse
     ''' tests.
@@ -166,6 +167,9 @@ Imports System.Drawing.Drawing2D
         HeadX = m_EndPoint.X - Ux * m_ArrowHeight * ShaftWidth
         HeadY = m_EndPoint.Y - Uy * m_ArrowHeight * ShaftWidth
         g.FillPolygon(Brush, New PointF() {ArrowPoint(m_StartPoint.X, m_StartPoint.Y, -Uy, Ux, ShaftWidth / 2), ArrowPoint(m_StartPoint.X, m_StartPoint.Y, -Uy, Ux, -ShaftWidth / 2), ArrowPoint(HeadX, HeadY, -Uy, Ux, -ShaftWidth / 2), ArrowPoint(HeadX, HeadY, -Uy, Ux, ShaftWidth / 2)})
+        Dim Hairline As New Pen(m_ArrowColor, 0)
+        g.DrawLine(Hairline, m_StartPoint, New PointF(CSng(HeadX), CSng(HeadY)))
+        Hairline.Dispose()
         Dim Head() As PointF = {m_EndPoint, ArrowPoint(HeadX, HeadY, -Uy, Ux, m_ArrowWidth * ShaftWidth / 2), ArrowPoint(HeadX, HeadY, -Uy, Ux, -m_ArrowWidth * ShaftWidth / 2)}
         If m_ArrowFill Then g.FillPolygon(Brush, Head) Else g.DrawPolygon(New Pen(m_ArrowColor, clsGraphicOutput.PenWidth(g, CSng(ShaftWidth))), Head)
         Brush.Dispose()

@@ -325,9 +325,12 @@ Public Class PlotTests
         Assert.Equal(2012.0, Arrow.EndDepth, 1)
 
         ' At thickness 10 (0.1 in, 9.6 pixels) the preview's head, 2.5 shaft widths wide, is 24 pixels
-        ' across, with its tip where the line ends at 5/16 in (30 pixels).
-        Dim Preview As New Bitmap(220, 60)
+        ' across, with its tip where the line ends at 5/16 in (30 pixels). At thickness 1 the shaft
+        ' still shows, half way along the line from 2.08 in (200 pixels).
+        Dim Preview As New Bitmap(220, 60), Thin As New Bitmap(220, 60)
         UI.OnShown(Of frmArrowProperties)(Sub(D)
+                                              D.LineThickness.Value = 1
+                                              D.picArrowBuff.DrawToBitmap(Thin, New Rectangle(0, 0, 220, 60))
                                               D.LineThickness.Value = 10
                                               D.picArrowBuff.DrawToBitmap(Preview, New Rectangle(0, 0, 220, 60))
                                               UI.Click(D.btnDelete)
@@ -338,6 +341,7 @@ Public Class PlotTests
         Dim Dark = Function(X As Integer) Enumerable.Range(0, 60).Count(Function(Y) Preview.GetPixel(X, Y).R < 128)
         Assert.InRange(Enumerable.Range(0, 220).Max(Dark), 20, 28)
         Assert.InRange(Enumerable.Range(0, 220).First(Function(X) Dark(X) > 0), 26, 34)
+        Assert.True(Enumerable.Range(0, 60).Any(Function(Y) Thin.GetPixel(115, Y).R < 128))
     End Sub
 
 End Class
