@@ -86,7 +86,7 @@ Public Class clsExportWITSMLCurveInfo
     Private Function MakeRecord(ByVal OpenHeader As String, ByVal CloseHeader As String, ByVal value As String, ByVal Indent As String) As String
         ' build the output record
         If Not value.Trim = "" Then
-            MakeRecord = Indent & "  <" & OpenHeader & ">" & value & "</" & CloseHeader & ">" & vbCrLf
+            MakeRecord = Indent & "  <" & OpenHeader & ">" & System.Security.SecurityElement.Escape(value) & "</" & CloseHeader & ">" & vbCrLf
         Else
             MakeRecord = ""
 
