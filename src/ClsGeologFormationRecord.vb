@@ -95,7 +95,7 @@ Public Class ClsGeologFormationRecord
 
         re2 = New Regex(strReplacePtrn)
         m_MatchString = ""
-        m_MultiWordPattern = m_MultiWordPattern.Replace("#", CInt(match.Length - 1).ToString.Trim)
+        m_MultiWordPattern = "(?<word>\s*\w+\s*)(\w+\s*){#}".Replace("#", CInt(match.Length - 1).ToString.Trim)
         For Each word In match
             If Not word Is Nothing Then
                 index = 1
@@ -110,7 +110,7 @@ Public Class ClsGeologFormationRecord
                     keyword.Add(word.ToString.ToUpper.Trim, index)
                 End If
 
-                strTmp = "(?<" & word.Trim & index.ToString.Trim & ">" & re2.Replace(word, strReplaceWith) & ")"
+                strTmp = "(?<" & If(word.Trim.Length > 0 AndAlso Char.IsDigit(word.Trim.Chars(0)), "_", "") & word.Trim & index.ToString.Trim & ">" & re2.Replace(word, strReplaceWith) & ")"
 
                 m_MatchString = m_MatchString & strTmp & "\s*"
             End If
