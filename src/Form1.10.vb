@@ -14,6 +14,9 @@ Partial Public Class Form1
         Dim AllNullData() As clsDataCurve
         Dim d2, d1 As Double
         Dim xsd As String
+        If AllTracks Is Nothing OrElse Header Is Nothing Then
+            Exit Sub
+        End If
         AllNullData = AllTracks.AllDataCurves()
 
         Dim DataIndex As Integer
@@ -292,6 +295,8 @@ Partial Public Class Form1
 
         Catch ex As Exception
             ErrorEvent(ex)
+        Finally
+            FrmProgress.Hide()
         End Try
 
     End Sub
@@ -605,8 +610,8 @@ Partial Public Class Form1
 #Region "WITS"
 
     ''' <summary>
-    ''' Under On Error Resume Next a failing port setup or Open is skipped silently, and the timer
-    ''' is already enabled by then. Nothing happens until the well has been saved.
+    ''' Under On Error Resume Next a failing port setup or Open is reported and the timer is
+    ''' switched off again. Nothing happens until the well has been saved.
     ''' </summary>
     Private Sub TestWitsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TestWitsToolStripMenuItem.Click
         On Error Resume Next
@@ -615,10 +620,16 @@ Partial Public Class Form1
         Call ModWitsInterface.AssignWitsChannels(AllTracks)
         If frmSetWitsDataCurves.PressedOK Then
             ' Port settings are applied before Open.
+            Err.Clear()
             InitWitsCommPort(WitsPortInterface)
             tmrWits.Enabled = True
 
             WitsPortInterface.Open()
+            If Err.Number <> 0 Then
+                tmrWits.Enabled = False
+                MsgBox(Err.Description)
+                Err.Clear()
+            End If
 
         Else
             tmrWits.Enabled = False
