@@ -177,7 +177,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub txtDescriptionDelete_Click(sender As Object, e As EventArgs) Handles txtDescriptionDelete.Click
-        txtDescription.Cut()
+        txtDescription.SelectedText = ""
     End Sub
 
     Private Sub txtDescriptionSelectAll_Click(sender As Object, e As EventArgs) Handles txtDescriptionSelectAll.Click
