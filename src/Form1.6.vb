@@ -268,6 +268,10 @@ Partial Public Class Form1
 
             If DLimit < Min Then
                 MsgBox("Blank File, no data", MsgBoxStyle.OkOnly)
+                CompressionStrm.Close()
+                CryptoStrm.Close()
+                FileStrm.Close()
+                dstStrm.Close()
                 Exit Sub
             End If
 
@@ -304,6 +308,7 @@ Partial Public Class Form1
                 Call dstStrm.Write(BytesArray, 0, bytesRead)
             Loop
         Catch ex As Exception
+            FileStrm.Close()
             ErrorEvent(ex)
             Exit Sub
         End Try
@@ -319,6 +324,9 @@ Partial Public Class Form1
             AllTracks.FindDepthLimits(Min, DLimit)
             If DLimit < Min Then
                 MsgBox("Blank File, no data", MsgBoxStyle.OkOnly)
+                CompressionStrm.Close()
+                FileStrm.Close()
+                dstStrm.Close()
                 Exit Sub
             End If
 
