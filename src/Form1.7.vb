@@ -303,6 +303,7 @@ Partial Public Class Form1
         Catch ex As Exception
             ' Cleared here so that a failed rebuild does not block every later paint.
             pBusy = False
+            PictureBox1.ResumeLayout()
             ErrorEvent(ex)
         End Try
 
@@ -405,7 +406,8 @@ Partial Public Class Form1
         loopcnt = ScrollValue
         x = 0
 
-        g = New clsGraphicOutput(Graphics.FromImage(bmp))
+        Dim bmpGraphics As Graphics = Graphics.FromImage(bmp)
+        g = New clsGraphicOutput(bmpGraphics)
 
         Static HRuler As Bitmap = Nothing
         Static LastRulerScrollValue As Integer = -1
@@ -419,6 +421,8 @@ Partial Public Class Form1
         If LastRulerScrollValue = ScrollValue And Math.Abs(LastRulerZoom - Zoom) < 0.1 And LastRulerPictureWidth = pctRuler.Width Then
             pctRuler.Refresh()
             pctRuler.Image = HRuler
+            bmpGraphics.Dispose()
+            bmp.Dispose()
             Return
         End If
 
@@ -447,10 +451,18 @@ Partial Public Class Form1
             loopcnt += 1
             x += dx
         End While
+        If HRuler IsNot Nothing Then
+            pctRuler.Image = Nothing
+            HRuler.Dispose()
+        End If
         HRuler = CType(bmp.Clone, Bitmap)
         pctRuler.Refresh()
-        pctRuler.CreateGraphics.DrawImageUnscaled(bmp, 0, 0)
+        Using rulerGraphics As Graphics = pctRuler.CreateGraphics
+            rulerGraphics.DrawImageUnscaled(bmp, 0, 0)
+        End Using
         g = Nothing
+        bmpGraphics.Dispose()
+        bmp.Dispose()
     End Sub
     Private Sub UpdateRuler2(ByVal ScrollValue As Integer, ByVal Zoom As Double, ByVal modFactor As Integer, ByVal inc As Double, ByVal dy As Double)
 
@@ -466,7 +478,8 @@ Partial Public Class Form1
         loopcnt = ScrollValue
         y = 0
 
-        g = New clsGraphicOutput(Graphics.FromImage(bmp))
+        Dim bmpGraphics As Graphics = Graphics.FromImage(bmp)
+        g = New clsGraphicOutput(bmpGraphics)
 
         Static VRuler As Bitmap = Nothing
         Static LastRuler2ScrollValue As Integer = -1
@@ -476,6 +489,8 @@ Partial Public Class Form1
         If LastRuler2ScrollValue = ScrollValue And Math.Abs(LastRuler2Zoom - Zoom) < 0.1 And LastRuler2PictureHeight = pctRuler2.Height Then
             pctRuler2.Refresh()
             pctRuler2.Image = VRuler
+            bmpGraphics.Dispose()
+            bmp.Dispose()
             Return
         End If
         LastRuler2ScrollValue = ScrollValue
@@ -498,10 +513,18 @@ Partial Public Class Form1
             loopcnt += 1
             y += dy
         End While
+        If VRuler IsNot Nothing Then
+            pctRuler2.Image = Nothing
+            VRuler.Dispose()
+        End If
         VRuler = CType(bmp.Clone, Bitmap)
         pctRuler2.Refresh()
-        pctRuler2.CreateGraphics.DrawImageUnscaled(bmp, 0, 0)
+        Using rulerGraphics As Graphics = pctRuler2.CreateGraphics
+            rulerGraphics.DrawImageUnscaled(bmp, 0, 0)
+        End Using
         g = Nothing
+        bmpGraphics.Dispose()
+        bmp.Dispose()
     End Sub
 
     Private Sub tmrTimerout_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmrTimerout.Tick
