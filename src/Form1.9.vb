@@ -395,7 +395,9 @@ Partial Public Class Form1
             TrackWidth = ClickedTrackToEdit.Item("Width")
             txtDescription.Height = CInt(TrackWidth * DPIx * FontZoom)
 
-            SizeObject = txtDescription.CreateGraphics.MeasureString("[#####.#-#####.#] " & txtDescription.Text, CType(txtDescription.Font, System.Drawing.Font), CInt(TrackWidth * FontZoom * DPIx))
+            Using TextGraphics As Graphics = txtDescription.CreateGraphics
+                SizeObject = TextGraphics.MeasureString("[#####.#-#####.#] " & txtDescription.Text, CType(txtDescription.Font, System.Drawing.Font), CInt(TrackWidth * FontZoom * DPIx))
+            End Using
 
             txtDescription.Width = CInt(SizeObject.Width + TextHeight)
 
@@ -563,7 +565,9 @@ Partial Public Class Form1
                         TrackWidth = ClickedTrackToEdit.Item("Width")
                         txtDescription.Height = CInt(TrackWidth * DPIy * FontSizeZoom - 6)
 
-                        SizeObject = txtDescription.CreateGraphics.MeasureString(txtDescription.Text, CType(txtDescription.Font, System.Drawing.Font), CInt(TrackWidth * FontSizeZoom * DPIy - 6))
+                        Using TextGraphics As Graphics = txtDescription.CreateGraphics
+                            SizeObject = TextGraphics.MeasureString(txtDescription.Text, CType(txtDescription.Font, System.Drawing.Font), CInt(TrackWidth * FontSizeZoom * DPIy - 6))
+                        End Using
                         txtDescription.Width = CInt(SizeObject.Width + TextHeight)
                     Else
                         txtDescription.Top = CInt(AreaBottom * DPIy * FontSizeZoom - lblTrimText.Height - 14)
@@ -592,7 +596,9 @@ Partial Public Class Form1
             MySize = New Drawing.SizeF(lblTrimText.Width, TrackWidth * DPIy * FontSizeZoom)
             ' The layout size makes MeasureString wrap at the label width and stop at the track
             ' height.
-            SizeObject = txtDescription.CreateGraphics.MeasureString("[#####.#-#####.#] " & txtDescription.Text, CType(txtDescription.Font, System.Drawing.Font), MySize)
+            Using TextGraphics As Graphics = txtDescription.CreateGraphics
+                SizeObject = TextGraphics.MeasureString("[#####.#-#####.#] " & txtDescription.Text, CType(txtDescription.Font, System.Drawing.Font), MySize)
+            End Using
             txtDescription.Width = CInt(SizeObject.Width + TextHeight)
         End If
 
