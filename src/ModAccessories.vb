@@ -704,7 +704,7 @@ Module ModAccessories
                         objGraphics.Rectangle(xpos, ypos, xpos + 0.2, ypos + a0p25inc, True)
                     End If
                     objGraphics.Line(xpos, ypos, xpos + 0.2, ypos)
-                    objGraphics.Line(xpos, ypos + a0p25inc, xpos + 0.15, ypos + a0p25inc)
+                    objGraphics.Line(xpos, ypos + a0p25inc, xpos + 0.2, ypos + a0p25inc)
                     objGraphics.Line(xpos + 0.048 + 0.008, ypos + a0p25inc,
                                       xpos + 0.048 - 0.008, ypos)
                     objGraphics.Line(xpos + 0.096 + 0.008, ypos + a0p25inc,
