@@ -47,6 +47,7 @@ Module ModArrowEntry
         Dim g As Graphics
 
         g = frm.CreateGraphics
+        Try
 
         Dim Rtrans_x As Double = CSng(Track("Rndr_Trans_X"))
         Dim Rtrans_y As Double = CSng(Track("Rndr_Trans_Y"))
@@ -86,6 +87,9 @@ Module ModArrowEntry
                 Track.AddObject(CurrentArrow)
             End If
         End If
+        Finally
+            g.Dispose()
+        End Try
     End Sub
     Private Function IsMinimumLength(ByVal x1 As Double, ByVal y1 As Double, ByVal x2 As Double, ByVal y2 As Double) As Boolean
         Dim distance As Double
@@ -96,6 +100,7 @@ Module ModArrowEntry
 
     Public Function DidILeftClickAnArrow(ByVal frm As Form1, ByVal Track As clsTrackItem, ByVal x As Integer, ByVal y As Integer, ByVal e As MouseEventArgs) As Boolean
         Dim g As Graphics = frm.CreateGraphics
+        Try
         Dim sfm = CSng(Track("Rndr_Scale")) / 100
         Dim Rtrans_x As Double = CDbl(Track("Rndr_Trans_X"))
         Dim Rtrans_y As Double = CDbl(Track("Rndr_Trans_Y"))
@@ -109,9 +114,13 @@ Module ModArrowEntry
             Return True
         End If
         Return False
+        Finally
+            g.Dispose()
+        End Try
     End Function
     Public Sub ArrowMouseDown(ByVal frm As Form1, ByVal Track As clsTrackItem, ByVal x As Integer, ByVal y As Integer, ByVal e As MouseEventArgs)
         Dim g As Graphics = frm.CreateGraphics
+        Try
         Dim sfm = CSng(Track("Rndr_Scale")) / 100
         Dim scale = sfm * 0.25
         Dim Width As Double = CDbl(Track("Width"))
@@ -166,13 +175,16 @@ Module ModArrowEntry
         Else
             If e.Button = System.Windows.Forms.MouseButtons.Left Then
                 ArrowStartDepth = (x / (g.DpiX * sfm) / 0.25) * CursorStep + CursorDepth
-                ArrowStart = (y / (g.DpiX * sfm) - Rtrans_y - Left) / Width
+                ArrowStart = (y / (g.DpiY * sfm) - Rtrans_y - Left) / Width
                 FixStart = True
                 RubberStart = frm.PictureBox1.PointToScreen(New Point(e.X, e.Y))
                 RubberMode = True
                 StartRubberDraw = False
             End If
         End If
+        Finally
+            g.Dispose()
+        End Try
     End Sub
 
     Private Function CanAcceptArrow(ByVal track As clsTrackItem) As Boolean
