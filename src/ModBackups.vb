@@ -75,6 +75,7 @@ Module ModBackups
 
         Catch e As Exception
             MsgBox("Error writing backup file")
+            fileStream.Close()
             Exit Sub
         End Try
         cryptoStream.Close()
@@ -94,6 +95,7 @@ Module ModBackups
             Data = CType(formatter.Deserialize(cryptoStream), Hashtable)
         Catch e As Exception
             MsgBox("Error reading backup file")
+            fileStream.Close()
             Return Nothing
         End Try
         cryptoStream.Close()
