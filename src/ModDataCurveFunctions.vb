@@ -55,6 +55,7 @@ Module ModDataCurveFunctions
                     g.ScaleTransform(1, 1)
                     If Curve.IsCurveSelected(g, locationx, locationy - (trackCounter * width)) = True Then
                         ReturnCurve = Curve
+                        g.Dispose()
                         Return ReturnCurve
                     End If
 
