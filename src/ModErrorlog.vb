@@ -9,6 +9,7 @@ Module ModErrorlog
     Private m_AttachedErrorFile As String = My.Application.Info.DirectoryPath & "\errorlog.txt"
     Private m_CopyOfErrorFile As String = My.Application.Info.DirectoryPath & "\SendErrorLog.txt"
     Private EmailBusy As Boolean = False
+    Private m_PendingMessage As MailMessage
 
     Public Sub ErrorEvent(ByVal ex As Exception)
         Dim sAppPath As String = My.Application.Info.DirectoryPath
@@ -53,8 +54,12 @@ Module ModErrorlog
 
             ' Returns at once and the result arrives in EmailSender_SendCompleted, with subject as
             ' UserState. Only errors raised before sending reach the Catch.
+            m_PendingMessage = em
             EmailSender.SendAsync(em, subject)
         Catch emex As Exception
+            m_PendingMessage = Nothing
+            em.Dispose()
+            EmailSender.Dispose()
             MsgBox(emex.Message)
         End Try
 
@@ -63,6 +68,11 @@ Module ModErrorlog
         Dim errmsg As String
         errmsg = e.UserState.ToString
         EmailBusy = False
+        If m_PendingMessage IsNot Nothing Then
+            m_PendingMessage.Dispose()
+            m_PendingMessage = Nothing
+        End If
+        DirectCast(sender, SmtpClient).Dispose()
         ' Cancelled or failed sends return silently; only a successful send updates the status
         ' label.
         If e.Cancelled Then Exit Sub
