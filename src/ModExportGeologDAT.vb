@@ -1,7 +1,8 @@
 ''' <summary>
 ''' Builds each DAT section in its own buffer, then writes the header and all sections to one file
-''' in a fixed order. The buffers and depths are module-level. The Static run trackers in the run
-''' writers keep their values even after an export finishes.
+''' in a fixed order. The buffers and depths are module-level. The run trackers of the run
+''' writers are also module-level; their last runs are written and they are cleared at the end
+''' of each lithology section.
 ''' </summary>
 Module ModExportGeologDAT
 
@@ -12,6 +13,13 @@ Module ModExportGeologDAT
     Private m_EndDepth As Double
     Private m_Units As String
     Private m_textCounter As Integer
+
+    Private LastPPor As String
+    Private PPorStartDepth As Double = -1
+    Private LastRock As String
+    Private RockStartDepth As Double = -1
+    Private LastVal As String
+    Private GrnStartDepth As Double = -1
 
     Private m_DATHeader As System.Text.StringBuilder
     Private m_DATNumber As System.Text.StringBuilder
@@ -234,9 +242,9 @@ Module ModExportGeologDAT
                 sArg2 = header.Item("txtCoreTo" + i2.ToString.Trim)
                 If IsNumeric(sArg1) Then
                     DepthFrom = CDbl(sArg1)
-                    ' Only the From value is checked. The matching To value must be numeric
-                    ' whenever From is, or CDbl throws.
-                    DepthTo = CDbl(sArg2)
+                    ' Only the From value is checked. A To value that is not numeric gives a
+                    ' zero-length interval at the From depth.
+                    If IsNumeric(sArg2) Then DepthTo = CDbl(sArg2) Else DepthTo = DepthFrom
                     If DepthFrom > 0 Then
                         With m_DATDepthColumn
                             ' Intervals is a RANGE track, so each datum carries the top and bottom
@@ -259,7 +267,7 @@ Module ModExportGeologDAT
                 sArg2 = header.Item("txtDSTTo" + i2.ToString.Trim)
                 If IsNumeric(sArg1) Then
                     DepthFrom = CDbl(sArg1)
-                    DepthTo = CDbl(sArg2)
+                    If IsNumeric(sArg2) Then DepthTo = CDbl(sArg2) Else DepthTo = DepthFrom
                     If DepthFrom > 0 Then
                         With m_DATDepthColumn
                             ' Same layout as the core intervals, with 2802 marking a DST.
@@ -386,17 +394,17 @@ Module ModExportGeologDAT
             DoEvents()
             DBRec = Database.Item(iCounter)
 
-            ParseAccessories(GetAccessoryCode(CStr(DBRec("Uac1")) + " ").Trim(), iCounter)
-            ParseAccessories(GetAccessoryCode(CStr(DBRec("Uac2")) + " ").Trim(), iCounter)
-            ParseAccessories(GetAccessoryCode(CStr(DBRec("Uac3")) + " ").Trim(), iCounter)
+            ParseAccessories(GetAccessoryCode(CStr(DBRec("Uac1"))).Trim(), iCounter)
+            ParseAccessories(GetAccessoryCode(CStr(DBRec("Uac2"))).Trim(), iCounter)
+            ParseAccessories(GetAccessoryCode(CStr(DBRec("Uac3"))).Trim(), iCounter)
 
             ' Upper accessories (Uac) sit at the top of the step and lower ones (Lac) at its
             ' midpoint. For StepSize 1 that is 1500.00 and 1500.50.
             SecondHalfDepth = iCounter + 0.5 * StepSize
 
-            ParseAccessories(GetAccessoryCode(CStr(DBRec("Lac1")) + " ").Trim(), SecondHalfDepth)
-            ParseAccessories(GetAccessoryCode(CStr(DBRec("Lac2")) + " ").Trim(), SecondHalfDepth)
-            ParseAccessories(GetAccessoryCode(CStr(DBRec("Lac3")) + " ").Trim(), SecondHalfDepth)
+            ParseAccessories(GetAccessoryCode(CStr(DBRec("Lac1"))).Trim(), SecondHalfDepth)
+            ParseAccessories(GetAccessoryCode(CStr(DBRec("Lac2"))).Trim(), SecondHalfDepth)
+            ParseAccessories(GetAccessoryCode(CStr(DBRec("Lac3"))).Trim(), SecondHalfDepth)
         Next
 
     End Sub
@@ -504,6 +512,9 @@ Module ModExportGeologDAT
         Dim SNDRRecord As clsRNDSRTSNDRData
 
         If Database Is Nothing Then Exit Sub
+        PPorStartDepth = -1
+        RockStartDepth = -1
+        GrnStartDepth = -1
 
         For iCounter = m_StartDepth To m_EndDepth Step StepSize
             DoEvents()
@@ -517,7 +528,24 @@ Module ModExportGeologDAT
             WriteDBLine(LithoDatabaseRecord, GrainSizeRecord, PercentPorRecord, SNDRRecord, iCounter, iCounter + StepSize, StepSize)
 
         Next
+        ' After the loop iCounter holds the end of the last step.
+        FlushRuns(iCounter)
 
+    End Sub
+    Private Sub FlushRuns(ByVal EndDepth As Double)
+        ' Writes the run still open in each run writer, ending at EndDepth, and clears the trackers.
+        If PPorStartDepth >= 0 Then
+            m_DATPerCntPor.AppendLine(FormatDepth(PPorStartDepth) + "   CHOICE_DATUM   4407   " + FormatDepth(PPorStartDepth) + FormatDepth(EndDepth) + m_Spacing + LastPPor.Trim)
+        End If
+        If RockStartDepth >= 0 Then
+            m_DATLitho.AppendLine(FormatDepth(RockStartDepth) + "   CHOICE_DATUM   4408   " + FormatDepth(RockStartDepth) + FormatDepth(EndDepth) + m_Spacing + LastRock.Trim)
+        End If
+        If GrnStartDepth >= 0 Then
+            m_DATGrainsize.AppendLine(FormatDepth(GrnStartDepth) + "   CHOICE_DATUM   4414   " + FormatDepth(GrnStartDepth) + FormatDepth(EndDepth) + m_Spacing + LastVal)
+        End If
+        PPorStartDepth = -1
+        RockStartDepth = -1
+        GrnStartDepth = -1
     End Sub
     Private Sub WriteDBLine(ByVal Record As clsLithoData, _
                             ByVal GrainSizeRecord As clsGrainSizeData, _
@@ -542,12 +570,12 @@ Module ModExportGeologDAT
         RND = SNDRRecord("Round")
         SRT = SNDRRecord("Sort")
 
-        ' Only the rock type differs between the two half-steps. Rounding, sorting, oil show, both
-        ' porosities and the upper grain size come from the same records and are written at both
+        ' Only the rock type and grain size differ between the two half-steps. Rounding, sorting,
+        ' oil show and both porosities come from the same records and are written at both
         ' the top and the midpoint. Example: StepSize 1 at 1500 writes them at 1500.00 and
         ' 1500.50.
         AppendSingleLine(StartDepth, StartDepth + 0.5 * StepSize, URock, RND, SRT, OS, UPPor, Por, UGrn)
-        AppendSingleLine(StartDepth + 0.5 * StepSize, EndDepth, LRock, RND, SRT, OS, UPPor, Por, UGrn)
+        AppendSingleLine(StartDepth + 0.5 * StepSize, EndDepth, LRock, RND, SRT, OS, UPPor, Por, LGRn)
 
 
     End Sub
@@ -573,11 +601,9 @@ Module ModExportGeologDAT
     End Sub
     Private Sub AppendPercentPorosity(ByVal PPor As String, ByVal StartDepth As Double)
         Dim PPorRun As String
-        ' LastPPor and PPorStartDepth are Static, so they keep their values between calls and
-        ' across separate exports. A run is written only when a different code arrives, and it
+        ' LastPPor and PPorStartDepth are module-level, so they keep their values between calls
+        ' within one export. A run is written only when a different code arrives, and it
         ' spans from the depth where it began to the depth of the change.
-        Static LastPPor As String
-        Static PPorStartDepth As Double = -1
 
         PPorRun = ""
 
@@ -600,10 +626,8 @@ Module ModExportGeologDAT
     End Sub
     Private Sub AppendRockType(ByVal RockType As String, ByVal StartDepth As Double)
         Dim sRockRun As String
-        ' Static, as in AppendPercentPorosity: the current rock run and its top depth survive
-        ' between calls and between exports.
-        Static LastRock As String
-        Static RockStartDepth As Double = -1
+        ' Module-level, as in AppendPercentPorosity: the current rock run and its top depth survive
+        ' between calls within one export.
 
         sRockRun = ""
 
@@ -672,22 +696,20 @@ Module ModExportGeologDAT
     End Sub
     Private Sub AppendGrainsize(ByVal Grnsz As String, ByVal Depth As Double)
         Dim str As String
-        ' Static run tracking, as in AppendRockType. Here LastVal is written untrimmed, so the
+        ' Module-level run tracking, as in AppendRockType. Here LastVal is written untrimmed, so the
         ' three-character padding appears in the file.
-        Static LastVal As String
-        Static StartDepth As Double = -1
 
-        If StartDepth < 0 Then
-            StartDepth = Depth
+        If GrnStartDepth < 0 Then
+            GrnStartDepth = Depth
             LastVal = Grnsz
         End If
 
         If LastVal.Trim() <> Grnsz.Trim() Then
-            str = FormatDepth(StartDepth) + "   CHOICE_DATUM   4414   "
-            str = str + FormatDepth(StartDepth) + FormatDepth(Depth) + m_Spacing + LastVal
+            str = FormatDepth(GrnStartDepth) + "   CHOICE_DATUM   4414   "
+            str = str + FormatDepth(GrnStartDepth) + FormatDepth(Depth) + m_Spacing + LastVal
             m_DATGrainsize.AppendLine(str)
             LastVal = Grnsz
-            StartDepth = Depth
+            GrnStartDepth = Depth
         End If
     End Sub
     ''' <summary>
@@ -809,8 +831,8 @@ Module ModExportGeologDAT
             .Item("sdygrns") = "1624"
             .Item("sdy") = "1624"
             .Item("shllam") = "1629"
-            .Item("sil") = "1625"
-            .Item("slty") = "1626"
+            .Item("sil") = "1626"
+            .Item("slty") = "1625"
             .Item("tuff") = "1628"
             .Item("pbls") = "1630"
             .Item("coal") = "1631"

@@ -90,6 +90,7 @@ Public Class ExportTests
         Dim Folder As String = UI.TempFolder
         Dim Target As String = UI.TempFolder
         SampleWell(Folder)
+        UI.Curve("Lithology").Item(2003.0)("Uac1") = "pyr"
         Export(Target, "Synopsis", "LAS 2.0", "LAS 3.0", "XML", "GEOLOG ASCII", "GEOLOG DAT", "WITSML 1.2", "WITSML 1.3", "GPNETXML")
 
         Assert.Equal("Done", UI.Messages.Last)
@@ -113,7 +114,10 @@ Public Class ExportTests
         Assert.Contains("<data>2005.00,50.00</data>", Witsml)
         Assert.Contains("<codeLith>sandstone</codeLith>", IO.File.ReadAllText(IO.Path.Combine(Target, "out_MudLog131.xml")))
         Assert.Contains("<LITHO_ID>SANDSTONE</LITHO_ID>", IO.File.ReadAllText(IO.Path.Combine(Target, "out.XML")))
-        Assert.Contains("Well name           Test 1", IO.File.ReadAllText(IO.Path.Combine(Target, "out_Well.dat")))
+        ' GEOLOG DAT: an accessory of the lithology record is written in its track.
+        Dim Dat As String = IO.File.ReadAllText(IO.Path.Combine(Target, "out_Well.dat"))
+        Assert.Contains("Well name           Test 1", Dat)
+        Assert.Matches("CHOICE_DATUM   4411      2003\.00   1622", Dat)
     End Sub
 
 End Class
