@@ -33,8 +33,8 @@ Module ModExportLAS
 
     Public LAS3 As Boolean = False
     ''' <summary>
-    ''' Holds up to 11 tracks packed from index 0. Every reader stops at the first Nothing, so no
-    ''' gaps may be left.
+    ''' Holds the text tracks packed from index 0, followed by at least one empty slot. Every reader
+    ''' stops at the first Nothing, so no gaps may be left.
     ''' </summary>
     Private LASTextTracks(10) As clsTrackItem
 
@@ -232,9 +232,9 @@ Module ModExportLAS
         dStep = LASProject.StepSize
         LASProject.FindDepthLimits(dMinDepth, dMaxDepth)
 
-        ' Cleared first so that tracks from an earlier export cannot follow the new ones past the
-        ' first empty slot.
-        Array.Clear(LASTextTracks, 0, LASTextTracks.Length)
+        ' Re-created empty, one slot longer than the track list, so that tracks from an earlier
+        ' export cannot follow the new ones and an empty slot always ends the list.
+        ReDim LASTextTracks(trks.Length)
         For Each trk In trks
             If Not trk Is Nothing AndAlso trk.CanAcceptText Then
                 LASTextTracks(iTrk) = trk
@@ -355,16 +355,12 @@ Module ModExportLAS
         ' PPOR and GRSZ are added only for one point per line. This matches CreateLASData, which
         ' appends the porosity and then the grain size column under the same condition.
         If PointsPerLine = 1 Then
-            If Not LASPercentPorosity Is Nothing Then
-                sbHeader.AppendLine("PPOR.%" & vbTab & vbTab & vbTab & vbTab & ": " & N.ToString & " PERCENT POROSITY")
-                sLine = sLine & FormatImperialData("POR%")
-                N += 1
-            End If
-            If Not LASGrainSizeData Is Nothing Then
-                sbHeader.AppendLine("GRSZ.#" & vbTab & vbTab & vbTab & vbTab & ": " & N.ToString & " GRAINSIZE")
-                sLine = sLine & FormatImperialData("GRSZ")
-                N += 1
-            End If
+            sbHeader.AppendLine("PPOR.%" & vbTab & vbTab & vbTab & vbTab & ": " & N.ToString & " PERCENT POROSITY")
+            sLine = sLine & FormatImperialData("POR%")
+            N += 1
+            sbHeader.AppendLine("GRSZ.#" & vbTab & vbTab & vbTab & vbTab & ": " & N.ToString & " GRAINSIZE")
+            sLine = sLine & FormatImperialData("GRSZ")
+            N += 1
         End If
 
         sbHeader.AppendLine("~A Depth  " & sLine)
