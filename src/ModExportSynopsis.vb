@@ -300,7 +300,9 @@ Module ModExportSynopsis
       LOG.SelectAll()
       ' The base font goes on the whole text before the bolding loop, so the bold selections below
       ' are not overwritten.
-      LOG.Font = New Font("Courier New", 12, FontStyle.Regular)
+      Dim BaseFont As New Font("Courier New", 12, FontStyle.Regular)
+      Dim BoldFont As New Font("Courier New", 12, FontStyle.Bold)
+      LOG.Font = BaseFont
       LOG.DeselectAll()
 
       ' Casing holds the heading labels to bold, not casing data. Unset slots (13, 15) stay
@@ -309,7 +311,7 @@ Module ModExportSynopsis
          If Casing(Hole) IsNot Nothing Then
             If Casing(Hole) <> "" Then
                LOG.Find(Casing(Hole))
-               LOG.SelectionFont = New Font("Courier New", 12, FontStyle.Bold)
+               LOG.SelectionFont = BoldFont
                LOG.DeselectAll()
             End If
          End If
@@ -317,6 +319,9 @@ Module ModExportSynopsis
       ' Extra is saved before File. When they are equal, the second save replaces the first.
       LOG.SaveFile(Extra, RichTextBoxStreamType.RichText)
       LOG.SaveFile(File, RichTextBoxStreamType.RichText)
+      LOG.Dispose()
+      BaseFont.Dispose()
+      BoldFont.Dispose()
 
    End Sub
 
