@@ -2,6 +2,7 @@ Option Strict Off
 Option Explicit On
 
 Imports System.IO
+Imports System.Globalization
 Imports WeltaLia.clsDataCurve
 Imports WeltaLia.clsExportWITSMLCurveInfo
 
@@ -118,10 +119,11 @@ Module ModExportWITSML131
 
         ' Append is False at every call, so each write replaces an existing file. The buffer holds
         ' 1,000,000 characters.
-        Dim outfile As New StreamWriter(FileName, Append, System.Text.Encoding.Default, 1000000)
-        outfile.Write(Data)
-        outfile.Flush()
-        outfile.Close()
+        Using outfile As New StreamWriter(FileName, Append, New System.Text.UTF8Encoding(False), 1000000)
+            outfile.Write(Data)
+            outfile.Flush()
+            outfile.Close()
+        End Using
         System.Windows.Forms.Application.DoEvents()
 
     End Sub
@@ -264,6 +266,7 @@ Module ModExportWITSML131
         ' in case  when they are "empty" 
 
         I1 = Indent + "  "
+        If WellUnit = "meter" Then WellUnit = "m"
         m_WITSML131Description = "Description of well"
         ' The Increment argument is replaced by the same step / PointsPerLine value read again
         ' from the header.
@@ -273,12 +276,12 @@ Module ModExportWITSML131
 
         With m_WITSML131File
             .AppendLine(Indent & "<log uidWell=" & quote & WellUWI & quote & " uidWellbore=" & quote & uidWB & quote & ">")
-            .AppendLine(I1 & "<nameWell>" & WellName & "</nameWell>")       ' parameter asked
+            .AppendLine(I1 & "<nameWell>" & System.Security.SecurityElement.Escape(WellName) & "</nameWell>")       ' parameter asked
             .AppendLine(I1 & "<nameWellbore>bore1</nameWellbore>")          ' parameter
             .AppendLine(I1 & "<name>L001</name>")                           ' parameter
-            .AppendLine(I1 & "<serviceCompany>" & Company & "</serviceCompany>")               ' parameter
+            .AppendLine(I1 & "<serviceCompany>" & System.Security.SecurityElement.Escape(Company) & "</serviceCompany>")               ' parameter
             .AppendLine(I1 & "<creationDate>" & Format(Now(), "yyyy-MM-ddTHH:mm:ss") & "</creationDate>")    ' parameter
-            .AppendLine(I1 & "<description>" & m_WITSML131Description & "</description>")   ' parameter asked
+            .AppendLine(I1 & "<description>" & System.Security.SecurityElement.Escape(m_WITSML131Description) & "</description>")   ' parameter asked
             .AppendLine(I1 & "<indexType>measured depth</indexType>")       ' parameter
             .AppendLine(I1 & "<startIndex uom=" & quote & WellUnit & quote & ">" & Format(StartIndex, "####0.00") & "</startIndex>")
             .AppendLine(I1 & "<endIndex uom=" & quote & WellUnit & quote & ">" & Format(EndIndex, "####0.00") & "</endIndex>")
@@ -339,7 +342,7 @@ Module ModExportWITSML131
         If Curves Is Nothing Then Exit Sub
 
         m_WITSML131File.AppendLine("      <logData>")
-        For depth = StartDepth To EndDepth Step FIncrement
+        For depth = StartDepth To EndDepth + FIncrement / 1000 Step FIncrement
             n = 0
             Count += 1
             Dim low, high As Double
@@ -348,14 +351,14 @@ Module ModExportWITSML131
             ' The small margin above the row depth keeps a sample at exactly this depth inside the
             ' window even after the Double loop variable has picked up rounding drift.
             high = depth + 0.0005
-            m_WITSML131File.Append("       <" & DataTagBegin & ">" & Format(depth, "####0.00"))
+            m_WITSML131File.Append("       <" & DataTagBegin & ">" & depth.ToString("####0.00", CultureInfo.InvariantCulture))
 
             ' Values follow the order of Curves, which must match the logCurveInfo order from
             ' InitNumericsHeader, with Depth as column 1.
             For Each CurrentCurve In Curves
                 Dim value As Double
                 value = CurrentCurve.ExportNumber(low, high)
-                m_WITSML131File.Append(Delimiter & Format(value, "#####0.00"))
+                m_WITSML131File.Append(Delimiter & value.ToString("#####0.00", CultureInfo.InvariantCulture))
             Next
 
             m_WITSML131File.AppendLine("</" & DataTagBegin & ">")
@@ -655,7 +658,7 @@ Module ModExportWITSML131
             .AppendLine("-->")
             .AppendLine("<mudLogs xmlns=" & quote & "http://www.witsml.org/schemas/131" & quote &
                         " xmlns:xsi=" & quote & "http://www.w3.org/2001/XMLSchema-instance" & quote &
-                        " xsi:schemaLocation=" & quote & "http://www.witsml.org/schemas/131 WITSML/obj_mudLog.xsd" & quote & " version=" & quote & "1.2.0" & quote & ">")
+                        " xsi:schemaLocation=" & quote & "http://www.witsml.org/schemas/131 WITSML/obj_mudLog.xsd" & quote & " version=" & quote & "1.3.1.1" & quote & ">")
 
             .AppendLine("<documentInfo>")
             .AppendLine("  <DocumentName>MudLog</DocumentName>")

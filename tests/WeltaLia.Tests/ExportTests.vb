@@ -110,7 +110,7 @@ Public Class ExportTests
         ' WITSML 1.3: numbers with two decimals, the lithology as its code.
         Dim Witsml As String = IO.File.ReadAllText(IO.Path.Combine(Target, "out_log131.xml"))
         Assert.Contains("<nameWell>Test 1</nameWell>", Witsml)
-        Assert.Contains("<stepIncrement uom=""meter"">1.00</stepIncrement>", Witsml)
+        Assert.Contains("<stepIncrement uom=""m"">1.00</stepIncrement>", Witsml)
         Assert.Contains("<data>2005.00,50.00</data>", Witsml)
         Assert.Contains("<codeLith>sandstone</codeLith>", IO.File.ReadAllText(IO.Path.Combine(Target, "out_MudLog131.xml")))
         Assert.Contains("<LITHO_ID>SANDSTONE</LITHO_ID>", IO.File.ReadAllText(IO.Path.Combine(Target, "out.XML")))
