@@ -615,6 +615,9 @@ Module ModExportXML
         Arg1 = arg.Replace(ControlChars.CrLf, "\r")
         Arg1 = Arg1.Replace(ControlChars.Tab, "\t")
         Arg1 = Arg1.Replace(ControlChars.Quote, "'")
+        Arg1 = Arg1.Replace("&", "&amp;")
+        Arg1 = Arg1.Replace("<", "&lt;")
+        Arg1 = Arg1.Replace(">", "&gt;")
         Return Arg1
     End Function
     Private Sub OutputAllText(ByVal Indent As String, ByVal txtdata As Text.StringBuilder)
@@ -775,21 +778,31 @@ Module ModExportXML
 
 
         ' Item values are late-bound, so the byte fields must hold values that convert to Byte.
-        UOil = Litho.Item("ULitho" & Suffix)
-        LOil = Litho.Item("LLitho" & Suffix)
-        UPerPor = PercentPor.Item("UPerPor" & Suffix)
-        UGrnsz = GrainSize.Item("Ugrnsz" & Suffix)
-        OS = Litho.Item("OS" & Suffix)
-        POR = Litho.Item("POR" & Suffix)
-        RND = SNDR.Item("Round" & Suffix)
-        SRT = SNDR.Item("Sort" & Suffix)
-        SNDR1 = SNDR.Item("Sneider" & Suffix)
-        uac1 = Litho.Item("Uac1" & Suffix)
-        uac2 = Litho.Item("Uac2" & Suffix)
-        uac3 = Litho.Item("Uac3" & Suffix)
-        lac1 = Litho.Item("Lac1" & Suffix)
-        lac2 = Litho.Item("Lac2" & Suffix)
-        lac3 = Litho.Item("Lac3" & Suffix)
+        If Not Litho Is Nothing Then
+            UOil = Litho.Item("ULitho" & Suffix)
+            LOil = Litho.Item("LLitho" & Suffix)
+            OS = Litho.Item("OS" & Suffix)
+            POR = Litho.Item("POR" & Suffix)
+            uac1 = Litho.Item("Uac1" & Suffix)
+            uac2 = Litho.Item("Uac2" & Suffix)
+            uac3 = Litho.Item("Uac3" & Suffix)
+            lac1 = Litho.Item("Lac1" & Suffix)
+            lac2 = Litho.Item("Lac2" & Suffix)
+            lac3 = Litho.Item("Lac3" & Suffix)
+        End If
+        If Not PercentPor Is Nothing Then
+            UPerPor = PercentPor.Item("UPerPor" & Suffix)
+            LPerPor = PercentPor.Item("LPerPor" & Suffix)
+        End If
+        If Not GrainSize Is Nothing Then
+            UGrnsz = GrainSize.Item("Ugrnsz" & Suffix)
+            LGrnsz = GrainSize.Item("Lgrnsz" & Suffix)
+        End If
+        If Not SNDR Is Nothing Then
+            RND = SNDR.Item("Round" & Suffix)
+            SRT = SNDR.Item("Sort" & Suffix)
+            SNDR1 = SNDR.Item("Sneider" & Suffix)
+        End If
 
         ' Child elements are indented twice the record's own indent.
         nIndent = Indent & Indent
