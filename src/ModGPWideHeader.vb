@@ -768,8 +768,8 @@ Module ModGPWideHeader
         y = y + HEADER_BOXSPACING + HEADER_BOXSPACING ' Give a space between the box and the beginning of the text
 
         ' Two-column layout. Odd-numbered tests go at the left edge and even-numbered ones 5 in to
-        ' the right. Every test starts from ystoreDST, which only moves after an even test, so an
-        ' odd test and the following even test share a row.
+        ' the right. Every test starts from ystoreDST, which moves after an even test or below an
+        ' unpaired odd test, so an odd test and the following even test share a row.
         Dim ystoreDST As Double = y
         'Write the DST Information
         For count = 1 To 10
@@ -781,6 +781,7 @@ Module ModGPWideHeader
             flow = HeaderData.item("txtDSTFlow" & count.ToString.Trim())
             Recovery = HeaderData.item("txtDSTRecovery" & count.ToString.Trim())
             If IsNumeric(DSTFrom.Trim()) Then
+                If count Mod 2 = 1 Then ystoreDST = Math.Max(ystoreDST, y)
                 y = ystoreDST ' get back to original starting line
                 If count Mod 2 = 0 Then
                     ' Test 1 drew the title and moved down one dy before its rows. Test 2 restarts
@@ -881,6 +882,7 @@ Module ModGPWideHeader
             L12LogSuite = HeaderData.item("txtRunLogSuite" & count.ToString.Trim()) 'log suite
             L12comments = HeaderData.item("txtRunComment" & count.ToString.Trim()) 'comments
             If L12LogSuite.Trim() <> "" Then
+                If count Mod 2 = 1 Then ystoreWL = Math.Max(ystoreWL, y)
                 y = ystoreWL
                 If count Mod 2 = 0 Then
                     ' Run 2 moves down one dy to line up with run 1, which sat below the title run
@@ -1358,7 +1360,7 @@ Module ModGPWideHeader
                 newline = True
             End If
         End If
-        If newline Then y = y + dy
+        If newline Or addleft > 0.1 Then y = y + dy
         ' End printing items
         '=============================
 
@@ -1428,6 +1430,7 @@ Module ModGPWideHeader
                 End If
                 ' The client logo is right-aligned 0.1 in inside the box.
                 objgraphics.DrawImage(bmp, BoxRight - LogoWidth - 0.1, 0.1, LogoWidth, GraphicsScaleFactor)
+                bmp.Dispose()
             End If
 
         Catch ex As Exception
@@ -1445,6 +1448,7 @@ Module ModGPWideHeader
                     GraphicsScaleFactor = LogoWidth * (bmp.Height / bmp.Width)
                 End If
                 objgraphics.DrawImage(bmp, 0.1, 0.1, LogoWidth, GraphicsScaleFactor)
+                bmp.Dispose()
             Else
                 ' SAMPLE LOG in 36 point takes the place of the contractor logo only when that
                 ' file is missing.
