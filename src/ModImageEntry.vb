@@ -50,8 +50,8 @@ Module ModImageEntry
         ' Pixels per depth step. DPIx 96 at zoom 100 gives 24.
         Dim PixelsPerMeter As Double = (0.25 * Canvas.DPIx) * Zoom / 100
 
-        ' Steps visible across the box plus one. Width 960 at DPIx 96 gives 41.
-        Dim Top As Double = pict.Width / Canvas.DPIx / 0.25 + 1
+        ' Steps visible across the box plus one. Width 960 at DPIx 96 and zoom 100 gives 41.
+        Dim Top As Double = pict.Width / PixelsPerMeter + 1
         Dim Images() As clsBitmapItem
         Dim objImage As clsBitmapObject
         Dim objItem As clsBitmapItem
@@ -84,12 +84,12 @@ Module ModImageEntry
             pbox.Left = ((objItem.Depth - HscrollValue * StepSize) * PixelsPerMeter) / StepSize
             pbox.Top = (Left - VscrollValue * 0.1) * Canvas.DPIy * Zoom / 100
             pbox.Height = (TrackWidth * Canvas.DPIy) * Zoom / 100
-            ' Item width counts 96-DPI pixels, rescaled to the canvas DPI.
-            pbox.Width = (objItem.Width * Canvas.DPIx / 96) * Zoom / 100
-            ' The cap changes the stored item. The width of this box was already taken above.
+            ' The cap changes the stored item before the width of this box is taken below.
             If objItem.Width > 240 Then
                 objItem.Width = 240
             End If
+            ' Item width counts 96-DPI pixels, rescaled to the canvas DPI.
+            pbox.Width = (objItem.Width * Canvas.DPIx / 96) * Zoom / 100
             pbox.Parent = pict
             pbox.ContextMenuStrip = Menu
 
@@ -224,8 +224,8 @@ Module ModImageEntry
             'Display the delta depth from db loading point and actual depth
             ImageTop = (objItem.Depth - FirstDepth) * inc / StepSize + StartY + 0.002
             ' With FirstDepth 100, StepSize 1 and inc 0.25, an image at depth 104 starts at StartY
-            ' + 1.002. Height 48 spans 2*inc.
-            objgraphics.DrawImage(objItem.Image, ImageTop, Left, objItem.Height / 24 * inc, Width)
+            ' + 1.002. Width 48 spans 2*inc.
+            objgraphics.DrawImage(objItem.Image, ImageTop, Left, objItem.Width / 24 * inc, Width)
         Next
 
     End Sub
