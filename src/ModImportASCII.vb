@@ -71,7 +71,7 @@ Module ModImportASCII
                 FieldCount = UBound(IntArray)
 
                 ' DepthIndex is a 1-based column number.
-                If IsNumeric(IntArray(DepthIndex - 1)) Then
+                If DepthIndex - 1 <= FieldCount AndAlso IsNumeric(IntArray(DepthIndex - 1)) Then
                     FieldValue = CDbl(IntArray(DepthIndex - 1))
 
                     ' Rounds the depth to one decimal before it is used as the key passed to Item.
@@ -295,6 +295,8 @@ Module ModImportASCII
             WellFile = ""
         End Try
 
+        Try
+
 
         If WordConverted = True Then
 
@@ -389,7 +391,7 @@ Module ModImportASCII
                 IntArray = ValuesArray(CurrentSurveyCount).Split(LineDelim, StringSplitOptions.RemoveEmptyEntries)
 
                 FieldLast = UBound(IntArray)
-                If IsNumeric(IntArray(Fields(0) - 1)) Then
+                If Fields(0) - 1 <= FieldLast AndAlso IsNumeric(IntArray(Fields(0) - 1)) Then
                     'this is where we stop.
                     AttributeStr = ""
                     'MD value is being parsed into the intarray's .(Option1-1)
@@ -492,14 +494,25 @@ Module ModImportASCII
                     FileName = FileBox.FileName
                     Try
                         ' An existing file at the chosen path is deleted before saving, and save
-                        ' errors are ignored.
+                        ' errors are reported.
                         If My.Computer.FileSystem.FileExists(FileName) Then My.Computer.FileSystem.DeleteFile(FileName)
                         If WordConverted = True Then MyDoc.SaveAs(FileName)
                     Catch Exepp As Exception
+                        ErrorEvent(Exepp)
                     End Try
                 End If
             End If
         End If
+        Catch
+            If WordConverted = True Then
+                Try
+                    If MyDoc IsNot Nothing Then MyDoc.Close(False)
+                    MyWord.Quit()
+                Catch
+                End Try
+            End If
+            Throw
+        End Try
         If WordConverted = True Then
             Try
                 ' Close(False) discards unsaved changes, so nothing is kept unless it was saved
