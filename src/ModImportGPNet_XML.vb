@@ -260,6 +260,8 @@ Module ModImportGPNet_XML
         ' This label is never shown. Its AutoSize, MinimumSize and MaximumSize only work out a
         ' wrapped size for each text item.
         Dim objLabelSizeTester As New Label
+        Dim MeasureFont As Drawing.Font = Nothing
+        Dim OldMeasureFont As Drawing.Font
         FontStyle = 0
 
         '// - Get Relevant Text Array
@@ -304,9 +306,10 @@ Module ModImportGPNet_XML
         objLabelSizeTester.MinimumSize = New System.Drawing.Size(MinSizeCalc, MinSizeLimit)
 
         '- Retrieve Text Data
-        Result = GetTableDepthRange(LithoTextData, "Depth", False)
+        If LithoTextData.Columns.Contains("Depth") Then Result = GetTableDepthRange(LithoTextData, "Depth", False)
 
         If Result Is Nothing Then
+            objLabelSizeTester.Dispose()
             Exit Sub
         End If '//- If Nothing, Abort
 
@@ -335,7 +338,7 @@ Module ModImportGPNet_XML
             ' every row of the table is skipped.
             If BoolDepth Then DataIndex = ParseDepth(TextRecord("Depth").ToString()) Else DataIndex = -9999
             '//- Continue if this there is a depth and also there is text to put in..
-            If DataIndex > 0 And DataIndex < 9999 And BoolText Then
+            If DataIndex > 0 And BoolText Then
 
                 'Continue if We have FONTSIZE and ScaleY function is OK
                 'and Text is not all "spaces"
@@ -383,11 +386,14 @@ Module ModImportGPNet_XML
                     Text = ""
                 End If
 
+                OldMeasureFont = MeasureFont
                 If (FontStyle = Drawing.FontStyle.Regular) Then
-                    objLabelSizeTester.Font = New Drawing.Font("Arial", CSng(dFontSize), System.Drawing.FontStyle.Regular)
+                    MeasureFont = New Drawing.Font("Arial", CSng(dFontSize), System.Drawing.FontStyle.Regular)
                 Else
-                    objLabelSizeTester.Font = New Drawing.Font("Arial", CSng(dFontSize), FontStyle)
+                    MeasureFont = New Drawing.Font("Arial", CSng(dFontSize), FontStyle)
                 End If
+                objLabelSizeTester.Font = MeasureFont
+                If OldMeasureFont IsNot Nothing Then OldMeasureFont.Dispose()
 
                 ' The measured string carries the interval and a leading space, while the stored
                 ' Text does not. The box is therefore sized to hold the interval prefix as well.
@@ -448,6 +454,9 @@ Module ModImportGPNet_XML
                 If Not Text.Trim = "" Then objText.Add(TextItem)
             End If 'If DataIndex > 0 Then
         End While 'While i <= iUboundRec
+
+        objLabelSizeTester.Dispose()
+        If MeasureFont IsNot Nothing Then MeasureFont.Dispose()
 
     End Sub
 
@@ -877,7 +886,7 @@ Module ModImportGPNet_XML
         ' In VB, a string compared with Nothing is also equal when it is "", so blank text returns
         ' 0 here.
         If arg = Nothing Then Return 0
-        If IsNumeric(arg) Then Return Integer.Parse(arg) _
+        If IsNumeric(arg) Then Return CInt(Double.Parse(arg)) _
         Else Return 0
     End Function
 
