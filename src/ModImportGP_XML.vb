@@ -419,8 +419,9 @@ Module ModImportGP_XML
         If arg = Nothing Then
             Return 0
         End If
-        If IsNumeric(arg) Then
-            Return Integer.Parse(arg)
+        Dim Code As Integer
+        If Integer.TryParse(arg, Code) Then
+            Return Code
         End If
         Return 0
     End Function
@@ -892,6 +893,7 @@ Module ModImportGP_XML
         ' The label is never placed on a form here; it only measures the preferred size of each
         ' text.
         Dim LabelSize As New Label
+        Dim LabelFont As Font = Nothing
         Dim TextRow As DataRow
         Dim ContainsUnderline As Boolean
         Dim MaxLabelX As Integer
@@ -1045,6 +1047,10 @@ Module ModImportGP_XML
                 Else
                     LabelSize.Font = New Font("Arial", CSng(FontSize), TextStyle)
                 End If
+                If LabelFont Is Nothing = False Then
+                    LabelFont.Dispose()
+                End If
+                LabelFont = LabelSize.Font
                 LabelSize.Text = IntervalText & " " & TextToDisplay
                 LabelSize.Update()
                 LabelSize.Refresh()
@@ -1102,6 +1108,10 @@ Module ModImportGP_XML
                 End If
             End If
         End While
+        LabelSize.Dispose()
+        If LabelFont Is Nothing = False Then
+            LabelFont.Dispose()
+        End If
     End Sub
 
 
