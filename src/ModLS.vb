@@ -120,8 +120,8 @@ Module ModLS
 
         Prevoptchar = LSTAT
         ' Padding turns one-character numeric codes such as "1" into "1 " so they match the Case
-        ' aliases. LSTAT must still hold at least one character, or Substring fails.
-        Prevoptchar = (Prevoptchar + " ").Substring(0, 2)
+        ' aliases. An empty LSTAT pads to two blanks and matches no Case.
+        Prevoptchar = (Prevoptchar + "  ").Substring(0, 2)
 
         Select Case Prevoptchar
             Case "NF", "1 "
