@@ -66,7 +66,7 @@ Module ModLithologies
                 ' GridColumn(5) = 200 and GridColumn(6) = 260 each step is 10. A click at x = 235
                 ' gives imod = 3.5, which truncates to 3, so the label is "Medium".
                 imod = (x - TrackToMonitor.GridColumn(5)) / StepPorLimit
-                Return LithologyTextImage(Fix(imod))
+                Return LithologyTextImage(Math.Min(Fix(imod), 5))
 
             Case TrackToMonitor.GridColumn(6) To TrackToMonitor.GridColumn(7)
                 Return SelectedItems.Item("Round")
