@@ -49,13 +49,22 @@ Module ModMakeCustomCursor
         ' The arrow sits at pixel 63,50 of the thumbnail. It is clipped when the thumbnail is
         ' smaller than that.
         DrawCursorImage(bmpCursorImage, 63, 50, Cursors.Arrow)
+        ReleaseCursor(m_ValidCursor)
         m_ValidCursor = New Cursor(bmpCursorImage.GetHicon)
+        bmpCursorImage.Dispose()
 
         'Make the second cursor an ARROW and a NO sign.
         bmpCursorImage = CType(i.Clone, Bitmap)
         DrawCursorImage(bmpCursorImage, 63, 50, Cursors.No)
+        ReleaseCursor(m_InvalidCursor)
         m_InvalidCursor = New Cursor(bmpCursorImage.GetHicon)
+        bmpCursorImage.Dispose()
+        i.Dispose()
 
+    End Sub
+
+    Private Sub ReleaseCursor(ByVal c As Cursor)
+        If c IsNot Nothing Then c.Dispose()
     End Sub
 
     Private Sub DrawCursorImage(ByVal DestBitmap As Bitmap, ByVal x As Integer, _
@@ -70,5 +79,6 @@ Module ModMakeCustomCursor
         rect.Location = ptOffset
         rect.Size = BaseCursor.Size
         BaseCursor.Draw(gCursor, rect)
+        gCursor.Dispose()
     End Sub
 End Module
