@@ -54,7 +54,7 @@ Module ModMultiSelectMenuFunctions
         Next
 
         'Check the item that was clicked to open the menu if it is visible
-        If NumberItemsVisible > 0 And NumberItemsVisible < Menu.Items.Count - 6 Then
+        If NumberItemsVisible > 0 And NumberItemsVisible < Menu.Items.Count Then
             'Only check items that are visible
             For i = 0 To (Menu.Items.Count - 1)
                 If (CType(Menu.Items(i), ToolStripMenuItem).Visible) Then
