@@ -17,7 +17,7 @@ Module ModRS
         Dim P As Double
 
         ' RSTAT must hold at least one character for Substring(0, 1).
-        If RSTAT Is Nothing Then Return ""
+        If String.IsNullOrEmpty(RSTAT) Then Return ""
 
         objgraphics.DrawingUnits = GraphicsUnit.Inch
         objgraphics.LineStyle = DashStyle.Solid
