@@ -81,14 +81,18 @@ Module ModRenderLegends
             .LineWidth = 1
         End With
         objgraphics.Rectangle(StartY, Left, StartY + LEGEND_HEIGHT, Left + AutoWidth, False)
-        objgraphics.DrawString(New Font("Arial", 12, FontStyle.Regular), TrackName, StartY, Left, 144, 48, HorizontalAlignment.Center)
+        Using TitleFont As New Font("Arial", 12, FontStyle.Regular)
+            objgraphics.DrawString(TitleFont, TrackName, StartY, Left, 144, 48, HorizontalAlignment.Center)
+        End Using
 
-        objgraphics.DrawString(New Font("Arial", CSng(FontSize), FontStyle.Regular), "VC", StartY, Left, 144, 48, HorizontalAlignment.Right)
-        objgraphics.DrawString(New Font("Arial", CSng(FontSize), FontStyle.Regular), "C", StartY, Left + ColWidth, 144, 48, HorizontalAlignment.Right)
-        objgraphics.DrawString(New Font("Arial", CSng(FontSize), FontStyle.Regular), "M", StartY, Left + 2 * ColWidth, 144, 48, HorizontalAlignment.Right)
-        objgraphics.DrawString(New Font("Arial", CSng(FontSize), FontStyle.Regular), "F", StartY, Left + 3 * ColWidth, 144, 48, HorizontalAlignment.Right)
-        objgraphics.DrawString(New Font("Arial", CSng(FontSize), FontStyle.Regular), "VF", StartY, Left + 4 * ColWidth, 144, 48, HorizontalAlignment.Right)
-        objgraphics.DrawString(New Font("Arial", CSng(FontSize), FontStyle.Regular), "S", StartY, Left + 5 * ColWidth, 144, 48, HorizontalAlignment.Right)
+        Using LabelFont As New Font("Arial", CSng(FontSize), FontStyle.Regular)
+            objgraphics.DrawString(LabelFont, "VC", StartY, Left, 144, 48, HorizontalAlignment.Right)
+            objgraphics.DrawString(LabelFont, "C", StartY, Left + ColWidth, 144, 48, HorizontalAlignment.Right)
+            objgraphics.DrawString(LabelFont, "M", StartY, Left + 2 * ColWidth, 144, 48, HorizontalAlignment.Right)
+            objgraphics.DrawString(LabelFont, "F", StartY, Left + 3 * ColWidth, 144, 48, HorizontalAlignment.Right)
+            objgraphics.DrawString(LabelFont, "VF", StartY, Left + 4 * ColWidth, 144, 48, HorizontalAlignment.Right)
+            objgraphics.DrawString(LabelFont, "S", StartY, Left + 5 * ColWidth, 144, 48, HorizontalAlignment.Right)
+        End Using
 
     End Sub
     Private Sub RenderPercentPorosityLegend(ByVal objgraphics As IGraphicsObject, ByVal Track As clsTrackItem, ByRef StartY As Double)
@@ -132,7 +136,7 @@ Module ModRenderLegends
         dy = StartY
         Dim dEachCurve As Double = LEGEND_SPACING
         Dim dCurveWidth As Double = AutoWidth / 2
-        Dim dCurveLeft As Double = 0.1
+        Dim dCurveLeft As Double = StartY + 0.1
         Dim TopCurveLineStart As Double = 0.5
         Dim CurvePlotted As Boolean
         Dim aCurve As clsDataCurve
@@ -184,10 +188,10 @@ Module ModRenderLegends
                         TopCurveLineStart += dEachCurve
                         ' Wraps once the next entry would fall within 0.2 of AutoWidth. With
                         ' AutoWidth 2, entries start at 0.5, 0.667, and so on, so 8 fit before the
-                        ' wrap, which restarts at StartY + 0.5.
+                        ' wrap, which restarts at 0.5.
                         If TopCurveLineStart > AutoWidth - 0.2 Then
                             dCurveLeft += dCurveWidth
-                            TopCurveLineStart = StartY + 0.5
+                            TopCurveLineStart = 0.5
                         End If
                     End If
                 End If
