@@ -91,15 +91,19 @@ Module ModRenderLitho
         ' as on the target.
         bmpLitho.SetResolution(gr.DPIx, gr.DPIy)
 
-        objLithographicGraphicsObject = New clsGraphicOutput(System.Drawing.Graphics.FromImage(bmpLitho))
+        Dim objLithoGraphics As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(bmpLitho)
+        objLithographicGraphicsObject = New clsGraphicOutput(objLithoGraphics)
 
         ' The white background is part of the tile, so it is faded by the same alpha as the
         ' pattern.
         objLithographicGraphicsObject.Clear(System.Drawing.Color.White)
 
         DefLithoNET(objLithographicGraphicsObject, LithoItem, LithoItem, 0, 0.2, 0, True)
+        objLithoGraphics.Dispose()
 
         objTexturebrush = New System.Drawing.TextureBrush(bmpLitho, bmpLitho.GetBounds(System.Drawing.GraphicsUnit.Pixel), objItemAttributes)
+        bmpLitho.Dispose()
+        objItemAttributes.Dispose()
 
         ' Tiling repeats the 7/9 x 0.1 inch cell across the whole filled area.
         objTexturebrush.WrapMode = System.Drawing.Drawing2D.WrapMode.Tile
