@@ -115,10 +115,10 @@ Module ModTextEntry
                 TextToAdd.Width = CInt((AreaOfTextbox * Canvas.DPIx / 96) / TrackWidth * (Canvas.DPIx) / 96)
             Else
                 ' Box would run past the bottom of the track.
-                If TextToAdd.Top + (HightWorkValue * DpiYProportion) > (TrackLeft * Canvas.DPIy * Zoom) + TrackWidth Then
+                If TextToAdd.Top + (HightWorkValue * DpiYProportion) > ((TrackLeft - (VscrollValue * 0.1)) * Canvas.DPIy * Zoom) + TrackWidth Then
                     ' Clamped to end 10 px above the track's bottom edge, but never below half an
                     ' inch. The width grows to keep the area.
-                    TextToAdd.Height = CInt(((TrackLeft * Canvas.DPIy * Zoom) + TrackWidth) - TextToAdd.Top - 10)
+                    TextToAdd.Height = CInt((((TrackLeft - (VscrollValue * 0.1)) * Canvas.DPIy * Zoom) + TrackWidth) - TextToAdd.Top - 10)
                     If TextToAdd.Height <= 0.5 * Canvas.DPIy Then TextToAdd.Height = CInt(0.5 * Canvas.DPIy)
                     TextToAdd.Width = CInt(AreaOfTextbox * DpiYProportion * DpiYProportion / (TextToAdd.Height))
                 Else
@@ -201,7 +201,7 @@ Module ModTextEntry
         CurrentTextItem("Font") = txtFont
         CurrentTextItem("Left") = Editor.Left
         ' Stored in inches from the track's Left, with scroll and zoom taken out.
-        CurrentTextItem("Top") = (((Editor.Top + pict.Top) / (DPIy * Zoom)) + (VscrollValue * 0.1)) - WorkLeft
+        CurrentTextItem("Top") = (((Editor.Top - pict.Top) / (DPIy * Zoom)) + (VscrollValue * 0.1)) - WorkLeft
         ' Stored at 96 dpi with zoom removed. Example: 300 px at 144 dpi and zoom 1.5 gives 133.
         CurrentTextItem("Width") = CInt(Editor.Width * (96 / DPIx) / Zoom)
         CurrentTextItem("Height") = CInt(Editor.Height * (96 / DPIy) / Zoom)
@@ -281,16 +281,16 @@ Module ModTextEntry
         Editor.Text = CStr(CurrentTextItem("Text"))
         Editor.Font = WorkLabel.Font
         Editor.ForeColor = (CType(CurrentTextItem("Color"), Color))
-        ' Same vertical mapping as UpdateScreen.
-        Editor.Top = CInt(((((CDbl(CurrentTextItem("Top")) + CDbl(Track.Item("Left"))) - (VscrollValue * 0.1)) * LabelSubClass.DPIy * Zoom)))
+        ' Same vertical mapping as UpdateScreen, offset by the picture box top as in PositionEditor.
+        Editor.Top = CInt(((((CDbl(CurrentTextItem("Top")) + CDbl(Track.Item("Left"))) - (VscrollValue * 0.1)) * LabelSubClass.DPIy * Zoom))) + pict.Top
         If CBool(Track.FixedTextBoxWidth) Then
             Editor.Left = CInt(((CDbl(CurrentTextItem("Depth")) - (HscrollValue * TrackStep)) * LabelSubClass.DPIx * 0.25) / TrackStep * Zoom)
             Editor.Height = CInt((CDbl(Track.Item("Width")) * LabelSubClass.DPIy * Zoom))
-            Editor.Width = CInt(CDbl(CurrentTextItem("Width")))
+            Editor.Width = CInt(CDbl(CurrentTextItem("Width")) * Zoom * LabelSubClass.DPIx / 96)
         Else
             Editor.Left = CInt(((CDbl(CurrentTextItem("Depth")) - (HscrollValue * TrackStep)) * LabelSubClass.DPIx * 0.25) / TrackStep * Zoom)
-            Editor.Width = CInt(CDbl(CurrentTextItem("Width")))
-            Editor.Height = CInt(CDbl(CurrentTextItem("Height")))
+            Editor.Width = CInt(CDbl(CurrentTextItem("Width")) * Zoom * LabelSubClass.DPIx / 96)
+            Editor.Height = CInt(CDbl(CurrentTextItem("Height")) * Zoom * LabelSubClass.DPIy / 96)
         End If
         Editor.TextAlign = CType(CurrentTextItem("Justify"), HorizontalAlignment)
         Editor.Visible = True
@@ -399,10 +399,12 @@ Module ModTextEntry
 
     End Sub
     Private Function cnvTextAlign(ByVal arg As HorizontalAlignment) As System.Drawing.ContentAlignment
-        ' Only Left and Right are mapped; Center and any other value fall to TopLeft.
+        ' Left, Center and Right are mapped; any other value falls to TopLeft.
         Select Case arg
             Case HorizontalAlignment.Left
                 Return ContentAlignment.TopLeft
+            Case HorizontalAlignment.Center
+                Return ContentAlignment.TopCenter
             Case HorizontalAlignment.Right
                 Return ContentAlignment.TopRight
             Case Else
