@@ -186,7 +186,7 @@ Module ModTiffData
         ' * Shows how to recognize files that are not legal image files.
         ' * Takes as parameters (1) a filename.
         ' * Returns true/false, indicating whether the file is (or is NOT) an image file.
-        Dim Img As Image
+        Dim Img As Image = Nothing
         Dim MemStr As New MemoryStream
         Try
             ' Instantiate the image
@@ -197,6 +197,8 @@ Module ModTiffData
         Catch ex As Exception
             MemStr.Close()
             Return False
+        Finally
+            If Img IsNot Nothing Then Img.Dispose()
         End Try
         Return True
     End Function
