@@ -62,6 +62,7 @@ Friend Module ModWitsInterface
     ' Reads 40 to 80 characters per call.
     r = 40 * Rnd(1)
     NumberOfCharacters = CInt(40 + r)
+    If NumberOfCharacters > WitsFile.Length Then NumberOfCharacters = WitsFile.Length
     'Get some data from already collected .txt file
     WitsSegment = WitsFile.Substring(0, NumberOfCharacters)
     WitsFile = WitsFile.Substring(NumberOfCharacters)
@@ -185,9 +186,9 @@ Friend Module ModWitsInterface
       Dim NewDataEventOccurred As Boolean = False
 
       For Each Match In MC
-        'If Match index is > previous most farthest advanced match index
-        If Match.Index > MatchIndex Then
-          MatchIndex = Match.Index
+        'If Match end is > previous most farthest advanced match end
+        If Match.Index + Match.Length > MatchIndex Then
+          MatchIndex = Match.Index + Match.Length
         End If
         If Match.Groups.Item("BitDepth").Success Then
           DepthAsString = Match.Result("${BitDepth}")
@@ -216,8 +217,7 @@ Friend Module ModWitsInterface
           ROP = CDbl(DepthAsString)
         End If
         WitsInfo = New ClsWitsData
-        ' The last match is parsed again on the next call, and this check stops a repeated depth
-        ' from adding a second record.
+        ' This check stops a repeated depth from adding a second record.
         If LagDepth <> LastLagDepth Then
           If TotalGas >= 0 And LagDepth > 0 Then
             WitsInfo.LagDepth = LagDepth
