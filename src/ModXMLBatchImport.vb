@@ -929,6 +929,8 @@ Module ModXMLBatchImport
         Dim dDepth As Double
         ' The label is never shown; it only measures the preferred size of each text.
         Dim TextBox As New Windows.Forms.Label
+        Dim fntMeasure As Font = Nothing
+        Dim fntOld As Font
         Dim StrText As String
         Dim blnDepth As Boolean
         Dim blnSTARTINTERVAL As Boolean
@@ -1072,11 +1074,14 @@ Module ModXMLBatchImport
                     StrText = ""
                 End If
 
+                fntOld = fntMeasure
                 If fntStyle = FontStyle.Regular Then
-                    TextBox.Font = New System.Drawing.Font("Arial", CType(dFontSize, Single), FontStyle.Regular)
+                    fntMeasure = New System.Drawing.Font("Arial", CType(dFontSize, Single), FontStyle.Regular)
                 Else
-                    TextBox.Font = New Font("Arial", CType(dFontSize, Single), fntStyle)
+                    fntMeasure = New Font("Arial", CType(dFontSize, Single), fntStyle)
                 End If
+                TextBox.Font = fntMeasure
+                If fntOld IsNot Nothing Then fntOld.Dispose()
                 TextBox.Text = strInterval & " " & StrText
                 TextBox.Update()
                 TextBox.Refresh()
@@ -1136,6 +1141,9 @@ Module ModXMLBatchImport
             End If
 
         Loop
+
+        TextBox.Dispose()
+        If fntMeasure IsNot Nothing Then fntMeasure.Dispose()
 
     End Sub
     Private Sub ImportText(ByRef LithoTrack As clsTrackItem, ByRef LithoTextData As DataTable)
@@ -1506,6 +1514,9 @@ Module ModXMLBatchImport
 			hfile.Close()
 		Catch ex As Exception
 			ErrorReporting(ex.StackTrace)
+			hfile.Close()
+			My.Computer.FileSystem.DeleteFile(DestinationFile)
+			Throw
 		End Try
 
 	End Sub
