@@ -73,10 +73,15 @@ Module ModZonePainting
         If ZoneObject.FillSolid Then
             objgraphics.FillRegion(m_Region, Color.FromArgb(rgb.R, rgb.G, rgb.B), 10)
         ElseIf ZoneObject.FillLitho Then
-            objgraphics.FillRegion(m_Region, MakeLithoBrush(objgraphics, ZoneObject.FillLithology))
+            Using LithoBrush As System.Drawing.TextureBrush = MakeLithoBrush(objgraphics, ZoneObject.FillLithology)
+                objgraphics.FillRegion(m_Region, LithoBrush)
+            End Using
         Else
             objgraphics.FillRegion(m_Region, Color.FromArgb(180, 180, 180), 10)
         End If
+
+        m_Region.Dispose()
+        z.Dispose()
 
     End Sub
 
@@ -104,12 +109,14 @@ Module ModZonePainting
         ia.SetColorMatrix(cm, System.Drawing.Imaging.ColorMatrixFlag.Default, System.Drawing.Imaging.ColorAdjustType.Bitmap)
 
         MyLithoBitmap.SetResolution(CSng(gr.DPIx), CSng(gr.DPIy))
-        g2 = New clsGraphicOutput(System.Drawing.Graphics.FromImage(MyLithoBitmap))
+        Dim g2Graphics As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(MyLithoBitmap)
+        g2 = New clsGraphicOutput(g2Graphics)
 
         '   New code, need to fill canvas with white
         g2.Clear(Color.White)
 
         ModLithologies.DefLithoNET(g2, LithoItem, LithoItem, 0, 0.2, 0, True)
+        g2Graphics.Dispose()
 
         result = New System.Drawing.TextureBrush(MyLithoBitmap, MyLithoBitmap.GetBounds(Drawing.GraphicsUnit.Pixel), ia)
 
