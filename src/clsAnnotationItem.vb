@@ -191,7 +191,8 @@
     End Property
 
     ''' <summary>
-    ''' Only arg's start and end are tested against this interval. The 0.01 margins let intervals
+    ''' Arg's start and end are tested against this interval, and an arg that encloses it also
+    ''' intersects. The 0.01 margins let intervals
     ''' touch: with this item at 100-150, an arg at 150-200 does not intersect.
     ''' </summary>
     Public Function Intersects(ByVal arg As clsAnnotationItem) As Boolean
@@ -201,6 +202,7 @@
         Dim [End] As Double
         [End] = arg.EndDepth
         If [End] >= m_StartDepth + 0.01 And [End] <= m_EndDepth Then Return True
+        If Start <= m_StartDepth And [End] >= m_EndDepth Then Return True
         Return False
     End Function
 End Class
