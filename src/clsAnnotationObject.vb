@@ -23,6 +23,7 @@
     Public Sub Remove(ByRef arg As clsAnnotationItem)
         If m_AnnotationItems.ContainsKey(arg.Key) Then
             m_AnnotationItems.Remove(arg.Key)
+            m_LastItem = Nothing
         End If
     End Sub
 
