@@ -26,10 +26,12 @@
             ' Clears the region of every arrow, including those outside the range. ArrowAtMouse
             ' then skips any arrow whose region was not set again.
             Item.Rgn = Nothing
-            ' An arrow matches when either end lies in the range, bounds inclusive.
+            ' An arrow matches when either end lies in the range, bounds inclusive, or when it spans the range.
             If Item.StartDepth >= StartDepth And Item.StartDepth <= EndDepth Then
                 cIdx += 1
             ElseIf Item.EndDepth >= StartDepth And Item.EndDepth <= EndDepth Then
+                cIdx += 1
+            ElseIf Math.Min(Item.StartDepth, Item.EndDepth) < StartDepth And Math.Max(Item.StartDepth, Item.EndDepth) > EndDepth Then
                 cIdx += 1
             End If
         Next
@@ -44,6 +46,9 @@
                 Arr(cIdx) = Item
                 cIdx += 1
             ElseIf Item.EndDepth >= StartDepth And Item.EndDepth <= EndDepth Then
+                Arr(cIdx) = Item
+                cIdx += 1
+            ElseIf Math.Min(Item.StartDepth, Item.EndDepth) < StartDepth And Math.Max(Item.StartDepth, Item.EndDepth) > EndDepth Then
                 Arr(cIdx) = Item
                 cIdx += 1
             End If
@@ -72,6 +77,7 @@
             End If
         Next
         gr.Clip = AreaClip
+        AreaClip.Dispose()
         If CurrFound Then Return cItem
         Return Nothing
     End Function
