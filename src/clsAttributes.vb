@@ -88,9 +88,9 @@
             retVal &= XMLFieldValue(NewIndent, Root, "Wrap", tmpBoolean.ToString)
 
             tmpString = CType(.Item("Label"), String)
-            retVal &= XMLFieldValue(NewIndent, Root, "Label", tmpString)
+            retVal &= XMLFieldValue(NewIndent, Root, "Label", System.Security.SecurityElement.Escape(tmpString))
             tmpString = CType(.Item("Unit"), String)
-            retVal &= XMLFieldValue(NewIndent, Root, "Unit", tmpString)
+            retVal &= XMLFieldValue(NewIndent, Root, "Unit", System.Security.SecurityElement.Escape(tmpString))
 
             tmpInteger = CType(.Item("PlotType"), Integer)
             retVal &= XMLFieldValue(NewIndent, Root, "PlotType", tmpInteger.ToString)
