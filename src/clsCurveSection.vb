@@ -197,14 +197,19 @@ Public Class clsCurveSection
 
                     Call objGrOut.Clear(Color.White)
                     Call DefLithoNET(objGrOut, Lithology, Lithology, 0, 0.2, 0, True)
+                    objGr.Dispose()
                     BitmapBrush = New TextureBrush(BitmapProcess)
                     BitmapBrush.WrapMode = Drawing2D.WrapMode.Tile
                     BitmapBrush.TranslateTransform(0, 0)
                     BitmapBrush.ScaleTransform(1 / gr.DPIx, 1 / gr.DPIy)
                     gr.FillRegion(TextureRegion, BitmapBrush)
+                    BitmapBrush.Dispose()
                 End If
             End If
+            TextureRegion.Dispose()
+            SectionPath.Dispose()
         Next
+        rpRedPen.Dispose()
     End Sub
 
     ''' <summary>
@@ -228,6 +233,7 @@ Public Class clsCurveSection
         Lithology = "S"
         X = 0
         BitmapProcess.SetResolution(gr.DPIx, gr.DPIy)
+        BitmapProcess.Dispose()
 
         Items = CollectItems()
 
