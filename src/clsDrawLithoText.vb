@@ -21,8 +21,8 @@ Imports System.Drawing.Drawing2D
         ' GridColumn returns this left edge whatever Column is asked for.
         m_Col = left
         ' Only the two borders are drawn; there is no interior grid.
-        objgraphics.Line(left, y, left, maxbottom)
-        objgraphics.Line(left + w, y, left + w, maxbottom)
+        objgraphics.Line(y, left, maxbottom, left)
+        objgraphics.Line(y, left + w, maxbottom, left + w)
     End Sub
 
     Public ReadOnly Property GridColumn(ByVal Column As Integer) As Double Implements IDraw.GridColumn
