@@ -75,8 +75,8 @@ Imports WeltaLia.clsOptions
             If Not HeaderItem.Value.ToString.Trim = "" Then
                 With strBldr
                     .Append(itemIndent & "<GPNET_Header_Data>" & vbCrLf)
-                    .Append(subIndent & "<GPNET_Header_Field>" & HeaderItem.Key.ToString & "</GPNET_Header_Field>" & vbCrLf)
-                    .Append(subIndent & "<GPNET_Header_Value>" & HeaderItem.Value.ToString & "</GPNET_Header_Value>" & vbCrLf)
+                    .Append(subIndent & "<GPNET_Header_Field>" & System.Security.SecurityElement.Escape(HeaderItem.Key.ToString) & "</GPNET_Header_Field>" & vbCrLf)
+                    .Append(subIndent & "<GPNET_Header_Value>" & System.Security.SecurityElement.Escape(HeaderItem.Value.ToString) & "</GPNET_Header_Value>" & vbCrLf)
                     .Append(itemIndent & "</GPNET_Header_Data>" & vbCrLf)
                 End With
             End If
