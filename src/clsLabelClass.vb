@@ -100,6 +100,10 @@ Public Class clsLabelClass
         End Get
         Set(ByVal value As Label)
             m_TextLabel = value
+            If m_Graphics IsNot Nothing Then
+                m_Graphics.Dispose()
+                m_Graphics = Nothing
+            End If
             If value Is Nothing Then
             Else
                 m_Graphics = m_TextLabel.CreateGraphics
@@ -166,7 +170,7 @@ Public Class clsLabelClass
                 curTop = objLabel.Top + VScrollValue + (e.Y - m_labelY)
                 ' Vertical moves are taken only while the whole label stays 3 pixels inside the
                 ' track's Left to Left+Width band. Horizontal moves are never limited.
-                If curTop > LabelDepth * m_DPIy + 3 And (curTop + objLabel.Height) < LabelEnd * m_DPIy - 3 Then
+                If curTop > LabelDepth * m_DPIy * m_Zoom + 3 And (curTop + objLabel.Height) < LabelEnd * m_DPIy * m_Zoom - 3 Then
                     objLabel.Top = objLabel.Top + (e.Y - m_labelY)
                 End If
             End If
