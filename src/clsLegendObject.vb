@@ -100,7 +100,7 @@ Public Class clsLegendObject
         objgraphics.LineStyle = Item.LineStyle
         objgraphics.LineWidth = 4
         'draw line that represnts the line
-        objgraphics.Line(LegendSpaceX + 0.4, StartY, LegendSpaceX + 0.8, StartY)
+        objgraphics.Line(LegendSpaceX + 0.4, LegendSpaceY, LegendSpaceX + 0.8, LegendSpaceY)
         'Text for Label
         sStr = Item.Item
         objgraphics.DrawString(LegendSpaceX, LegendSpaceY, LegendSpaceX + 0.5, LegendSpaceY + 0.1, sStr, 2)
