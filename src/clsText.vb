@@ -73,7 +73,7 @@ Public Class clsTextItem
         ' Justify is stored as an integer. Only Right is written as RIGHT; Center and any other
         ' value are written as LEFT.
         SB.AppendLine(Indent & vbTab & "<Justify>" & Me.ConvertAlignment(CType(CInt(Me.Item("Justify")), HorizontalAlignment)) & "</Justify>")
-        SB.AppendLine(Indent & vbTab & "<Left>" & CDbl(Me.Item("Top")).ToString & "</Left>")
+        SB.AppendLine(Indent & vbTab & "<Left>" & CDbl(Me.Item("Left")).ToString & "</Left>")
         SB.AppendLine(Indent & vbTab & "<Survey>" & CBool(Me.Item("Survey")).ToString & "</Survey>")
         SB.AppendLine(Indent & vbTab & "<Text>" & Me.ConvertItemText & "</Text>")
         SB.AppendLine(Indent & vbTab & "<Top>" & CDbl(Me.Item("Top")).ToString & "</Top>")
@@ -98,10 +98,13 @@ Public Class clsTextItem
     ''' </summary>
     Private Function ConvertItemText() As String
         Dim ReturnString As String = CStr(Me.Item("Text"))
+        If ReturnString Is Nothing Then ReturnString = ""
         ReturnString = ReturnString.Replace(vbTab, "\t")
         ReturnString = ReturnString.Replace(vbCrLf, "\n")
         ReturnString = ReturnString.Replace(ControlChars.Quote, "")
         ReturnString = ReturnString.Replace("&", "and")
+        ReturnString = ReturnString.Replace("<", "&lt;")
+        ReturnString = ReturnString.Replace(">", "&gt;")
         Return ReturnString
     End Function
 End Class
@@ -158,8 +161,10 @@ Public Class clsTextObject
         m_TextItems.Add(m_TextItemKey.ToString, Item)
     End Sub
     Public Function ItemByIndex(ByVal RecordIndx As Integer) As clsTextItem
-        If RecordIndx > 0 And RecordIndx <= m_TextItems.Count - 1 Then
-            Return CType(m_TextItems(RecordIndx), clsTextItem)
+        If RecordIndx >= 0 And RecordIndx <= m_TextItems.Count - 1 Then
+            Dim Values(m_TextItems.Count - 1) As Object
+            m_TextItems.Values.CopyTo(Values, 0)
+            Return CType(Values(RecordIndx), clsTextItem)
         Else
             Return Nothing
         End If
