@@ -239,8 +239,8 @@ Option Explicit On
         m_TextToPrinter = True
         pageOut.RenderInColor = True
 
-        If Count = 0 Then Exit Sub
-        If Scaling < 10 Then Exit Sub
+        If Count = 0 Then g.Dispose() : Exit Sub
+        If Scaling < 10 Then g.Dispose() : Exit Sub
 
         pageOut.Scale = Scaling 'pic size * scale = resultant resolution on bitmap
         pageOut.ClearRegion()
@@ -256,6 +256,7 @@ Option Explicit On
 
         FaxDepth = Me.LastDepthRendered
         FaxY = Me.LastYRendered
+        g.Dispose()
 
 
     End Sub
@@ -396,6 +397,8 @@ Option Explicit On
         Transx = Me.Item("Rndr_Trans_X")
         Transy = Me.Item("Rndr_Trans_Y")
         If Count = 0 Then
+            g.Dispose()
+            bitm.Dispose()
             Exit Sub
         End If
         ' Below a "Rndr_Fast" value of 7, the bitmap is rendered at scale 100 and the screen
@@ -429,6 +432,8 @@ Option Explicit On
                 e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.None
 
                 e.Graphics.DrawImageUnscaled(cachedImageCube, 0, 0)
+                g.Dispose()
+                bitm.Dispose()
                 Exit Sub
             End If
         End If
@@ -449,6 +454,7 @@ Option Explicit On
         If Not cachedImageCube Is Nothing Then cachedImageCube.Dispose()
         cachedImageCube = CType(bitm.Clone, Bitmap)
 
+        g.Dispose()
         bitm.Dispose()
         PageOut = Nothing
     End Sub
@@ -552,7 +558,7 @@ Option Explicit On
         System.Array.Sort(tracks, New clsTrackItem)
 
         Do
-            If tracks(acount) Is Nothing Then
+            If acount >= tracks.Length OrElse tracks(acount) Is Nothing Then
                 Exit Do
             End If
             tracks(acount).Item("Left") = leftpos
@@ -830,6 +836,7 @@ Option Explicit On
         FindDepthLimits(tempmin, tempmax)
         max = tempmax
         min = tempmin
+        If LithoCurve Is Nothing Then Return outString.ToString
         temparray = LithoCurve.Track.GetAllDataCurves
 
         For Each atest In temparray
@@ -904,7 +911,7 @@ Option Explicit On
         s = s & Indent & vbTab & "<DEPTH>" & Format(Depth, "#####0.00") & "</DEPTH>" & vbCrLf
 
         If Not PercentPorRecord Is Nothing Then
-            s = s & Indent & vbTab & Me.AssembleField("LPerPor", PercentPorRecord.Item("UPerPor" & Suffix))
+            s = s & Indent & vbTab & Me.AssembleField("LPerPor", PercentPorRecord.Item("LPerPor" & Suffix))
             s = s & Indent & vbTab & Me.AssembleField("UPerPor", PercentPorRecord.Item("UPerPor" & Suffix))
         Else
             s = s & Indent & vbTab & Me.AssembleField("LPerPor", CStr(0))
@@ -912,7 +919,7 @@ Option Explicit On
         End If
 
         If Not GrainSizeRecord Is Nothing Then
-            s = s & Indent & vbTab & Me.AssembleField("Lgrnsz", GrainSizeRecord.Item("Ugrnsz" & Suffix))
+            s = s & Indent & vbTab & Me.AssembleField("Lgrnsz", GrainSizeRecord.Item("Lgrnsz" & Suffix))
             s = s & Indent & vbTab & Me.AssembleField("Ugrnsz", GrainSizeRecord.Item("Ugrnsz" & Suffix))
         Else
             s = s & Indent & vbTab & Me.AssembleField("Lgrnsz", CStr(0))
