@@ -153,7 +153,8 @@
         Polygon.Add(New PointF(Polygon(Polygon.Count - 1).X, Bounds.Bottom))
         Dim Path As New Drawing2D.GraphicsPath(Drawing2D.FillMode.Winding)
         Path.AddPolygon(Polygon.ToArray)
-        Return New Region(Path)
+        CurveRegion = New Region(Path)
+        Path.Dispose()
     End Function
 
     ''' <summary>

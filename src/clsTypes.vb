@@ -337,7 +337,7 @@ Public Class clsPictureClass
                     ' Stores the width in 96-DPI units. For example, 300 px at DPIx 120 gives 240.
                     m_BitmapData.Width = m_Display.Width * 96 / m_DPIx
                     m_Pict_X = e.X
-                Case 40 To m_Display.Height
+                Case 40 To m_Display.Width
                     With m_Display
                         ' e.X is not captured again here. The control moves with the pointer,
                         ' which keeps the grab offset constant.
@@ -427,7 +427,9 @@ End Class
         CurvePath.AddPolygon(backPtsArray)
         ' Replaced on every Plot that has points. GetCurveRegion returns Nothing until the first
         ' such Plot.
+        If Not CurveRegion Is Nothing Then CurveRegion.Dispose()
         CurveRegion = New Region(CurvePath)
+        CurvePath.Dispose()
 
         ' Invoke the graphics object's drawing routines
         objGraphics.Curve(frontPtsArray)
@@ -491,13 +493,15 @@ End Class
             Select Case AnnotationItem.AnnotationType
                 Case 0
                     ' Exclude excess
-                    AnnoReg.Intersect(CurveBndsReg.Clone)
+                    AnnoReg.Intersect(CurveBndsReg)
                 Case 1
                     ' Exclude buffer space
-                    AnnoReg.Exclude(CurveBndsReg.Clone)
+                    AnnoReg.Exclude(CurveBndsReg)
                 Case 2
             End Select
             objgraphics.FillRegion(AnnoReg, AnnoFillColour, 80)
+            AnnoReg.Dispose()
+            CurveBndsReg.Dispose()
         Loop
         ' Kill off the hashtable of markers
         ' (they've been used, now let's get rid of it...)
