@@ -514,6 +514,7 @@ Imports System.Text
         If TypeOf (m_Track.Grid) Is clsDrawTextColumn Then Max = -99999 : Min = 99999 : Exit Sub 'IF text object, do not impact the scale
         Do
             'Handle invalid data
+            If m_Data.Count = 0 Then Max = -99999 : Min = 99999 : Exit Sub
             last = m_Data.Count - 1
             ' Only the last, largest key is tested on each pass. Depths at or below 0 or above
             ' 30000 are removed from the high end until a valid one remains.
@@ -891,8 +892,8 @@ Imports System.Text
         If Not m_Attributes Is Nothing Then oStrings.Append(m_Attributes.ExportXMLRecord(Indent & vbTab, Root))
         If Not m_Scales Is Nothing Then oStrings.AppendLine(m_Scales.ExportXMLRecord(Indent & vbTab, Root))
         For i = startdepth To enddepth
-            depth = Val(m_Data.GetKey(i).ToString)
-            obj = Val(m_Data.GetByIndex(i).ToString)
+            depth = CDbl(m_Data.GetKey(i))
+            obj = CDbl(m_Data.GetByIndex(i))
             ' Drops the -999.25 null marker, along with any real value below -100.
             If obj >= -100 Then
                 oStrings.AppendLine(vbTab & Indent & "<" & Root & "_RECORD>")
