@@ -58,7 +58,7 @@ Public Class frmArrowProperties
     End Property
 
     Private Sub btnColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnColor.Click
-        dlgSelectArrowColor.ShowDialog()
+        If dlgSelectArrowColor.ShowDialog() <> DialogResult.OK Then Return
         m_ArrowColor = dlgSelectArrowColor.Color
         btnColor.BackColor = m_ArrowColor
         picArrowBuff.Invalidate()
