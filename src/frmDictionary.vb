@@ -212,7 +212,7 @@ Public Class frmDictionary
     Private Sub LoadDictionary()
         Try
             Dim MyAutoCollection1 As New AutoCompleteStringCollection
-            Dim parser As New TextFieldParser(My.Application.Info.DirectoryPath + "\GP.dic")
+            Using parser As New TextFieldParser(My.Application.Info.DirectoryPath + "\GP.dic")
             Dim EntryArray() As String
 
             parser.TextFieldType = FieldType.Delimited
@@ -228,7 +228,7 @@ Public Class frmDictionary
                     EntryArray = parser.ReadFields()
 
                     ' When a shorthand appears more than once, the first line wins.
-                    If Not MyAutoCollection1.Contains(EntryArray(0).Trim) Then
+                    If EntryArray.Length > 1 AndAlso Not MyAutoCollection1.Contains(EntryArray(0).Trim) Then
                         ListBox1.Items.Add(EntryArray(0).Trim + "," + EntryArray(1).Trim)
                         MyAutoCollection1.Add(EntryArray(0).Trim)
                     End If
@@ -237,6 +237,7 @@ Public Class frmDictionary
                 End Try
             End While
             parser.Close()
+            End Using
             ' The collection is filled fully first, then assigned to the text box in one step.
             TextBox1.AutoCompleteCustomSource = MyAutoCollection1
             ListBox1.EndUpdate()
