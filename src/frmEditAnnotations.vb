@@ -171,12 +171,14 @@ Public Class frmEditAnnotations
     Private Sub btnUpdateAnnotation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUpdateAnnotation.Click
         ' update what's in the box
         If SelectedAnnotation Is Nothing Then Exit Sub
-        ' Validation runs before RemoveAnnotation, so bad input leaves the selected annotation in
+        ' Validation runs before the removal, so bad input leaves the selected annotation in
         ' place. Without it, Remove would succeed and Add would then bail out, losing the
         ' annotation.
         If Not ValidInput() Then Exit Sub
         ' very inefficient, but will work
-        RemoveAnnotation()
+        m_Annotations.Remove(SelectedAnnotation)
+        SelectedAnnotation = Nothing
+        InitGui(m_Annotations)
         AddAnnotation()
 
     End Sub
