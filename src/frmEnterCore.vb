@@ -100,7 +100,7 @@ Public Class frmEnterCore
 
         ' Runs before the sign checks, so a bad recovery is reported first. Example: From 10, To
         ' 12.5 gives an interval of 2.5, so Recovered 3 is rejected.
-        If Recvd > (endD - from) Then
+        If CDec(txtRecovered.Text) > (CDec(txtEndDepth.Text) - CDec(txtFromDepth.Text)) Then
             m_Error = "Recovered exceeds depth interval"
             txtRecovered.Focus()
             Return False
