@@ -38,7 +38,7 @@ Public Class frmExportWizardPage3
 
     Property FilePath() As String
         Get
-            Return txtFilePath.Text
+            Return txtFilePath.Text.Trim
         End Get
         Set(ByVal value As String)
             txtFilePath.Text = value
@@ -60,7 +60,7 @@ Public Class frmExportWizardPage3
             Exit Sub
         End If
 
-        ' Only the trimmed path is checked, but FilePath returns the untrimmed text.
+        ' The trimmed path is checked, and FilePath returns the same trimmed text.
         If Not My.Computer.FileSystem.DirectoryExists(txtFilePath.Text.Trim) Then
             MsgBox("Must be an existing directory.")
             m_PressedOK = False
