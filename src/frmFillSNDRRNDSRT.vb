@@ -38,6 +38,7 @@ Public Class frmFillSNDRRNDSRT
         Dim intIdxInc As Integer = 0
         Dim clsData As clsRNDSRTSNDRData = Nothing
 
+        If m_SNDRRDNSRT Is Nothing Then Exit Sub
         ' Text typed that matches no item leaves the index at -1, so Fill does nothing.
         If cmbRounding.SelectedIndex < 0 Then Exit Sub
         If cmbSorting.SelectedIndex < 0 Then Exit Sub
