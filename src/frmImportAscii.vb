@@ -50,7 +50,7 @@ Public Class frmImportAscii
                 ' Two-character breaks are listed first so a CR LF pair splits once instead of
                 ' leaving an empty line between.
                 FileDataLines = Regex.Split(WholeFile, "\r\n|\n\r|\r|\n")
-                Dim UB As Integer = UBound(FileDataLines)
+                Dim UB As Integer = UBound(FileDataLines) + 1
                 ' The preview is capped at 50 lines; the whole file stays in WholeFile and
                 ' FileDataLines.
                 If UB > 50 Then UB = 50
