@@ -95,21 +95,27 @@ Public Class frmImportSurvey
         If res = Windows.Forms.DialogResult.Cancel Then Exit Sub
         btnSurveyFile.ForeColor = Color.Red
         Me.m_FileName = OpenSurvey.FileName
+        Me.m_SurveyFileContent = Nothing
         If My.Computer.FileSystem.FileExists(Me.m_FileName) Then
             Try
-                btnSurveyFile.ForeColor = Color.Green
                 Me.m_SurveyFileContent = My.Computer.FileSystem.ReadAllText(Me.m_FileName)
-                Dim SArray() As String = Split(Me.m_SurveyFileContent, vbNewLine, 10)
+                btnSurveyFile.ForeColor = Color.Green
+                Dim SArray() As String = Split(Me.m_SurveyFileContent, vbNewLine, 11)
                 Dim intCount As Integer
-                Dim intUpper As Integer = UBound(SArray)
+                Dim intUpper As Integer = Math.Min(UBound(SArray), 9)
                 txtSurveyFilePreview.Clear()
                 While intCount <= intUpper
                     txtSurveyFilePreview.Text = txtSurveyFilePreview.Text & SArray(intCount) & vbNewLine
                     intCount += 1
                 End While
             Catch exc As Exception
+                btnSurveyFile.ForeColor = Color.Red
+                Me.m_FileName = Nothing
+                Me.m_SurveyFileContent = Nothing
                 ErrorEvent(exc)
             End Try
+        Else
+            Me.m_FileName = Nothing
         End If
 
     End Sub
@@ -125,6 +131,10 @@ Public Class frmImportSurvey
         Else
             btnSelectWellFile.ForeColor = Color.Red
         End If
+    End Sub
+
+    Private Sub frmImportSurvey_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        Me.MyUpdater = Nothing
     End Sub
 
     Private Sub MyUpdater_Update(ByVal Tracks As clsTrackObject) Handles MyUpdater.Update
