@@ -125,7 +125,9 @@ Public Class frmMultipleEdits
         End Select
 
         '' update ' this is only for the starting value
-        ScrlData.Value = CInt((ScrlData.Value / CDbl(Resolution))) * Resolution
+        If Resolution > 0 Then
+            ScrlData.Value = CInt((ScrlData.Value / CDbl(Resolution))) * Resolution
+        End If
 
         UpdateScreen(ScrlData.Value / 100)
 
@@ -175,6 +177,7 @@ Public Class frmMultipleEdits
             For Each Ctrl In Me.Controls
                 If TypeOf Ctrl Is usrDataEntry Then
                     Me.Controls.Remove(Ctrl)
+                    Ctrl.Dispose()
                     Res = False
                     Exit For
                 End If
