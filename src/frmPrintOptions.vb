@@ -190,9 +190,15 @@ Public Class frmPrintOptions
         If (cmbScales.Text.Trim() = "") Then
             m_Scale = 240.0
         Else
-            ' Substring(2) drops the "1:" prefix, so "1:240" gives 240. Typed entries need the
-            ' same prefix as the list items and the PrintScale setter.
-            m_Scale = CDbl(cmbScales.Text.Substring(2))
+            ' The "1:" prefix is dropped when present, so "1:240" and "240" both give 240.
+            ' Entries that are not numeric give the same 240 as a blank one.
+            Dim scaleText As String = cmbScales.Text.Trim()
+            If (scaleText.StartsWith("1:")) Then scaleText = scaleText.Substring(2)
+            If (IsNumeric(scaleText)) Then
+                m_Scale = CDbl(scaleText)
+            Else
+                m_Scale = 240.0
+            End If
         End If
       
     End Sub
