@@ -102,8 +102,8 @@ Public Class frmTVDPlanner
         Top = (Depth - 0.5 * m_stepsize)
         Bottom = (Depth + 0.5 * m_stepsize)
         For v = Top To Bottom Step 0.1 * m_stepsize
-            ' Fix truncates toward zero onto the tenth-step grid, so 99.53 becomes 99.5.
-            Index = Fix(v / (0.1 * m_stepsize)) * 0.1 * m_stepsize
+            ' Math.Round snaps to the nearest point on the tenth-step grid, so 99.53 becomes 99.5.
+            Index = Math.Round(v / (0.1 * m_stepsize)) * 0.1 * m_stepsize
             If m_TVDcurve(Index) Then
                 DumpValue = m_TVDcurve.Item(Index)
                 If DumpValue > MaxV Then MaxV = DumpValue
@@ -133,7 +133,7 @@ Public Class frmTVDPlanner
         Top = (Depth - 0.5 * m_stepsize)
         Bottom = (Depth + 0.5 * m_stepsize)
         For v = Top To Bottom Step 0.1 * m_stepsize
-            Index = Fix(v / (0.1 * m_stepsize)) * 0.1 * m_stepsize
+            Index = Math.Round(v / (0.1 * m_stepsize)) * 0.1 * m_stepsize
             If m_TVDcurve(Index) Then
                 DumpValue = m_TVDcurve.Item(Index)
                 If DumpValue > MaxV Then MaxV = DumpValue
