@@ -1,11 +1,11 @@
 Imports System.Drawing.Drawing2D
 Public Class frmTestCombo
     ''' <summary>
-    ''' VB array bounds are inclusive, so there are six slots, one for each case in
-    ''' ComboBox1_DrawItem.
+    ''' VB array bounds are inclusive, so Hatches has six slots, one for each case in
+    ''' ComboBox1_DrawItem, and Styles has five, one for each case in cmbLineStyles_DrawItem.
     ''' </summary>
     Private Hatches(5) As Bitmap
-    Private Styles(5) As Bitmap
+    Private Styles(4) As Bitmap
 
     Private Sub frmTestCombo_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
@@ -14,8 +14,10 @@ Public Class frmTestCombo
 
         Dim G As Graphics = Graphics.FromImage(b1)
         G.Clear(Color.Green)
+        G.Dispose()
         G = Graphics.FromImage(b2)
         G.Clear(Color.Yellow)
+        G.Dispose()
 
         Hatches(0) = b1
         Hatches(1) = b2
@@ -52,17 +54,29 @@ Public Class frmTestCombo
         Select Case e.Index
 
             Case 0
-                e.Graphics.FillRectangle(New HatchBrush(HatchStyle.BackwardDiagonal, Color.Red, Color.White), rect)
+                Using br As New HatchBrush(HatchStyle.BackwardDiagonal, Color.Red, Color.White)
+                    e.Graphics.FillRectangle(br, rect)
+                End Using
             Case 1
-                e.Graphics.FillRectangle(New HatchBrush(HatchStyle.Vertical, Color.Green, Color.White), rect)
+                Using br As New HatchBrush(HatchStyle.Vertical, Color.Green, Color.White)
+                    e.Graphics.FillRectangle(br, rect)
+                End Using
             Case 2
-                e.Graphics.FillRectangle(New HatchBrush(HatchStyle.ForwardDiagonal, Color.Blue, Color.White), rect)
+                Using br As New HatchBrush(HatchStyle.ForwardDiagonal, Color.Blue, Color.White)
+                    e.Graphics.FillRectangle(br, rect)
+                End Using
             Case 3
-                e.Graphics.FillRectangle(New HatchBrush(HatchStyle.Horizontal, Color.Yellow, Color.White), rect)
+                Using br As New HatchBrush(HatchStyle.Horizontal, Color.Yellow, Color.White)
+                    e.Graphics.FillRectangle(br, rect)
+                End Using
             Case 4
-                e.Graphics.FillRectangle(New HatchBrush(HatchStyle.Cross, Color.Violet, Color.White), rect)
+                Using br As New HatchBrush(HatchStyle.Cross, Color.Violet, Color.White)
+                    e.Graphics.FillRectangle(br, rect)
+                End Using
             Case 5
-                e.Graphics.FillRectangle(New HatchBrush(HatchStyle.DiagonalCross, Color.Cyan, Color.White), rect)
+                Using br As New HatchBrush(HatchStyle.DiagonalCross, Color.Cyan, Color.White)
+                    e.Graphics.FillRectangle(br, rect)
+                End Using
 
         End Select
 
