@@ -27,7 +27,12 @@ Public Class frmTrackProperties
     End Property
 
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        UpdateTrackItem()
+        Try
+            UpdateTrackItem()
+        Catch ex As InvalidCastException
+            MessageBox.Show("The track width must be a number.")
+            Exit Sub
+        End Try
         Me.Close()
     End Sub
 
@@ -141,10 +146,13 @@ Public Class frmTrackProperties
                 db_NumberDivs = DB_DEFAULT_UNIT_WIDTH
                 dwg = New clsDrawTextColumn
             Case TRACK_TYPE_PERCENT_POR
+                db_NumberDivs = DB_DEFAULT_UNIT_WIDTH
                 dwg = New clsDrawPercentPOR
             Case TRACK_TYPE_GRAIN_SIZE
+                db_NumberDivs = DB_DEFAULT_UNIT_WIDTH
                 dwg = New clsDrawGrainSize
             Case TRACK_TYPE_SORT_ROUND_SNDR
+                db_NumberDivs = DB_DEFAULT_UNIT_WIDTH
                 dwg = New clsDrawRNDSRTSNDR
             Case Else
                 db_NumberDivs = DB_DEFAULT_UNIT_WIDTH
