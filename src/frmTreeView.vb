@@ -589,7 +589,8 @@ Public Class frmTreeView
         ' depth check runs again.
         If strAction = "UPDATE" Then
             m_AllTracks = UndoThis.AllTracks
-            collUndo.Remove(collUndo.Count)
+            ' The rebuilt tree holds new nodes and objects, so older records no longer apply.
+            collUndo.Clear()
             UpdateTrackNodes()
         Else
             ' A record with no ParentObject but a ChildObject is a whole-track record from
@@ -630,7 +631,9 @@ Public Class frmTreeView
                         LastChildObject.Remove()
                     ElseIf strAction = "DEL" Then
                         ' Add a deleted child object
-                        AddADataCurveToATrack(LastChildObject.Tag, LastParentObject.Tag)
+                        If TypeOf CType(LastChildObject.Tag, clsDataCurve).NullData Is Double Then
+                            AddADataCurveToATrack(LastChildObject.Tag, LastParentObject.Tag)
+                        End If
                         LastParentObject.Nodes.Insert(LastChildObject.Index, LastChildObject)
                     ElseIf strAction = "MOVE" Then
                         'Move it back to where we took it from
