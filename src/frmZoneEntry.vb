@@ -163,10 +163,13 @@ Public Class frmZoneEntry
         objGraphics = Graphics.FromImage(picTemp)
         objGraphicOutput = New clsGraphicOutput(objGraphics)
         sSuccess = DefLithoNET(objGraphicOutput, Me.cmbLithologies.Text.Trim, Me.cmbLithologies.Text.Trim, 0, 0.2, 0, True)
+        objGraphics.Dispose()
 
 
         ' And update the graphics
+        Dim objOldImage As Image = Me.picSampleLitho.Image
         Me.picSampleLitho.Image = picTemp
+        If Not objOldImage Is Nothing Then objOldImage.Dispose()
 
     End Sub
 
@@ -365,11 +368,11 @@ Public Class frmZoneEntry
     Private Sub btnSelectColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectColor.Click
         'Selects the fill color
 
-        dlgSelectColor.ShowDialog()
-        ' The ShowDialog result is not checked, so Cancel in the colour dialog still takes
-        ' whatever Color the dialog last held.
-        m_CurrentColor = dlgSelectColor.Color
-        UpdateZoneObject()
+        ' Cancel in the colour dialog keeps the current colour.
+        If dlgSelectColor.ShowDialog() = DialogResult.OK Then
+            m_CurrentColor = dlgSelectColor.Color
+            UpdateZoneObject()
+        End If
 
     End Sub
 
