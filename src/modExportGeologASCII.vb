@@ -188,9 +188,9 @@ Module ModExportGeologASCII
 
         TickCount = 10 / PointsPerLine
 
-        If Curves Is Nothing Then Exit Sub
-
         m_Numbers = New System.Text.StringBuilder
+
+        If Curves Is Nothing Then Exit Sub
 
         For Counter = 0 To UBound(Curves)
             DoEvents()
@@ -334,6 +334,15 @@ Module ModExportGeologASCII
                 Next
             Next CurrentUnit
         Next CurrentDepth
+
+        ' Accessories still open after the last step run to the bottom of that step.
+        For Each AccCode In AccDic.Keys
+            Value = AccDic(AccCode)
+            AccItem = Value
+            m_Accessories.Append(Format(AccItem.Depth, "#####.00") & "  " & Format(CurrentDepth, "#####.00") & " ")
+            m_Accessories.Append("'" & AccCode.Substring(0, AccCode.Length - 1) & "' ")
+            m_Accessories.Append(Format(AccItem.Percent, "###.0") & vbCrLf)
+        Next
     End Sub
 
     Private Sub CreateLithologySection(ByVal Database As clsDataCurve, ByVal GrainSizeData As clsDataCurve, ByVal PercentPorData As clsDataCurve, ByVal SNDRData As clsDataCurve, ByVal StepSize As Double)
@@ -484,7 +493,7 @@ Module ModExportGeologASCII
                 ' Only the first character of the sorting value is written.
                 m_Lithology.Append("'" & Sorting.Substring(0, 1) & "' ")
             Else
-                m_Lithology.Append("''")
+                m_Lithology.Append("'' ")
             End If
         End If
     End Sub
