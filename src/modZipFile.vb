@@ -66,6 +66,9 @@ Module modZipFile
                 mStream.Write(x, 0, BytesRead)
             Loop
         Catch ex As Exception
+            fIn.Close()
+            unzipped.Close()
+            mStream.Close()
             MsgBox("Error opening file, not a valid ZIP file")
             Exit Sub
         End Try
@@ -132,7 +135,7 @@ Module modZipFile
             '   Return from directory structure, obviates the need for an object
             '   higher than clsZipFile
 
-            If cntr >= MaxCount Then
+            If cntr > MaxCount Then
                 MsgBox("Too many files")
                 AllZippedFiles.Clear()
                 Exit Sub
@@ -174,7 +177,7 @@ Module modZipFile
             VariantX = CType(VariantY, DictionaryEntry)
             x = CType(VariantX.Value, clsZipFileItem)
             DestPath = x.Directory
-            If DestPath.Length > 1 Then
+            If DestPath.Length > 0 AndAlso DestPath <> "\" Then
                 DestFileName = DestDirectory & "\" & DestPath
             Else
                 DestFileName = DestDirectory
