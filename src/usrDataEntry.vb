@@ -215,7 +215,7 @@ EndProc:
         OldDepth = Me.m_LastDepth
         SetResolution(cmbResolution.SelectedIndex)
         ' SetResolution moves the bar to Minimum, so the previous depth is restored afterwards.
-        If m_LastDepth > 1 Then
+        If OldDepth <> -1 Then
             SetDepth = OldDepth
         End If
 
