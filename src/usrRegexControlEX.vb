@@ -122,14 +122,27 @@ Public Class usrRegexControlEX
 
 
     ''' <summary>
-    ''' The character before the caret is removed only when the shortened text still matches.
+    ''' Backspace removes the character before the caret and Delete the one after it, only when the
+    ''' shortened text still matches.
     ''' Example: "12" with the caret at 2 becomes "1" with the caret at 1; if rejected, text and
     ''' caret stay.
     ''' </summary>
     Private Sub txtNumber_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) _
     Handles txtNumber.KeyDown
         'Capture Delete & Backspace keys
-        If (e.KeyCode = Keys.Back) Or (e.KeyCode = Keys.Delete) Then
+        If e.KeyCode = Keys.Delete Then
+            e.SuppressKeyPress = True
+            Dim dpos As Integer = txtNumber.SelectionStart
+            If dpos < txtNumber.Text.Length Then
+                Dim dtmp As String = txtNumber.Text.Remove(dpos, 1)
+                If (myRegEx Is Nothing) OrElse myRegEx.IsMatch(dtmp) Then
+                    txtNumber.Text = dtmp
+                    UpdateStatus(dtmp)
+                End If
+                txtNumber.SelectionStart = dpos
+                txtNumber.SelectionLength = 0
+            End If
+        ElseIf e.KeyCode = Keys.Back Then
             Dim pos As Integer = txtNumber.SelectionStart
             ' Nothing to remove at the start of the text, where pos - 1 would be negative.
             If (txtNumber.Text.Length > 0) And (pos > 0) Then
@@ -156,12 +169,12 @@ Public Class usrRegexControlEX
 
 
     ''' <summary>
-    ''' Tests the text as it would read with the key inserted at the caret.
+    ''' Tests the text as it would read with the key replacing the selection at the caret.
     ''' </summary>
     Private Sub txtNumber_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) _
     Handles txtNumber.KeyPress
         Dim pos As Integer = txtNumber.SelectionStart
-        Dim tmpString As String = txtNumber.Text.Insert(pos, e.KeyChar)
+        Dim tmpString As String = txtNumber.Text.Remove(pos, txtNumber.SelectionLength).Insert(pos, e.KeyChar)
 
         ' With no pattern every typed character is rejected, though deletion still works.
         If myRegEx Is Nothing Then
