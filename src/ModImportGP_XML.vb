@@ -978,9 +978,9 @@ Module ModImportGP_XML
                 ItemDepth = -9999
             End If
 
-            ' Rows are kept only when 0 < depth < 9999 and a TEXT column exists. A missing DEPTH
+            ' Rows are kept only when the depth is above 0 and a TEXT column exists. A missing DEPTH
             ' column sets -9999 and an unreadable one -999.25, so those rows are skipped.
-            If ItemDepth > 0 And ItemDepth < 9999 And DoesTextContainText = True Then
+            If ItemDepth > 0 And DoesTextContainText = True Then
                 If DoesTextContainFontSize Then
                     FontSize = ParseValue(TextRow.Item(FontSizeField).ToString)
                     ' Sizes are snapped to 8, 10, 12 or 14; for example, 7 gives 8 and 11 gives

@@ -1006,9 +1006,9 @@ Module ModXMLBatchImport
             Else
                 dDepth = -9999
             End If
-            ' A row needs a depth strictly between 0 and 9999 and a TEXT column. A missing depth
-            ' column (-9999) or an unparseable depth (-999.25) skips the row.
-            If dDepth > 0 And dDepth < 9999 And blnTEXT = True Then
+            ' A row needs a depth above 0 and a TEXT column. A missing depth column (-9999) or an
+            ' unparseable depth (-999.25) skips the row.
+            If dDepth > 0 And blnTEXT = True Then
                 If blnFONTSIZE = True Then
                     dFontSize = ParseValue(iRow.Item("FONTSIZE").ToString)
                     ' Export sizes map to 8, 10, 12 or 14. Sizes in the gaps, such as 7.3, 9 or
