@@ -608,7 +608,7 @@ Module ModExportXML
 
     ''' <summary>
     ''' CR+LF pairs become the two characters "\r" and tabs become "\t". A lone LF is left
-    ''' unchanged. Double quotes become single quotes.
+    ''' unchanged. Double quotes become single quotes, and &amp;, &lt; and &gt; become entities.
     ''' </summary>
     Private Function GetText(ByVal arg As String) As String
         Dim Arg1 As String

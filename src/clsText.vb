@@ -95,6 +95,7 @@ Public Class clsTextItem
     ''' <summary>
     ''' A tab becomes the two characters \t and CRLF becomes \n. A lone CR or LF is left as it is.
     ''' Double quotes are dropped and "&amp;" becomes "and", so "A &amp; B" is written as A and B.
+    ''' Angle brackets become entities.
     ''' </summary>
     Private Function ConvertItemText() As String
         Dim ReturnString As String = CStr(Me.Item("Text"))
