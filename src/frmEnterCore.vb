@@ -99,8 +99,9 @@ Public Class frmEnterCore
         End If
 
         ' Runs before the sign checks, so a bad recovery is reported first. Example: From 10, To
-        ' 12.5 gives an interval of 2.5, so Recovered 3 is rejected.
-        If CDec(txtRecovered.Text) > (CDec(txtEndDepth.Text) - CDec(txtFromDepth.Text)) Then
+        ' 12.5 gives an interval of 2.5, so Recovered 3 is rejected. The values are compared as
+        ' Decimal, so From 1.1 and To 1.3 leave exactly 0.2 for a Recovered of 0.2.
+        If CDec(Recvd) > CDec(endD) - CDec(from) Then
             m_Error = "Recovered exceeds depth interval"
             txtRecovered.Focus()
             Return False
