@@ -91,6 +91,7 @@ Module ModBackups
         fileStream = New FileStream(Filename, FileMode.Open, FileAccess.Read)
         cryptoStream = New CryptoStream(fileStream, Transform, CryptoStreamMode.Read)
         formatter = New BinaryFormatter
+        formatter.Binder = New clsBackupBinder
         Try
             Data = CType(formatter.Deserialize(cryptoStream), Hashtable)
         Catch e As Exception
@@ -102,4 +103,13 @@ Module ModBackups
         fileStream.Close()
         Return Data
     End Function
+
+    ' A backup holds only a Hashtable of file names and bytes: any other type in it is refused.
+    Private Class clsBackupBinder
+        Inherits Runtime.Serialization.SerializationBinder
+        Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As Type
+            If typeName <> GetType(Hashtable).FullName Then Throw New Runtime.Serialization.SerializationException("Not a backup: " & typeName)
+            Return GetType(Hashtable)
+        End Function
+    End Class
 End Module

@@ -110,7 +110,7 @@ Public Class FileTests
 
     ''' <summary>
     ''' Save as .HBK backs up the well's folder; Open .HBK restores it into another folder and
-    ''' opens the well chosen there.
+    ''' opens the well chosen there. A backup that holds anything but files is not read.
     ''' </summary>
     <Fact>
     Public Sub BackupOfAFolderIsRestoredAndOpened()
@@ -128,6 +128,17 @@ Public Class FileTests
         Assert.Equal(IO.File.ReadAllBytes(IO.Path.Combine(Folder, "well.hbin")), IO.File.ReadAllBytes(IO.Path.Combine(Restored, "well.hbin")))
         UI.Tracks.FindDepthLimits(MinDepth, MaxDepth)
         Assert.Equal(2200.0, MaxDepth)
+
+        Dim Other As String = IO.Path.Combine(Folder, "other.HBK")
+        Using Output As New IO.FileStream(Other, IO.FileMode.Create), Sealed As New Security.Cryptography.CryptoStream(Output, GetEncryptTransform("BACKUP_PASSWORD_PLACEHOLDER"), Security.Cryptography.CryptoStreamMode.Write)
+            Call New Runtime.Serialization.Formatters.Binary.BinaryFormatter().Serialize(Sealed, New Hashtable From {{"note.txt", Color.Red}})
+        End Using
+        Dim Empty As String = UI.TempFolder
+        UI.OnDialog(Of FolderBrowserDialog)(Sub(D) D.SelectedPath = Empty)
+        UI.OnDialog(Of OpenFileDialog)(Sub(D) D.FileName = IO.Path.Combine(Folder, "well.hbin"))
+        UI.CallMember(Main, "OpenFile", Other)
+        Assert.Equal("Error reading backup file", UI.Messages.Last)
+        Assert.Empty(IO.Directory.GetFiles(Empty))
     End Sub
 
     ''' <summary>
