@@ -12,8 +12,7 @@ Option Explicit On
     Dim CurveRegion As Region
     Public Sub New()
         MyBase.New()
-        ' Fixed buffer of 100001 points. Each AddPoint uses two slots, so more than 50000 calls
-        ' between two Plot calls run past the end.
+        ' Buffer of 100001 points, doubled by AddPoint when full. Each AddPoint uses two slots.
         ReDim tmpPtsArray(100000)
         LastY = -3
     End Sub
@@ -22,6 +21,7 @@ Option Explicit On
         ' -3 means "no previous point". The first non-negative value starts the curve, so the
         ' first step has no sideways jump. A negative first value is drawn from X = -3.
         If LastY < -1 And y1 >= 0 Then LastY = y1
+        If PtsCounter + 1 > UBound(tmpPtsArray) Then ReDim Preserve tmpPtsArray(2 * UBound(tmpPtsArray) + 1)
         ' Each call stores the previous value and then the new value at the same depth, which
         ' makes a horizontal step. Example: values 5 then 8 at depths 10 and 11 give (5,10),
         ' (5,10), (5,11), (8,11).

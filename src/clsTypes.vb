@@ -373,9 +373,9 @@ End Class
 <Serializable()> Public Class clsPointToPoint
     Implements IPlotType
     ''' <summary>
-    ''' Holds up to 100001 buffered points. Only Plot sets the counter back to zero, so WrapCurve
-    ''' and PlotAnnotations, which leave it alone, draw from the same points if they are called
-    ''' before Plot.
+    ''' Holds 100001 buffered points, doubled when full. Only Plot sets the counter back to zero,
+    ''' so WrapCurve and PlotAnnotations, which leave it alone, draw from the same points if they
+    ''' are called before Plot.
     ''' </summary>
     Private tmpPtsArray(100000) As PointF
     Private PtsCounter As Integer
@@ -389,6 +389,7 @@ End Class
         ' Coordinates are stored swapped: the stored X takes y1 and the stored Y takes x1. The
         ' band offsets and the TrackWidth shift applied to .Y below therefore move points along
         ' the x1 axis.
+        If PtsCounter > UBound(tmpPtsArray) Then ReDim Preserve tmpPtsArray(2 * UBound(tmpPtsArray) + 1)
         tmpPtsArray(PtsCounter).X = y1
         tmpPtsArray(PtsCounter).Y = x1
         PtsCounter += 1
