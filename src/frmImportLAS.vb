@@ -203,7 +203,8 @@ Public Class frmImportLAS
 
             p = Me.lstLASVariables.PointToClient(New Point(e.X, e.Y))
 
-            intItemHeight = Me.lstLASVariables.GetItemHeight(0)
+            ' ItemHeight: mono's GetItemHeight(0) throws while the list is empty.
+            intItemHeight = Me.lstLASVariables.ItemHeight
 
             intRelativeMouseY = p.Y
 
@@ -218,6 +219,7 @@ Public Class frmImportLAS
                         s_scrollUp = False
                         s_selectedIndex = s_selectedIndex - 8
                         If s_selectedIndex < 0 Then s_selectedIndex = 0
+                        If s_selectedIndex > Me.lstLASVariables.Items.Count - 1 Then s_selectedIndex = Me.lstLASVariables.Items.Count - 1
                         Me.lstLASVariables.SelectedIndex = s_selectedIndex
                     End If
 
@@ -242,8 +244,8 @@ Public Class frmImportLAS
                     If s_selectedIndex > Me.lstLASVariables.Items.Count - 1 Then s_selectedIndex = Me.lstLASVariables.Items.Count - 1
             End Select
 
-            ' Index 0 is the depth field, so nothing can be dropped onto it.
-            If s_selectedIndex = 0 Then
+            ' Index 0 is the depth field, so nothing can be dropped onto it; -1 is an empty list.
+            If s_selectedIndex <= 0 Then
                 'By passing the FileIndex:
                 e.Effect = DragDropEffects.None
             Else
@@ -303,7 +305,8 @@ Public Class frmImportLAS
 
             Try
 
-                Me.FileContent = My.Computer.FileSystem.ReadAllText(FileName)
+                ' Bare line feeds become CRLF, the line end that the browser and the import split on.
+                Me.FileContent = Replace(Replace(My.Computer.FileSystem.ReadAllText(FileName), vbCrLf, vbLf), vbLf, vbCrLf)
                 ' The limit of 250 means the last element holds the whole rest of the file. The
                 ' header loops stop before that element, so every section marker must fall within
                 ' the first 249 lines.
@@ -403,12 +406,13 @@ Public Class frmImportLAS
         Me.lstLASVariables.DisplayMember = "Field"
 
 
-        ' Every non-comment line in the curve section counts towards j, so FieldIndex is the
-        ' column position. Only lines with a period after the first character become fields. For
-        ' example, "DEPT.M : depth" as the first line gives mnemonic "DEPT" with FieldIndex 1.
+        ' Every line in the curve section but blank and comment (#) lines counts towards j, so
+        ' FieldIndex is the column position. Only lines with a period after the first character
+        ' become fields. For example, "DEPT.M : depth" as the first line gives mnemonic "DEPT"
+        ' with FieldIndex 1.
         Do Until (Not FileLines(i).IndexOf("~") = -1) Or i > UBound(FileLines) - 1
 
-            If FileLines(i).IndexOf("#") = -1 Then
+            If Not FileLines(i).TrimStart.StartsWith("#") And FileLines(i).Trim <> "" Then
                 strPartialContent.AppendLine(FileLines(i))
 
                 j = j + 1

@@ -100,7 +100,9 @@ Public Class ImportTests
 
     ''' <summary>
     ''' The version comes from the VERS line: 3.0 is read like 2.0, while two VERS lines that name
-    ''' both versions get the program's message and no curves.
+    ''' both versions get the program's message and no curves. Before a file is read, a curve
+    ''' dragged over the empty list can't be dropped. A file with bare line feeds, a blank line
+    ''' and a # in a description gives each curve its column.
     ''' </summary>
     <Fact>
     Public Sub LasVersionLineIsChecked()
@@ -108,6 +110,15 @@ Public Class ImportTests
         UI.NewWell(Folder)
         Dim Las3 As String = WriteLas(Folder, " VERS.   3.0:   CWLS LOG ASCII STANDARD - VERSION 3.0", " DLM .   SPACE:")
         UI.OnShown(Of frmImportLAS)(Sub(D)
+                                        Dim Over As Point = D.lstLASVariables.PointToScreen(New Point(10, 50))
+                                        Dim Dragged As New DragEventArgs(New DataObject(D.lstGPVariables.SelectedItems), 1, Over.X, Over.Y, DragDropEffects.Move, DragDropEffects.Move)
+                                        UI.CallMember(D, "lstLASVariables_DragOver", D.lstLASVariables, Dragged)
+                                        Assert.Equal(DragDropEffects.None, Dragged.Effect)
+                                        Dim Bare As String = IO.Path.Combine(Folder, "bare.las")
+                                        IO.File.WriteAllText(Bare, IO.File.ReadAllText(Las3).Replace(vbCrLf, vbLf).Replace("GR  .API :2 GAMMA", vbLf & "GR  .API :2 GAMMA # ray"))
+                                        UI.OnDialog(Of OpenFileDialog)(Sub(F) F.FileName = Bare)
+                                        UI.Click(D.btnSelectFile)
+                                        Assert.Equal({"DEPT 1", "GR 2", "GAS 3"}, D.lstLASVariables.Items.Cast(Of clsDataCurveToField).Select(Function(F) F.Mnemonic.Trim & " " & F.FieldIndex))
                                         UI.OnDialog(Of OpenFileDialog)(Sub(F) F.FileName = Las3)
                                         UI.Click(D.btnSelectFile)
                                         Assert.Equal(3, D.lstLASVariables.Items.Count)
