@@ -105,13 +105,15 @@ Public Class usrRegexControl
         Dim originalStr As String = ""
         If e.KeyCode = Keys.Back Or e.KeyCode = Keys.Delete Then
             If txtNumber.SelectionLength > 0 Then
-                txtNumber.Cut()
+                ' The selection is removed without going to the clipboard, and the key is spent.
+                txtNumber.SelectedText = ""
+                e.Handled = True
             Else
                 If txtNumber.Text.Trim() = "" Then Exit Sub
-                ' Without a selection, both keys remove the character before the caret. For "123"
-                ' with the caret at 2, the result is "13" with the caret at 1. At the caret's
-                ' start position the text is unchanged.
-                Dim sIndex As Integer = txtNumber.SelectionStart - 1
+                ' Without a selection, Backspace removes the character before the caret and Delete
+                ' the one after it. For "123" with the caret at 2, Backspace gives "13" with the
+                ' caret at 1. At the start (Backspace) or the end (Delete) the text is unchanged.
+                Dim sIndex As Integer = txtNumber.SelectionStart - If(e.KeyCode = Keys.Delete, 0, 1)
                 Dim eIndex As Integer = sIndex + 1
                 If sIndex >= 0 Then originalStr = txtNumber.Text.Substring(0, sIndex)
                 If eIndex <= txtNumber.Text.Length Then originalStr += txtNumber.Text.Substring(eIndex)
@@ -126,13 +128,13 @@ Public Class usrRegexControl
     End Sub
 
     ''' <summary>
-    ''' The key is appended to the end of the text. A backspace character fails the patterns, so
-    ''' KeyDown does the deletion itself.
+    ''' The text is tested as it would read with the key replacing the selection at the caret. A
+    ''' backspace character fails the patterns, so KeyDown does the deletion itself.
     ''' </summary>
     Private Sub txtNumber_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtNumber.KeyPress
         'Check whether the sign is valid.
         ' And whether it completes the entire number.
-        Dim oldStr As String = txtNumber.Text + CStr(e.KeyChar)
+        Dim oldStr As String = txtNumber.Text.Remove(txtNumber.SelectionStart, txtNumber.SelectionLength).Insert(txtNumber.SelectionStart, CStr(e.KeyChar))
         ' The default type is Custom with no pattern, so the box takes no typing until RegEx or
         ' RegExType is set.
         If myRegEx Is Nothing Then

@@ -26,6 +26,23 @@ Public Class HeaderTests
         Form.UsrRegexControl9.Text = "2010"
         Form.cmbCoreNo.SelectedIndex = 1
         Form.UsrRegexControl9.Text = "2300"
+        ' Keys typed in the latitude and longitude degrees: a key goes in at the caret, Delete
+        ' takes the character after it, or the selection alone, and leaves the clipboard be.
+        Form.TabGPHeader.SelectedTab = Form.TabPage2
+        Clipboard.SetText("kept")
+        For Each Typed In {Tuple.Create(Form.UsrRegexControl1, "9 Home 1"), Tuple.Create(Form.UsrRegexControl6, "1 2 3 Home Delete End shift+Left Delete")}
+            Form.Activate()
+            Application.DoEvents()
+            Typed.Item1.Controls(0).Focus()
+            Dim Typing As Process = Process.Start("xdotool", "windowfocus --sync " & Form.Handle.ToString & " key --delay 100 " & Typed.Item2)
+            Do Until Typing.HasExited
+                Application.DoEvents()
+            Loop
+            Application.DoEvents()
+        Next
+        Assert.Equal("19", Form.UsrRegexControl1.Text)
+        Assert.Equal("2", Form.UsrRegexControl6.Text)
+        Assert.Equal("kept", Clipboard.GetText)
         UI.Click(Form.btnOK)
         Assert.Equal("Test 1", Header.Item("txtWellName"))
         Assert.Equal("2010", Header.Item("txtCoreFrom1"))
