@@ -146,13 +146,12 @@ Module ModGPNarrowHeader
         If HeaderData.Item("txtLatDeg") = "" Then
             Return (HeaderData.Item("txtLocation"))
         Else
-            ' Chr(248) follows each degree value, and its glyph depends on the system code page
-            ' that Chr uses. Example: 49, 12, 30 / 110, 5, 0 gives "49<Chr(248)> 12' 30'',
-            ' 110<Chr(248)> 5' 0''".
-            Dim loc As String = HeaderData.Item("txtLatDeg") + Chr(248) + " "
+            ' A degree sign (ChrW(176), whatever the code page) follows each degree value.
+            ' Example: 49, 12, 30 / 110, 5, 0 gives "49° 12' 30'', 110° 5' 0''".
+            Dim loc As String = HeaderData.Item("txtLatDeg") + ChrW(176) + " "
             loc = loc + HeaderData.Item("txtLatMin") + "' "
             loc = loc + HeaderData.Item("txtLatSec") + "'', "
-            loc = loc + HeaderData.Item("txtLongDeg") + Chr(248) + " "
+            loc = loc + HeaderData.Item("txtLongDeg") + ChrW(176) + " "
             loc = loc + HeaderData.Item("txtLongMin") + "' "
             loc = loc + HeaderData.Item("txtLongSec") + "''"
 

@@ -91,6 +91,10 @@ Public Class ExportTests
         Dim Target As String = UI.TempFolder
         SampleWell(Folder)
         UI.Curve("Lithology").Item(2003.0)("Uac1") = "pyr"
+        Dim Header As IControlLookUp = CType(UI.GetField(UI.MainForm, "Header"), IControlLookUp)
+        For Each Part In {"LatDeg 49", "LatMin 12", "LatSec 30", "LongDeg 110", "LongMin 5", "LongSec 0"}
+            Header.Add("txt" & Part.Split(" "c)(0), Part.Split(" "c)(1))
+        Next
         Export(Target, "Synopsis", "LAS 2.0", "LAS 3.0", "XML", "GEOLOG ASCII", "GEOLOG DAT", "WITSML 1.2", "WITSML 1.3", "GPNETXML")
 
         Assert.Equal("Done", UI.Messages.Last)
@@ -117,6 +121,7 @@ Public Class ExportTests
         ' GEOLOG DAT: an accessory of the lithology record is written in its track.
         Dim Dat As String = IO.File.ReadAllText(IO.Path.Combine(Target, "out_Well.dat"))
         Assert.Contains("Well name           Test 1", Dat)
+        Assert.Contains("Location            49° 12' 30'', 110° 5' 0''", Dat)
         Assert.Matches("CHOICE_DATUM   4411      2003\.00   1622", Dat)
     End Sub
 
