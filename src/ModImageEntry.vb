@@ -24,6 +24,8 @@ Module ModImageEntry
                     Ctrl.Parent = Nothing
                     Ctrl.Visible = False
                     pict.Controls.Remove(Ctrl)
+                    ' Its image stays, as it belongs to the well's bitmap item.
+                    Ctrl.Dispose()
                     blColsed = False
                 End If
             Next

@@ -20,6 +20,9 @@ Module ModTextEntry
                     ctrl.Parent = Nothing
                     ctrl.Visible = False
                     pict.Controls.Remove(ctrl)
+                    ' The label and the font that UpdateScreen made for it are freed.
+                    ctrl.Font.Dispose()
+                    ctrl.Dispose()
                     blnDone = False
                 End If
             Next

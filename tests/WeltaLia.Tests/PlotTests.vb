@@ -249,7 +249,7 @@ Public Class PlotTests
     ''' <summary>
     ''' A double-click on the text track opens the editor; typed text stored by a double-click on
     ''' the editor becomes a bold label over the interval frmEnterDepthRange gives, and it is kept
-    ''' in the well file.
+    ''' in the well file. A repaint frees the label that it replaces.
     ''' </summary>
     <Fact>
     Public Sub TextLabelIsWrittenOnTheTextTrackAndSaved()
@@ -277,6 +277,10 @@ Public Class PlotTests
         Assert.Equal("Sst, lt gy, f gr", CStr(Label("Text")))
         Assert.Equal("[2005.0-2010.0]", CStr(Label("Interval")))
         Assert.True(CType(Label("Font"), Font).Bold)
+        UI.Repaint()
+        Dim Shown As Label = UI.MainForm.PictureBox1.Controls.OfType(Of Label).Single
+        UI.Repaint()
+        Assert.True(Shown.IsDisposed)
     End Sub
 
     ''' <summary>
